@@ -1,0 +1,239 @@
+Namespace POS
+Public Class FrmBillVoid
+    Dim VoidedBillID As Long
+
+    Private Sub LoadBill(ByVal SOInvID As Long, ByVal fg As C1.Win.C1FlexGrid.C1FlexGrid, Optional ByVal InveID As Long = 0)
+        Dim sql As String
+        sql = "Select ListNo,GoodCode,GoodQty2,GoodDiscFomula,GoodAmnt,CNNo From SOInvHD"
+        sql = sql & " INNER JOIN SOInvDT ON SOInvHD.SOInvID=SOInvDT.SOInvID"
+        sql = sql & " INNER JOIN EMGood ON SOInvDT.GoodID=EMGood.GoodID"
+        sql = sql & " Where SOInvHD.SOInvID=" & SOInvID
+        sql = sql & " Order By ListNo"
+        Dim dt As DataTable = PublicVar.GetDataTable(sql, PublicVar.Conn)
+        ' Setting the count to 1 drops earlier lines but keeps header row 0. Data starts at grid
+        ' row 1.
+        fg.Rows.Count = 1
+        fg.Rows.Count = dt.Rows.Count + 1
+        For Each dr As DataRow In dt.Rows
+            fg(dt.Rows.IndexOf(dr) + 1, "No") = dr("ListNo")
+            fg(dt.Rows.IndexOf(dr) + 1, "Code") = dr("GoodCode")
+            fg(dt.Rows.IndexOf(dr) + 1, "Qty") = dr("GoodQty2")
+            fg(dt.Rows.IndexOf(dr) + 1, "Disc") = dr("GoodDiscFomula")
+            fg(dt.Rows.IndexOf(dr) + 1, "Amnt") = dr("GoodAmnt")
+            ' A non-null CNNo means the line already has a credit note.
+            If IsDBNull(dr("CNNo")) = False Then
+                fg(dt.Rows.IndexOf(dr) + 1, "Status") = "คืนสินค้า"
+            Else
+                fg(dt.Rows.IndexOf(dr) + 1, "Status") = ""
+            End If
+            fg(dt.Rows.IndexOf(dr) + 1, "Select") = False
+        Next
+        fg.AutoSizeCols()
+    End Sub
+
+    Private Function GetNewSOInvID() As Long
+        Dim cmd As New SqlClient.SqlCommand
+        cmd.CommandText = "Select MAX(SOInvID) AS MaxID From SOInvHD"
+        cmd.Connection = PublicVar.Conn
+        Dim VoucherID As Long
+        VoucherID = cmd.ExecuteScalar
+        ' Next ID is the table maximum plus one. On an empty table MAX returns NULL, which cannot
+        ' be converted to Long.
+        VoucherID = VoucherID + 1
+        cmd.Dispose()
+        cmd = Nothing
+        Return VoucherID
+    End Function
+
+    Private Function GetNewDocNo(ByVal DocPrefix As String) As String
+        Dim sql As String
+        Dim DocNo As String = ""
+        ' Run number is the last five characters of this month's highest number with the prefix.
+        ' The nine underscores match YYMM plus five digits.
+        sql = "SELECT ISNULL(RIGHT(MAX(DocuNo), 5), 0) AS MaxRunNo"
+        sql = sql & " FROM SOInvHD"
+        sql = sql & " WHERE MONTH(DocuDate) = " & Date.Today.Month.ToString
+        sql = sql & " AND YEAR(DocuDate) = " & Date.Today.Year.ToString
+        sql = sql & " AND DocuNo LIKE '" & DocPrefix & "-_________'"
+        Dim dt As DataTable = PublicVar.GetDataTable(sql, PublicVar.Conn)
+        Dim NewRunNo As Integer
+        NewRunNo = CInt(Val(dt.Rows(0)("MaxRunNo")) + 1)
+        Dim StrRunNo As String
+        ' Pads to five digits: 42 gives "00042". A run above 99999 makes the count negative, and
+        ' New String throws.
+        StrRunNo = New String("0"c, 5 - Len(NewRunNo.ToString)) & NewRunNo.ToString
+        DocNo = DocPrefix & "-" & (Date.Today.Year - 2000).ToString & Format(Date.Today, "MM") & StrRunNo
+        Return DocNo
+    End Function
+
+    ''' <summary>
+    ''' Copies the header, the given line and its stock row of bill RefInvID into a one-line credit
+    ''' note, then stamps the line with the new number. Each of the three queries must return a row,
+    ''' since Rows(0) is read. Returns the new SOInvID.
+    ''' </summary>
+    Public Function InsertReturnDoc(ByVal RefInvID As Long, ByVal ListNo As Integer) As Long
+        Dim sql As String
+        Dim ds As New DataSet
+        sql = "Select * From SOInvHD Where SOInvID=" & RefInvID.ToString
+        Dim da As New SqlClient.SqlDataAdapter(sql, PublicVar.Conn)
+        da.Fill(ds, "HD")
+        Dim newhd As DataRow = ds.Tables("HD").NewRow
+        Dim i As Integer
+        For i = 0 To ds.Tables("HD").Columns.Count - 1
+            newhd(i) = ds.Tables("HD").Rows(0)(i)
+        Next
+        sql = "Select * From SOInvDT"
+        sql = sql & " Where SOInvID = " & RefInvID.ToString
+        sql = sql & " AND ListNo=" & ListNo.ToString
+        da = New SqlClient.SqlDataAdapter(sql, PublicVar.Conn)
+        da.Fill(ds, "DT")
+        Dim newdt As DataRow = ds.Tables("DT").NewRow
+        For i = 0 To ds.Tables("DT").Columns.Count - 1
+            newdt(i) = ds.Tables("DT").Rows(0)(i)
+        Next
+        sql = "Select * From ICStockDetail"
+        sql = sql & " Where DocuID = " & RefInvID.ToString
+        sql = sql & " AND ListNo=" & ListNo.ToString
+        da = New SqlClient.SqlDataAdapter(sql, PublicVar.Conn)
+        da.Fill(ds, "IC")
+        Dim newic As DataRow = ds.Tables("IC").NewRow
+        For i = 0 To ds.Tables("IC").Columns.Count - 1
+            newic(i) = ds.Tables("IC").Rows(0)(i)
+        Next
+        Dim BillDiscAmnt As Single
+        Dim BillDiscPercent As Single
+        ' A formula with % is a rate on the line amount ("5%" on 200.00 gives 10.00). Otherwise
+        ' its value is subtracted from the line amount. Null or empty leaves both at 0.
+        If IsDBNull(newhd("BillDiscFormula")) = False And newhd("BillDiscFormula") & "" <> "" Then
+            If InStr(newhd("BillDiscFormula"), "%") Then
+                BillDiscPercent = Val(newhd("BillDiscFormula")) / 100
+                BillDiscAmnt = Math.Round(newdt("GoodAmnt") * BillDiscPercent, 2)
+            Else
+                BillDiscPercent = Val(newhd("BillDiscFormula"))
+                BillDiscAmnt = newdt("GoodAmnt") - BillDiscPercent
+            End If
+        End If
+        Dim NewSOInvID As Long = GetNewSOInvID()
+        Dim NewDocNo As String = GetNewDocNo("CN")
+        newhd("SOInvID") = NewSOInvID
+        newhd("PostID") = DBNull.Value
+        newhd("DocuDate") = DTRtnDate.Value
+        newhd("DocuNo") = NewDocNo
+        newhd("CreditEndDate") = DTRtnDate.Value
+        newhd("SumIncludeAmnt") = newdt("GoodAmnt")
+        newhd("SumExcludeAmnt") = 0
+        newhd("SumGoodAmnt") = newdt("GoodAmnt")
+        ' Amounts include 7% VAT: base = amount * 100/107, VAT = amount * 7/107. For 107.00: base
+        ' 100.00, VAT 7.00.
+        newhd("BaseDiscAmnt") = Math.Round(BillDiscAmnt * (100 / 107), 2)
+        newhd("BillDiscAmnt") = BillDiscAmnt
+        newhd("BillAftrDiscAmnt") = Math.Round((newhd("SumGoodAmnt") - BillDiscAmnt) * (100 / 107), 2)
+        newhd("AftrAdvnAmnt") = newhd("BillAftrDiscAmnt")
+        newhd("TotaBaseAmnt") = Math.Round((newhd("SumGoodAmnt") * (100 / 107)) - (BillDiscAmnt * (100 / 107)), 2)
+        newhd("VATAmnt") = Math.Round((newhd("SumGoodAmnt") - BillDiscAmnt) * (7 / 107), 2)
+        newhd("NetAmnt") = newhd("SumGoodAmnt") - BillDiscAmnt
+        newhd("RefNo") = ds.Tables("HD").Rows(0)("DocuNo")
+        newhd("DueDate") = DTRtnDate.Value
+        newhd("DocuType") = 109
+        newhd("InvNo") = newhd("DocuNo")
+        newhd("InvDate") = DTRtnDate.Value
+        newhd("RemaAmnt") = newhd("SumGoodAmnt") - BillDiscAmnt
+        newhd("LastInvAmnt") = ds.Tables("HD").Rows(0)("BillAftrDiscAmnt")
+        newhd("CurrentInvAmnt") = Math.Round(ds.Tables("HD").Rows(0)("BillAftrDiscAmnt") - newhd("BillAftrDiscAmnt"), 2)
+        newhd("LastInvNo") = ds.Tables("HD").Rows(0)("DocuNo")
+        newhd("LastInvDate") = ds.Tables("HD").Rows(0)("DocuDate")
+        newhd("Sign") = -1
+        newhd("ResvAmnt1") = newhd("LastInvAmnt") - newhd("CurrentInvAmnt")
+        newhd("CreditStartDate") = DTRtnDate.Value
+        newhd("ComName") = PublicVar.GetComputerName()
+        newhd("Savetime") = Date.Now
+        ds.Tables("HD").Rows.Add(newhd)
+        newdt("SoInvID") = NewSOInvID
+        ' The credit note holds only this one line.
+        newdt("ListNo") = 1
+        newdt("GoodStockRate1") = 1
+        newdt("ContactName") = DBNull.Value
+        newdt("District") = DBNull.Value
+        newdt("PostCode") = 0
+        newdt("Tel") = 0
+        newdt("Fax") = 0
+        newdt("GoodPrice1") = 0
+        newdt("StockFlag") = 1
+        newdt("DocuType") = 109
+        newdt("RefeNo") = ds.Tables("HD").Rows(0)("DocuNo")
+        newdt("RefID") = RefInvID
+        newdt("RefListNo") = ListNo
+        newdt("RefeDocuType") = 107
+        ds.Tables("DT").Rows.Add(newdt)
+        newic("DocuType") = 109
+        ' Negating the copied quantity makes the stock row the opposite of the sale's.
+        newic("RemaQty") = newic("RemaQty") * -1
+        newic("DocuDate") = DTRtnDate.Value
+        newic("DocuNo") = newhd("DocuNo")
+        newic("DocuID") = NewSOInvID
+        newic("SaveTime") = Date.Now
+        ds.Tables("IC").Rows.Add(newic)
+        'Update Data
+        sql = "Select * From SOInvHD Where SOInvID=" & RefInvID.ToString
+        da = New SqlClient.SqlDataAdapter(sql, PublicVar.Conn)
+        Dim cb As New SqlClient.SqlCommandBuilder(da)
+        da.Update(ds, "HD")
+        sql = "Select * From SOInvDT"
+        sql = sql & " Where SOInvID = " & RefInvID.ToString
+        sql = sql & " AND ListNo=" & ListNo.ToString
+        da = New SqlClient.SqlDataAdapter(sql, PublicVar.Conn)
+        cb = New SqlClient.SqlCommandBuilder(da)
+        da.Update(ds, "DT")
+        ' Where 0<>0 returns no rows and gives just the schema the command builder needs for the
+        ' insert.
+        sql = "Select * From ICStockDetail Where 0<>0"
+        da = New SqlClient.SqlDataAdapter(sql, PublicVar.Conn)
+        cb = New SqlClient.SqlCommandBuilder(da)
+        da.Update(ds, "IC")
+        Dim cmd As New SqlClient.SqlCommand
+        ' A non-null CNNo is what LoadBill shows as a returned line.
+        sql = "UPDATE SOInvDT"
+        sql = sql & " SET CNNo='" & NewDocNo & "'"
+        sql = sql & " Where SOInvID=" & RefInvID
+        sql = sql & " AND ListNo=" & ListNo
+        cmd.Connection = PublicVar.Conn
+        cmd.CommandText = sql
+        cmd.ExecuteNonQuery()
+        ds.Dispose()
+        cb.Dispose()
+        da.Dispose()
+        cmd.Dispose()
+        Return NewSOInvID
+    End Function
+
+    Private Sub FrmBillVoid_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        fgBill.Rows.Count = 1
+        ' These names are the keys LoadBill writes to and must match.
+        fgBill.Cols.Count = 7
+        fgBill.Cols(0).Name = "No"
+        fgBill.Cols(1).Name = "Code"
+        fgBill.Cols(2).Name = "Qty"
+        fgBill.Cols(3).Name = "Disc"
+        fgBill.Cols(4).Name = "Amnt"
+        fgBill.Cols(5).Name = "Status"
+        fgBill.Cols(6).Name = "Select"
+        fgBill.Cols("No").Caption = "No"
+        fgBill.Cols("Code").Caption = "Code"
+        fgBill.Cols("Qty").Caption = "Qty"
+        fgBill.Cols("Disc").Caption = "Discount"
+        fgBill.Cols("Amnt").Caption = "Amount"
+        fgBill.Cols("Status").Caption = "Status"
+        fgBill.Cols("Select").Caption = ""
+        fgBill.Cols("Qty").Format = "n0"
+        fgBill.Cols("Amnt").Format = "n2"
+        fgBill.AutoSizeCols()
+    End Sub
+
+    Private Sub TxtBarcodeScan_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtBarcodeScan.KeyPress
+        If e.KeyChar <> Chr(13) Then Exit Sub
+        ' The text is converted to Long, so non-numeric input throws.
+        LoadBill(TxtBarcodeScan.Text, fgBill, 0)
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,446 @@
+Imports MySql.Data.MySqlClient
+Imports C1.Win.C1Command
+Imports System.Threading
+Imports System.Drawing
+Imports Newtonsoft.Json
+Imports System.Globalization
+
+Namespace POS
+Partial Public Class FrmPCDat
+    Inherits System.Windows.Forms.Form
+
+    '********************************
+
+
+#Region "Functions Layer"
+    Private Sub SetupFlexGrid()
+        ' Set the number of columns
+        fgChkInShow.Cols.Count = 20
+        fgChkInShow.Rows.Count = 1
+
+        ' Set the header labels for the columns
+        fgChkInShow(0, 0) = "วันที่" ' Date Column
+        fgChkInShow(0, 1) = "สาขา" ' Branch Column
+
+        ' Generate headers for each hour from 06:00 to 23:00
+        Dim colIndex As Integer = 2 ' Start from the third column
+        ' 18 hour columns plus date and branch make the 20 columns set above.
+        ' PopulateGridForEmployee writes columns 2 to 19 and relies on this layout.
+        For hour As Integer = 6 To 23
+            fgChkInShow(0, colIndex) = hour.ToString("D2") & ":00" ' Format hour as "HH:00"
+            colIndex += 1
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The result is keyed BrchID -&gt; ShiftID -&gt; weekday. A Nothing or empty list loads every
+    ''' branch.
+    ''' </summary>
+    Function GetBrchTimetable(Optional ByVal brchidList As List(Of String) = Nothing) As Dictionary(Of String, Dictionary(Of String, Dictionary(Of String, BrchTimeRecord)))
+        Dim sql As String = "SELECT * FROM AMEmpBrchTime"
+
+        ' Apply the filter only if the list contains elements
+        If brchidList IsNot Nothing AndAlso brchidList.Count > 0 Then
+            ' Only numeric branch IDs are placed in the query
+            Dim safeBrchIds As New List(Of String)
+            For Each brchid As String In brchidList
+                Dim brchidNum As Long
+                If Long.TryParse(brchid, brchidNum) Then safeBrchIds.Add(brchidNum.ToString())
+            Next
+            ' When no ID parses as a number, "IN (NULL)" matches no rows and the result is empty,
+            ' not the whole table.
+            sql &= " WHERE BrchID IN (" & If(safeBrchIds.Count > 0, String.Join(",", safeBrchIds.ToArray()), "NULL") & ")"
+        End If
+
+        sql &= " ORDER BY BrchID, ShiftID, WeekdayCode"
+        Dim data_table As DataTable = GetDataTable(sql, Conn)
+
+        ' Flat data structure: BrchID -> ShiftID -> WeekdayCode
+        Dim brch_time_flat_data As New Dictionary(Of String, Dictionary(Of String, Dictionary(Of String, BrchTimeRecord)))
+
+        For Each dr As DataRow In data_table.Rows
+            Dim brch_id As String = dr("BrchID").ToString()
+            Dim shift_id As String = dr("ShiftID").ToString()
+            Dim weekday_code As String = dr("Weekday").ToString()
+
+            ' Initialize nested dictionaries if they don't exist
+            If Not brch_time_flat_data.ContainsKey(brch_id) Then
+                brch_time_flat_data(brch_id) = New Dictionary(Of String, Dictionary(Of String, BrchTimeRecord))()
+            End If
+
+            If Not brch_time_flat_data(brch_id).ContainsKey(shift_id) Then
+                brch_time_flat_data(brch_id)(shift_id) = New Dictionary(Of String, BrchTimeRecord)()
+            End If
+
+            ' Parse Start/Stop times (format HH:mm)
+            Dim start1 As String = If(Not IsDBNull(dr("Start1")), CType(dr("Start1"), TimeSpan).Hours.ToString("D2") & ":" & CType(dr("Start1"), TimeSpan).Minutes.ToString("D2"), "")
+            Dim stop1 As String = If(Not IsDBNull(dr("Stop1")), CType(dr("Stop1"), TimeSpan).Hours.ToString("D2") & ":" & CType(dr("Stop1"), TimeSpan).Minutes.ToString("D2"), "")
+            Dim start2 As String = If(Not IsDBNull(dr("Start2")), CType(dr("Start2"), TimeSpan).Hours.ToString("D2") & ":" & CType(dr("Start2"), TimeSpan).Minutes.ToString("D2"), "")
+            Dim stop2 As String = If(Not IsDBNull(dr("Stop2")), CType(dr("Stop2"), TimeSpan).Hours.ToString("D2") & ":" & CType(dr("Stop2"), TimeSpan).Minutes.ToString("D2"), "")
+            Dim start3 As String = If(Not IsDBNull(dr("Start3")), CType(dr("Start3"), TimeSpan).Hours.ToString("D2") & ":" & CType(dr("Start3"), TimeSpan).Minutes.ToString("D2"), "")
+            Dim stop3 As String = If(Not IsDBNull(dr("Stop3")), CType(dr("Stop3"), TimeSpan).Hours.ToString("D2") & ":" & CType(dr("Stop3"), TimeSpan).Minutes.ToString("D2"), "")
+
+            ' Add BrchTimeRecord to the nested dictionary
+            Dim rec As New BrchTimeRecord()
+            rec.start1 = start1
+            rec.stop1 = stop1
+            rec.start2 = start2
+            rec.stop2 = stop2
+            rec.start3 = start3
+            rec.stop3 = stop3
+            rec.inlate_allow = dr("InLateAllow").ToString()
+            rec.outearly_allow = dr("OutEarlyAllow").ToString()
+            rec.inlate_cut_ot_begin = dr("InLateCutOTBegin").ToString()
+            rec.inlate_cut_ot_interval = dr("InLateCutOTInterval").ToString()
+            rec.outearly_cut_ot_begin = dr("OutEarlyCutOTBegin").ToString()
+            rec.outearly_cut_ot_interval = dr("OutEarlyCutOTInterval").ToString()
+            ' Rows repeating the same BrchID, ShiftID and Weekday overwrite one another, so the
+            ' last row in ORDER BY order wins.
+            brch_time_flat_data(brch_id)(shift_id)(weekday_code) = rec
+        Next
+        Return brch_time_flat_data
+    End Function
+
+    Private Sub PopulateGridForEmployee(ByVal scheduleData As Dictionary(Of String, Dictionary(Of String, Dictionary(Of String, Object))),
+        ByVal scanData As Dictionary(Of String, Dictionary(Of String, List(Of ChkTimeRecord))),
+        ByVal brchTimeData As Dictionary(Of String, Dictionary(Of String, Dictionary(Of String, BrchTimeRecord))),
+        ByVal startDateStr As String, ByVal endDateStr As String, ByVal targetEmpID As String)
+
+        Dim fg As C1.Win.C1FlexGrid.C1FlexGrid = Me.fgChkInShow
+        ' 1. Clear existing rows (except header)
+        fg.Rows.Count = 1
+
+        Dim startDate As DateTime = Convert.ToDateTime(startDateStr)
+        Dim endDate As DateTime = Convert.ToDateTime(endDateStr)
+
+        ' 2. Loop through every date in range
+        Dim d As DateTime = startDate
+        ' Both ends of the range are included. An end before the start adds no rows, and a date
+        ' with no schedule entry for the employee adds no row.
+        Do While d <= endDate
+            ' d.Year is always the Gregorian year, while ToString("yyyy") would follow the current
+            ' culture's calendar. The key, e.g. "2024-03-05", must match the date keys of
+            ' scheduleData and scanData.
+            Dim d_str As String = d.Year & d.ToString("-MM-dd")
+            ' This key is the English full day name, e.g. "Monday", fixed to en-US so it does not
+            ' change with the machine's culture. The lookup below keys the weekday level by this
+            ' name, not by the number used above.
+            Dim d_short_str As String = d.ToString("dddd", New CultureInfo("en-US"))
+
+            ' --- A. Check Schedule (Did they work?) ---
+            ' We need the specific Branch ID and ShiftID for this day from the schedule
+            ' Assuming schedule structure: ScheduleData(Date)(EmpID)
+            If scheduleData.ContainsKey(d_str) AndAlso scheduleData(d_str).ContainsKey(targetEmpID) Then
+                ' Get work_day object (contains brchid, brchcode, dayoff, leavetype)
+                Dim workdayObj As Dictionary(Of String, Object) = scheduleData(d_str)(targetEmpID)
+
+                ' --- B. Create New Row ---
+                Dim r As Integer = fg.Rows.Count
+                ' r is read before Add, so it indexes the new row.
+                fg.Rows.Add()
+                fg(r, 0) = d_str ' Date
+
+                ' Check for Day Off or Leave Type in Schedule
+                Dim isDayOff As Boolean = (workdayObj("dayoff").ToString() = "True" OrElse workdayObj("dayoff").ToString() = "1")
+                Dim schedLeaveType As String = workdayObj("leavetype").ToString()
+
+                ' Get Branch Info from Schedule
+                Dim branchCode As String = workdayObj("brchcode").ToString()
+                Dim branchID As String = workdayObj("brchid").ToString()
+
+                ' Set Default Branch from Schedule
+                Dim finalBranchCode As String = branchCode
+
+                ' --- C. Match Scan Data (Did they scan in?) ---
+                Dim dailyShiftID As String = ""
+                Dim firstScanHour As Integer = -1
+                Dim lastScanHour As Integer = -1
+
+                Dim timeToColMap As New Dictionary(Of Integer, List(Of String))
+
+                ' Check if the employee exists in scanData for this date
+                If scanData.ContainsKey(d_str) AndAlso scanData(d_str).ContainsKey(targetEmpID) Then
+
+                    Dim targetChkTimeList As List(Of ChkTimeRecord) = scanData(d_str)(targetEmpID)
+
+                    If targetChkTimeList.Count > 0 Then
+                        ' Get Branch from the first scan
+                        Dim firstScanBrchCode As String = targetChkTimeList.First().brchcode
+                        If Not String.IsNullOrEmpty(firstScanBrchCode) Then
+                            finalBranchCode = firstScanBrchCode
+                        End If
+
+                        ' Get First Hour (Min)
+                        Integer.TryParse(targetChkTimeList.First().chktime.Split(":")(0), firstScanHour)
+
+                        ' Get Last Hour (Max)
+                        Integer.TryParse(targetChkTimeList.Last().chktime.Split(":")(0), lastScanHour)
+
+                        ' Get Shift ID from first scan
+                        dailyShiftID = targetChkTimeList.First().shiftid
+
+                        ' --- PROCESS TIME GROUPING START ---
+                        For Each record In targetChkTimeList
+                            Dim hourVal As Integer = -1
+
+                            ' 1. Parse Hour from chktime "HH:mm:ss"
+                            If Integer.TryParse(record.chktime.Split(":")(0), hourVal) Then
+
+                                ' 2. Initialize list if this hour doesn't exist yet
+                                If Not timeToColMap.ContainsKey(hourVal) Then
+                                    timeToColMap(hourVal) = New List(Of String)
+                                End If
+
+                                ' 3. Add the time to the list for this hour
+                                timeToColMap(hourVal).Add(record.chktime)
+
+                            End If
+                        Next
+                    End If
+                End If
+
+                ' Set Branch Text
+                Dim brchCodeText As String = ""
+
+                ' Branch opening hours (Start1 - Stop3) of the default shift
+                Dim weekdayCode As String = CStr(Weekday(DateValue(d_str), FirstDayOfWeek.Sunday) - 1)
+                If brchTimeData.ContainsKey(branchID) AndAlso
+                    brchTimeData(branchID).ContainsKey("0") AndAlso
+                    brchTimeData(branchID)("0").ContainsKey(weekdayCode) Then
+                    Dim recBrchStart_Stop As BrchTimeRecord = brchTimeData(branchID)("0")(weekdayCode)
+                    ' The opening range is shown only when both start1 and stop3 are set. A branch
+                    ' whose third period is empty shows no range.
+                    If Not String.IsNullOrEmpty(recBrchStart_Stop.start1) AndAlso
+                       Not String.IsNullOrEmpty(recBrchStart_Stop.stop3) Then
+                        brchCodeText = " [" & recBrchStart_Stop.start1 & "-" & recBrchStart_Stop.stop3 & "]"
+                    End If
+                End If
+
+                ' Leave takes precedence over day off, in the label here and in the cell colours
+                ' below.
+                If Not String.IsNullOrEmpty(schedLeaveType) Then
+                    fg(r, 1) = finalBranchCode & brchCodeText & " (ลา: " & schedLeaveType & ")"
+                Else
+                    If isDayOff Then
+                        fg(r, 1) = finalBranchCode & brchCodeText & " (วันหยุด [OFF])"
+                    Else
+                        fg(r, 1) = finalBranchCode & brchCodeText
+                    End If
+                End If
+
+                ' Align -> MiddleCenter
+                fg.Cols(1).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
+
+                ' --- D. Render Grid Cells ---
+                Dim starShiftHour As Integer = 10 ' Default reference
+
+                ' Attempt to find shiftStartHour
+                Dim lookupShift As String = If(brchTimeData.ContainsKey(branchID) AndAlso brchTimeData(branchID).ContainsKey(dailyShiftID), dailyShiftID, "0")
+
+                If brchTimeData.ContainsKey(branchID) AndAlso
+                        brchTimeData(branchID).ContainsKey(lookupShift) AndAlso
+                        brchTimeData(branchID)(lookupShift).ContainsKey(d_short_str) Then
+                    Dim brchRecStart1 As String = brchTimeData(branchID)(lookupShift)(d_short_str).start1
+                    If Not String.IsNullOrEmpty(brchRecStart1) Then
+                        ' A start1 that does not parse sets starShiftHour to 0, replacing the
+                        ' default of 10.
+                        Integer.TryParse(brchRecStart1.Split(":")(0), starShiftHour)
+                    End If
+                End If
+
+                Dim colIdx As Integer = 2
+
+                For h As Integer = 6 To 23
+                    ' Each cell gets its own named style, so setting a colour on one cell leaves
+                    ' the others alone.
+                    Dim currentStyle As C1.Win.C1FlexGrid.CellStyle = fg.Styles.Add("Style_" & r & "_" & colIdx)
+                    currentStyle.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
+                    ' A. Leave
+                    If Not String.IsNullOrEmpty(schedLeaveType) Then
+                        currentStyle.BackColor = Color.Khaki
+                        fg.SetCellStyle(r, colIdx, currentStyle)
+
+                        ' B. Day Off
+                    ElseIf isDayOff Then
+                        currentStyle.BackColor = Color.LightGray
+                        fg.SetCellStyle(r, colIdx, currentStyle)
+
+                        ' C. Working Day
+                    Else
+                        ' With no scans both hours stay -1, so no hour from 6 to 23 is in range,
+                        ' and a working day without scans gets no colour and no text.
+                        If h >= firstScanHour AndAlso h <= lastScanHour Then
+                            Dim diff As Integer = h - starShiftHour
+                            ' The first and last scan hours are always Beige. Other hours are
+                            ' MistyRose every 3 hours from the shift start, e.g. a start of 10
+                            ' gives 10, 13, 16, 19, 22. Hours before the start give a negative
+                            ' diff and stay White.
+                            If h = firstScanHour OrElse h = lastScanHour Then
+                                currentStyle.BackColor = Color.Beige
+                            ElseIf diff >= 0 AndAlso diff Mod 3 = 0 Then
+                                ' Working Hour (10, 13, 16, 19, 22...)
+                                currentStyle.BackColor = Color.MistyRose
+                            Else
+                                currentStyle.BackColor = Color.White
+                            End If
+
+                            fg.SetCellStyle(r, colIdx, currentStyle)
+
+                            ' Set Value
+                            If timeToColMap.ContainsKey(h) Then
+                                ' Several scans in the same hour share one cell, e.g. "08:01,
+                                ' 08:45".
+                                fg(r, colIdx) = String.Join(", ", timeToColMap(h).ToArray())
+                            End If
+                        End If
+                    End If
+
+                    colIdx += 1
+                Next
+
+            End If
+            d = d.AddDays(1)
+        Loop
+        fg.AutoSizeCols()
+    End Sub
+
+#End Region
+
+    Private Sub FrmPCDat_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        If dt_EmpChild.Rows.Count <> 0 Then 'Has child
+            If CurEmpAdmin <> True Then '2013-12-28 Admin can see all, if not admin don't see it own PC but see only PChild
+            End If
+            ' With child employees the combo stays hidden and both check-in buttons are disabled.
+            CmbEmployee.Visible = False
+            LblSelectPC.Visible = False
+            CmbEmployee.DataSource = dt_EmpChild
+            CmbEmployee.DisplayMember = "FirstName"
+            CmbEmployee.ValueMember = "EmpID"
+            ' Binding selects the first item, so the index is reset to show no selection.
+            CmbEmployee.SelectedIndex = -1
+            LblFullName.Visible = True
+            LblFullName.Text = CurEmpNo & " " & CurEmpName & " " & CurEmpLastName
+            CmdChkTime.Enabled = False
+            CmdFingerChkTime.Enabled = False
+        Else
+            LblFullName.Visible = True
+            LblFullName.Text = CurEmpNo & " " & CurEmpName & " " & CurEmpLastName
+            CmbEmployee.Visible = False
+            LblSelectPC.Visible = False
+            CmdChkTime.Enabled = True
+            CmdFingerChkTime.Enabled = True
+        End If
+
+        Try
+        Catch ex As Exception
+            MsgBox("ระบบไม่ Support การเชื่อมต่อกับเครื่องสแกนนิ้ว", MsgBoxStyle.Critical)
+        End Try
+
+        ServerTime = GetServerTime()
+        LblServerTime.Text = ServerTime
+        LblCurBrch.Text = CurBranchName
+
+        Timer1.Enabled = True
+
+        Dim TmpDT As DataTable
+        TmpDT = GetDataTable("Select * From AMEmpShift Order By ShiftCode", Conn)
+        CmbChooseDayType.DataSource = TmpDT
+        CmbChooseDayType.DisplayMember = "ShiftName"
+        CmbChooseDayType.ValueMember = "ShiftID"
+        CmbChooseDayType.SelectedIndex = -1
+
+        fgShowChkTime.Rows.Count = 1
+        fgShowChkTime.Cols.Count = 4
+        fgShowChkTime.Cols(0).Caption = "No"
+        fgShowChkTime.Cols(1).Caption = "เวลาที่ลง"
+        fgShowChkTime.Cols(2).Caption = "สาขา"
+        fgShowChkTime.Cols(3).Caption = "กะทำงาน"
+        ' Both branches above hide CmbEmployee, so this always loads the current employee's times.
+        If CmbEmployee.Visible = True Then
+            If CmbEmployee.SelectedIndex <> -1 Then
+                LoadChkTime(DTChkDate.Value, CmbEmployee.SelectedValue)
+            End If
+        Else
+            LoadChkTime(DTChkDate.Value, CurEmpID)
+        End If
+
+        'Setup Grid For Show Sal Day
+        Dim aStyle1 As C1.Win.C1FlexGrid.CellStyle
+        aStyle1 = Me.fgShowSalDay.Styles.Add("ChkTime")
+        aStyle1.BackColor = Color.LightGray
+
+        aStyle1 = Me.fgShowSalDay.Styles.Add("Late")
+        aStyle1.ForeColor = Color.Red
+
+        aStyle1 = Me.fgShowSalDay.Styles.Add("Normal")
+        aStyle1.ForeColor = Color.Black
+
+        fgShowSalDay.Rows.Count = 1
+        fgShowSalDay.Cols.Count = 13
+        fgShowSalDay.Clear()
+        fgShowSalDay.Cols(0).Name = "Weekday"
+        fgShowSalDay.Cols(1).Name = "ChkDate"
+        fgShowSalDay.Cols(2).Name = "Position"
+        fgShowSalDay.Cols(3).Name = "ChkBrch"
+        fgShowSalDay.Cols(4).Name = "DayType"
+        fgShowSalDay.Cols(5).Name = "ChkIn"
+        fgShowSalDay.Cols(6).Name = "ChkOut"
+        fgShowSalDay.Cols(7).Name = "Late"
+        fgShowSalDay.Cols(8).Name = "OutEarly"
+        fgShowSalDay.Cols(9).Name = "OTCut"
+        fgShowSalDay.Cols(10).Name = "OTCutB"
+        fgShowSalDay.Cols(11).Name = "OTAct"
+        fgShowSalDay.Cols(12).Name = "Absent"
+        fgShowSalDay.Cols("OTCutB").Visible = False
+        fgShowSalDay.Cols("WeekDay").TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
+        fgShowSalDay.Cols("ChkDate").Caption = "วันที่"
+        fgShowSalDay.Cols("Position").Caption = "ประเภทตำแหน่ง"
+        fgShowSalDay.Cols("ChkBrch").Caption = "สาขา"
+        fgShowSalDay.Cols("DayType").Caption = "กะทำงาน"
+        fgShowSalDay.Cols("ChkIn").Caption = "เข้า"
+        fgShowSalDay.Cols("ChkOut").Caption = "ออก"
+        fgShowSalDay.Cols("Late").Caption = "เข้าสาย"
+        fgShowSalDay.Cols("OutEarly").Caption = "ออกก่อน"
+        fgShowSalDay.Cols("OTAct").Caption = "OT ได้"
+        fgShowSalDay.Cols("OTCut").Caption = "หัก OT"
+        fgShowSalDay.Cols("OTCutB").Caption = "หัก OT(฿)"
+        fgShowSalDay.Cols("Absent").Caption = "วันหยุด,ขาด,ลา"
+
+        fgShowSalDay.AutoSizeCols()
+
+        ' Step -1 adds the server year and then the year before it.
+        For X As Integer = 0 To -1 Step -1
+            CmbYear.Items.Add(ServerTime.Year + X)
+        Next
+
+        'SetupYearMonth
+        For msel As Integer = 1 To 12
+            CmbTimeTableMonth.Items.Add(MonthName(msel))
+        Next
+
+        ' Index 0 is January, hence Month - 1.
+        CmbTimeTableMonth.SelectedIndex = ServerTime.Month - 1
+
+        For Y As Integer = 0 To -1 Step -1
+            CmbTimeTableYear.Items.Add(ServerTime.Year + Y)
+        Next
+        CmbTimeTableYear.Text = ServerTime.Year.ToString()
+
+        ' Text was set to the server year just above, so Int reads a plain number.
+        LoadCalendar(Int(CmbTimeTableYear.Text), CmbTimeTableMonth.SelectedIndex + 1)
+
+        '-------------------------------------------
+        For Y As Integer = 0 To -1 Step -1
+            CmbChkInYear.Items.Add(ServerTime.Year + Y)
+        Next
+        'Grid Setup 
+        fgChkInShow.Rows.Count = 1
+        ' The grid needs SetupFlexGrid's 20 columns before PopulateGridForEmployee fills it,
+        ' because that method writes up to column 19.
+        fgChkInShow.Cols.Count = 1
+
+        '------------------------------------------------------
+    End Sub
+
+End Class
+End Namespace
