@@ -1,6 +1,7 @@
 Namespace POS
 Public Class FrmBillVoid
     Dim VoidedBillID As Long
+    Public Printer_Slip_Name As String
 
     Private Sub LoadBill(ByVal SOInvID As Long, ByVal fg As C1.Win.C1FlexGrid.C1FlexGrid, Optional ByVal InveID As Long = 0)
         Dim sql As String

@@ -304,6 +304,112 @@ Partial Public Class FrmPCDat
         fg.AutoSizeCols()
     End Sub
 
+    ''' <summary>
+    ''' Lists in fgShowChkTime the check times EmpID recorded on ChkDate (AMEmpChkTime), earliest first:
+    ''' No, the time as HH:mm:ss, the branch code and the shift name.
+    ''' </summary>
+    Public Sub LoadChkTime(ByVal ChkDate As Date, ByVal EmpID As Long)
+        Dim DT As New DataTable
+        Dim SQL As String
+
+        SQL = "Select AMEmpChkTime.ChkTime,EMBrch.BrchCode,AMEmpShift.ShiftName From AMEmpChkTime"
+        SQL += " LEFT JOIN EMBrch ON AMEmpChkTime.BrchID=EMBrch.BrchID"
+        SQL += " LEFT JOIN AMEmpShift ON AMEmpChkTime.ShiftID=AMEmpShift.ShiftID"
+        SQL += " Where AMEmpChkTime.EmpID=@EmpID"
+        ' The whole day, whether ChkDate was saved with a time of day or not.
+        SQL += " AND AMEmpChkTime.ChkDate>=@StartDate AND AMEmpChkTime.ChkDate<@StopDate"
+        SQL += " Order By AMEmpChkTime.ChkTime,AMEmpChkTime.ChkTimeID"
+        Dim da As New SqlClient.SqlDataAdapter(SQL, Conn)
+        da.SelectCommand.Parameters.AddWithValue("@EmpID", EmpID)
+        da.SelectCommand.Parameters.AddWithValue("@StartDate", ChkDate.Date)
+        da.SelectCommand.Parameters.AddWithValue("@StopDate", ChkDate.Date.AddDays(1))
+        da.Fill(DT)
+
+        ' Row 0 is the header, so table row i goes to grid row i + 1.
+        fgShowChkTime.Rows.Count = 1
+        fgShowChkTime.Rows.Count = DT.Rows.Count + 1
+        For i As Integer = 0 To DT.Rows.Count - 1
+            fgShowChkTime(i + 1, 0) = i + 1
+            If Not IsDBNull(DT.Rows(i)("ChkTime")) Then
+                fgShowChkTime(i + 1, 1) = CType(DT.Rows(i)("ChkTime"), TimeSpan).ToString("hh\:mm\:ss")
+            End If
+            fgShowChkTime(i + 1, 2) = DT.Rows(i)("BrchCode").ToString()
+            fgShowChkTime(i + 1, 3) = DT.Rows(i)("ShiftName").ToString()
+        Next
+        fgShowChkTime.AutoSizeCols()
+    End Sub
+
+    ''' <summary>
+    ''' Shows in C1SchedulePC the month SelYear/SelMonth of the employee's timetable (AMEmpTimeTable): one
+    ''' appointment a day, from the branch's Start1 to its last Stop for that shift and weekday
+    ''' (AMEmpBrchTime), with the branch code and shift name, or the day off or leave.
+    ''' </summary>
+    Public Sub LoadCalendar(ByVal SelYear As Integer, ByVal SelMonth As Integer)
+        Dim DT As New DataTable
+        Dim DTBrchTime As New DataTable
+        Dim SQL As String
+        Dim StartDate As New Date(SelYear, SelMonth, 1)
+        Dim StopDate As Date = StartDate.AddMonths(1)
+
+        SQL = "Select AMEmpTimeTable.WorkDate,AMEmpTimeTable.BrchID,AMEmpTimeTable.ShiftID,AMEmpTimeTable.DayOff,AMEmpTimeTable.LeaveType"
+        SQL += ",EMBrch.BrchCode,AMEmpShift.ShiftName From AMEmpTimeTable"
+        SQL += " LEFT JOIN EMBrch ON AMEmpTimeTable.BrchID=EMBrch.BrchID"
+        SQL += " LEFT JOIN AMEmpShift ON AMEmpTimeTable.ShiftID=AMEmpShift.ShiftID"
+        SQL += " Where AMEmpTimeTable.EmpID=@EmpID"
+        SQL += " AND AMEmpTimeTable.WorkDate>=@StartDate AND AMEmpTimeTable.WorkDate<@StopDate"
+        SQL += " Order By AMEmpTimeTable.WorkDate"
+        Dim da As New SqlClient.SqlDataAdapter(SQL, Conn)
+        da.SelectCommand.Parameters.AddWithValue("@EmpID", CurEmpID)
+        da.SelectCommand.Parameters.AddWithValue("@StartDate", StartDate)
+        da.SelectCommand.Parameters.AddWithValue("@StopDate", StopDate)
+        da.Fill(DT)
+
+        ' The working hours of the branches in that timetable, by shift and weekday (0 = Sunday).
+        SQL = "Select BrchID,ShiftID,WeekdayCode,Start1,Stop1,Stop2,Stop3 From AMEmpBrchTime"
+        SQL += " Where BrchID IN (Select BrchID From AMEmpTimeTable"
+        SQL += " Where EmpID=@EmpID AND WorkDate>=@StartDate AND WorkDate<@StopDate)"
+        da = New SqlClient.SqlDataAdapter(SQL, Conn)
+        da.SelectCommand.Parameters.AddWithValue("@EmpID", CurEmpID)
+        da.SelectCommand.Parameters.AddWithValue("@StartDate", StartDate)
+        da.SelectCommand.Parameters.AddWithValue("@StopDate", StopDate)
+        da.Fill(DTBrchTime)
+
+        C1SchedulePC.CalendarInfo.FirstDate = StartDate
+        C1SchedulePC.CalendarInfo.LastDate = StopDate.AddDays(-1)
+        C1SchedulePC.DataStorage.AppointmentStorage.Appointments.Clear()
+        For Each dr As DataRow In DT.Rows
+            Dim WorkDate As Date = CDate(dr("WorkDate")).Date
+            Dim AppStart As Date = WorkDate
+            Dim AppStop As Date = WorkDate
+            Dim Subject As String = dr("BrchCode").ToString()
+
+            ' Leave takes precedence over day off, as in the Check In grid.
+            If Not IsDBNull(dr("LeaveType")) AndAlso dr("LeaveType").ToString() <> "" Then
+                Subject &= " (ลา: " & dr("LeaveType").ToString() & ")"
+            ElseIf Not IsDBNull(dr("DayOff")) AndAlso CBool(dr("DayOff")) Then
+                Subject &= " (วันหยุด [OFF])"
+            Else
+                Subject &= " " & dr("ShiftName").ToString()
+                Dim rows() As DataRow = {}
+                If Not IsDBNull(dr("BrchID")) AndAlso Not IsDBNull(dr("ShiftID")) Then
+                    rows = DTBrchTime.Select("BrchID=" & CLng(dr("BrchID")) & " AND ShiftID=" & CLng(dr("ShiftID")) & " AND WeekdayCode=" & CInt(WorkDate.DayOfWeek))
+                End If
+                If rows.Length > 0 AndAlso Not IsDBNull(rows(0)("Start1")) Then
+                    AppStart = WorkDate.Add(CType(rows(0)("Start1"), TimeSpan))
+                    AppStop = AppStart
+                    For Each StopCol As String In New String() {"Stop3", "Stop2", "Stop1"}
+                        If Not IsDBNull(rows(0)(StopCol)) Then
+                            AppStop = WorkDate.Add(CType(rows(0)(StopCol), TimeSpan))
+                            Exit For
+                        End If
+                    Next
+                End If
+            End If
+            C1SchedulePC.DataStorage.AppointmentStorage.Appointments.Add(New C1.C1Schedule.Appointment(AppStart, AppStop, Subject))
+        Next
+        C1SchedulePC.Invalidate()
+    End Sub
+
 #End Region
 
     Private Sub FrmPCDat_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -176,5 +176,163 @@ Partial Public Class FrmPOS
         Return curdocnumber
     End Function
 
+    ''' <summary>
+    ''' Adds one line for a barcode or good code: the retail price, or the price promotion that
+    ''' applies today (FrmSelectSetPrice picks one when several do), and the grade's automatic
+    ''' discount. An unknown code says so and adds nothing.
+    ''' </summary>
+    Private Sub InsertToGrid(ByVal Barcode As String, ByVal fg As C1.Win.C1FlexGrid.C1FlexGrid)
+        Dim Good As New Goods(Barcode)
+        If Not Good.Found Then
+            MsgBox("ไม่พบสินค้า " & Barcode, MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+
+        Dim GoodID As Long = CLng(Good.GetGoodData("GoodID"))
+        Dim UnitID As Long = CLng(Val(Good.GetGoodData("GoodUnitID")))
+        Dim GradeID As Long = CLng(Val(Good.GetGoodData("GoodGradeID")))
+        Dim Price As Decimal = CDec(Val(Good.GetGoodData("GoodPrice1")))
+        Dim Cmd As New SqlCommand("SELECT GoodGradeCode, DiscPer FROM EMGoodGrade WHERE GoodGradeID=@GradeID", PublicVar.Conn)
+        Cmd.Parameters.AddWithValue("@GradeID", GradeID)
+        Dim Grade As New DataTable
+        Dim DA As New SqlDataAdapter(Cmd)
+        DA.Fill(Grade)
+        Cmd.CommandText = "SELECT TOP 1 LocaID FROM EMLoca WHERE InveID=@InveID ORDER BY LocaID"
+        Cmd.Parameters.AddWithValue("@InveID", POSOpt.InveID)
+        Dim LocaID As Object = Cmd.ExecuteScalar()
+
+        Dim r As Integer = fg.Rows.Count
+        fg.Rows.Count = r + 1
+        fg(r, "ID") = GoodID
+        fg(r, "Barcode") = Good.GetGoodData("Barcode")
+        fg(r, "Code") = Good.GetGoodData("GoodCode")
+        fg(r, "Name") = Good.GetGoodData("GoodName1")
+        fg(r, "Qty") = 1
+        fg(r, "UnitID") = UnitID
+        fg(r, "GradeID") = GradeID
+        fg(r, "Grade") = If(Grade.Rows.Count > 0, Grade.Rows(0)("GoodGradeCode").ToString, "")
+        fg(r, "SetPriceID") = 0
+        fg(r, "DiscLock") = 0
+        fg(r, "StockFlag") = -1
+        fg(r, "SeriesID") = 0
+        fg(r, "DivID") = 0
+        fg(r, "Free") = False
+        fg(r, "FreeFlag") = "N"
+        fg(r, "Discount") = ""
+        fg(r, "DiscAmnt") = 0
+        fg(r, "AutoDiscBase") = ""
+        fg(r, "AutoDiscFormula") = ""
+        fg(r, "AutoDiscAmnt") = 0
+        fg(r, "CutBrchName") = PublicVar.CurBranchName
+        fg(r, "CutBrchID") = PublicVar.CurBranch
+        fg(r, "CutInveID") = POSOpt.InveID
+        fg(r, "CutLocaID") = If(LocaID Is Nothing OrElse IsDBNull(LocaID), 0, LocaID)
+
+        Dim Pro As DataTable = New Promotion().GetPromotion(GoodID, UnitID, 1, PublicVar.CurBranch, DTSaleDate.Value)
+        Dim ProRow As Integer = 0
+        If Pro.Rows.Count > 1 Then
+            Dim Frm As New FrmSelectSetPrice
+            Frm.dt_setprice = Pro.Copy
+            Frm.StartPosition = FormStartPosition.CenterScreen
+            ProRow = If(Frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK, Frm.rowindex, -1)
+            Frm.Dispose()
+        End If
+        If Pro.Rows.Count > 0 AndAlso ProRow >= 0 Then
+            ' A promotion line: its price and discount are the campaign's, kept from later edits.
+            Dim ProPrice As Decimal = CDec(Val(Pro.Rows(ProRow)("RetailPro").ToString))
+            Dim ProDisc As String = Pro.Rows(ProRow)("GoodDiscFormula").ToString.Trim
+            If ProPrice > 0 Then Price = ProPrice
+            fg(r, "FromPrice") = "Camp"
+            fg(r, "SetPriceID") = Pro.Rows(ProRow)("SetPriceID")
+            fg(r, "DiscLock") = 1
+            fg(r, "OrigFromPrice") = Good.GetGoodData("GoodPrice1")
+            fg(r, "OrigProPrice") = ProPrice
+            fg(r, "OrigProDiscFormula") = ProDisc
+            fg(r, "OrigProDiscAmnt") = If(InStr(ProDisc, "%") > 0, 0, Val(ProDisc))
+            If InStr(ProDisc, "%") > 0 Then
+                fg(r, "DiscAmnt") = CSng(Math.Round(Price * CDec(PercentToDecimal(ProDisc)), 2))
+                fg(r, "Discount") = ProDisc
+            ElseIf Val(ProDisc) > 0 Then
+                fg(r, "DiscAmnt") = CSng(Val(ProDisc))
+                fg(r, "Discount") = ProDisc
+            End If
+        ElseIf Grade.Rows.Count > 0 AndAlso Val(Grade.Rows(0)("DiscPer").ToString) > 0 Then
+            ' The grade's discount (a fraction, 0.3 = 30%) is the line's automatic discount, left
+            ' off while a full-price on-top is on the bill, as AfterEdit does.
+            Dim AutoDisc As String = Format(CDec(Grade.Rows(0)("DiscPer")) * 100, "0.##") & "%"
+            fg(r, "AutoDiscBase") = AutoDisc
+            If (SO.OnTopID <> 0 AndAlso SO.FullPrice) = False Then
+                fg(r, "AutoDiscFormula") = AutoDisc
+                fg(r, "AutoDiscAmnt") = CSng(Math.Round(Price * CDec(PercentToDecimal(AutoDisc)), 2))
+                fg(r, "DiscAmnt") = fg(r, "AutoDiscAmnt")
+                fg(r, "Discount") = AutoDisc
+            End If
+        End If
+        fg(r, "Price") = Price
+        fg(r, "PriceBase") = Price
+        fg.AutoSizeCols()
+    End Sub
+
+    ''' <summary>
+    ''' Recomputes every line (net, ex-VAT and VAT) and the bill: the net sale, the bill discount
+    ''' of the on-top or member benefit on the lines it covers once the net sale reaches its
+    ''' minimum, the rounding (POSOption.OnTopRound is the unit, 0 for none) and the labels.
+    ''' </summary>
+    Private Sub CalUpdate()
+        Dim Qty As Decimal, LineAmnt As Decimal, NetPrice As Decimal, DiscBase As Decimal = 0
+        Dim Grade As String
+        SO.Netsale = 0 : SO.Retail = 0 : SO.TotalItem = 0 : SO.TotalItemFree = 0
+        SO.NetsaleA = 0 : SO.NetsaleS = 0 : SO.NetsaleSPC = 0 : SO.NetsaleKB1 = 0 : SO.NetsaleACC = 0 : SO.NetSaleFullPrice = 0
+        For r As Integer = fgSaleRow.Rows.Fixed To fgSaleRow.Rows.Count - 1
+            fgSaleRow(r, "Item") = r
+            Qty = CDec(Val(fgSaleRow(r, "Qty")))
+            LineAmnt = CDec(Val(fgSaleRow(r, "Price"))) * Qty
+            If Convert.ToString(fgSaleRow(r, "FreeFlag")) = "Y" Then
+                fgSaleRow(r, "DiscAmnt") = CSng(LineAmnt)
+                SO.TotalItemFree += Qty
+            End If
+            NetPrice = Math.Round(LineAmnt - CDec(Val(fgSaleRow(r, "DiscAmnt"))), 2)
+            fgSaleRow(r, "NetPrice") = NetPrice
+            fgSaleRow(r, "AmntExVAT") = Math.Round(NetPrice * 100 / (100 + CDec(SO.VatRate)), 2)
+            fgSaleRow(r, "VatAmnt") = NetPrice - CDec(fgSaleRow(r, "AmntExVAT"))
+            SO.Retail += LineAmnt
+            SO.Netsale += NetPrice
+            SO.TotalItem += Qty
+            Grade = Convert.ToString(fgSaleRow(r, "Grade")).Trim.ToUpper
+            Select Case Grade
+                Case "S" : SO.NetsaleS += NetPrice
+                Case "SPC" : SO.NetsaleSPC += NetPrice
+                Case "KB1" : SO.NetsaleKB1 += NetPrice
+                Case "ACC" : SO.NetsaleACC += NetPrice
+                Case Else : SO.NetsaleA += NetPrice
+            End Select
+            If Val(fgSaleRow(r, "DiscAmnt")) = 0 Then SO.NetSaleFullPrice += NetPrice
+            ' The bill discount covers grade S, SPC, KB1 and ACC lines only where the benefit says
+            ' so, and only full-price lines when it is a full-price benefit.
+            If (Grade = "S" AndAlso Not SO.ForGradeS) OrElse (Grade = "SPC" AndAlso Not SO.ForGradeSPC) _
+                OrElse (Grade = "KB1" AndAlso Not SO.ForKB1) OrElse (Grade = "ACC" AndAlso Not SO.ForACC) _
+                OrElse (SO.FullPrice AndAlso Val(fgSaleRow(r, "DiscAmnt")) <> 0) Then Continue For
+            DiscBase += NetPrice
+        Next
+
+        Dim Formula As String = If(SO.BillDiscFormula, "").Trim
+        SO.BillDiscAmnt = 0
+        If Formula <> "" AndAlso SO.Netsale >= SO.MinNetSale Then
+            If InStr(Formula, "%") > 0 Then
+                SO.BillDiscAmnt = Math.Round(DiscBase * CDec(PercentToDecimal(Formula)), 2)
+            Else
+                SO.BillDiscAmnt = Math.Min(CDec(Val(Formula)), DiscBase)
+            End If
+        End If
+        SO.NetBill = SO.Netsale - SO.BillDiscAmnt
+        SO.RoundingAmnt = 0
+        If POSOpt.OnTopRound > 0 Then
+            SO.RoundingAmnt = Math.Round(CDec(SO.NetBill) - Math.Floor(CDec(SO.NetBill) / CDec(POSOpt.OnTopRound)) * CDec(POSOpt.OnTopRound), 2)
+        End If
+        SO.NetBillTxt = Format(SO.NetBill, "n2")
+
+        LblBillDiscAmnt.Text = Format(SO.BillDiscAmnt, "n2")
+        LblNetSale.Text = Format(SO.NetBill, "n2")
+    End Sub
 End Class
 End Namespace

@@ -450,7 +450,7 @@ Partial Public Class FrmPOS
 
     End Sub
 
-    Private Sub TxtBarcodeScan_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TxtBarcodeScan_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtBarcodeScan.KeyPress
         ' Only Enter submits the scanned code. Other keys just type into the box.
         If Not (e.KeyChar = Chr(13)) Then
             Exit Sub
@@ -461,7 +461,7 @@ Partial Public Class FrmPOS
         TxtBarcodeScan.Clear()
     End Sub
 
-    Private Sub CmdPay_Click(sender As Object, e As EventArgs)
+    Private Sub CmdPay_Click(sender As Object, e As EventArgs) Handles CmdPay.Click
         ' Row 0 is the header, so fewer than two rows means there are no sale lines.
         If fgSaleRow.Rows.Count < 2 Then
             MsgBox("No Record")
@@ -472,7 +472,7 @@ Partial Public Class FrmPOS
         FrmPOSPaid.ShowDialog()
     End Sub
 
-    Private Sub CmdMember_Click(sender As Object, e As EventArgs)
+    Private Sub CmdMember_Click(sender As Object, e As EventArgs) Handles CmdMember.Click
         Dim frm = New FrmSelectMember
         If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
             SetMemberAndBenefit(frm.MemID, 0)
@@ -480,7 +480,7 @@ Partial Public Class FrmPOS
         frm.Dispose()
     End Sub
 
-    Private Sub fgSaleRow_CellChanged(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub fgSaleRow_CellChanged(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles fgSaleRow.CellChanged
         ' Header changes are ignored, and only edits to the Discount column trigger recalculation.
         If e.Row < 1 Then
             Exit Sub

@@ -10,7 +10,7 @@ Namespace POS
 Partial Public Class FrmPOS
     Inherits System.Windows.Forms.Form
 
-    Private Sub fgSaleRow_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub fgSaleRow_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles fgSaleRow.AfterEdit
         Dim lDiscAmnt As Single = 0, dAmnt As Single = 0
         Dim sProDisc As String = "", sDisc As String
         Dim sOrigForm As String, sLastDisc As Single, mlDiscAmnt As Single
@@ -162,11 +162,11 @@ NotValidQty:
 
     End Sub
 
-    Private Sub fgSaleRow_MouseMove(sender As Object, e As MouseEventArgs)   'Update:28.08.2011
+    Private Sub fgSaleRow_MouseMove(sender As Object, e As MouseEventArgs) Handles fgSaleRow.MouseMove 'Update:28.08.2011
         Call ResetTimer()
     End Sub
 
-    Private Sub fgSaleRow_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub fgSaleRow_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles fgSaleRow.MouseUp
         ' Row 0 is the header, so fewer than 2 rows means no sale lines.
         If fgSaleRow.Rows.Count < 2 Then Exit Sub
 
@@ -175,7 +175,7 @@ NotValidQty:
         End If
     End Sub
 
-    Private Sub fgSaleRow_StartEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub fgSaleRow_StartEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles fgSaleRow.StartEdit
         If fgSaleRow.Cols(e.Col).AllowEditing Then
             Select Case e.Col
                 Case fgSaleRow.Cols("Free").Index
@@ -189,7 +189,7 @@ NotValidQty:
         End If
     End Sub
 
-    Private Sub CmdDelRow_Click(sender As Object, e As EventArgs)
+    Private Sub CmdDelRow_Click(sender As Object, e As EventArgs) Handles CmdDelRow.Click
         If fgSaleRow.Rows.Count < 2 Then
             MsgBox("No item to delete", MsgBoxStyle.Critical)
             Exit Sub
@@ -209,7 +209,7 @@ NotValidQty:
         Call CalUpdate()
     End Sub
 
-    Private Sub CmdSave_Click(sender As Object, e As EventArgs)
+    Private Sub CmdSave_Click(sender As Object, e As EventArgs) Handles CmdSave.Click
         If fgSaleRow.Rows.Count < 2 Then
             Exit Sub
         End If
@@ -256,7 +256,7 @@ NotValidQty:
     End Sub
 
 
-    Private Sub CmdExit_Click(sender As Object, e As EventArgs)
+    Private Sub CmdExit_Click(sender As Object, e As EventArgs) Handles CmdExit.Click
         Call Me.Close()
     End Sub
 
@@ -275,14 +275,65 @@ NotValidQty:
         End If
     End Sub
 
-    Private Sub RefreshMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub RefreshMenuItem1_Click(sender As Object, e As EventArgs) Handles RefreshMenuItem1.Click
         Call RefreshInfo()
     End Sub
 
-    Private Sub CmdCancel_Click(sender As Object, e As EventArgs)
+    Private Sub CmdCancel_Click(sender As Object, e As EventArgs) Handles CmdCancel.Click
         ' DefaultButton2 makes No the default, so pressing Enter does not clear the bill.
         If MsgBox("ต้องการลบข้อมูลการยิงของบิลนี้?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2) = vbNo Then Exit Sub
         Call ClearScreen()
+    End Sub
+    Private Sub fgNewsFeed_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles fgNewsFeed.DoubleClick
+        Dim frm As New FrmNewsDetail
+        frm.StartPosition = FormStartPosition.CenterScreen
+        ' Column 3 of the news grid holds the news ID.
+        frm.NewsID = sender(sender.row, 3)
+        frm.ShowDialog()
+    End Sub
+
+    Private Sub fgNewsFeed_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles fgNewsFeed.MouseMove
+        ResetTimer()
+    End Sub
+
+    Private Sub fgNewsFeed_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles fgNewsFeed.MouseUp
+        If sender.Rows.Count < 2 Then Exit Sub
+        If e.Button = Windows.Forms.MouseButtons.Right Then
+            MnuRCInfo.Show(sender, New Point(e.X, e.Y))
+        End If
+    End Sub
+    Function ChkDupOnTopCode(ByVal OnTopID As Long, ByVal OnTopChk As String) As Boolean
+        Dim Rst As DataTable
+        Dim Qstr As String
+        Dim Retval As Boolean = False
+        Qstr = "SELECT EMOnTop.LimitUse,SOInvHD.* FROM SOInvHD" & _
+               " INNER JOIN EMOnTop ON SOInvHD.OnTopID=EMOnTop.OnTopID" & _
+               " Where SOInvHD.OnTopID=" & OnTopID & _
+               " AND SOInvHD.OnTopCode='" & OnTopChk.Trim.Replace("'", "''") & "'" & _
+               " AND SOInvHD.Docutype=107"
+        Rst = GetDataTable(Qstr, Conn)
+        If Rst.Rows.Count > 0 Then
+            ' Returns True only when the promotion code was already used on a document of type 107
+            ' and the first matching row has LimitUse set. An unused code or an unlimited
+            ' promotion returns False.
+            If Rst.Rows(0).Item("LimitUse") Then
+                Retval = True
+            Else
+                Retval = False
+            End If
+        Else
+            Retval = False
+        End If
+        Rst.Dispose()
+        Return Retval
+    End Function
+
+
+    Private Sub fgCurPromotion_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles fgCurPromotion.DoubleClick
+        If fgCurPromotion.Rows.Count < 2 Then Exit Sub
+        Dim frm As New FrmProDetail
+        frm.setpriceid = fgCurPromotion.Item(fgCurPromotion.Row, "DocuID")
+        frm.ShowDialog()
     End Sub
 End Class
 End Namespace

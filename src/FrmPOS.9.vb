@@ -70,7 +70,7 @@ Partial Public Class FrmPOS
         PublicVar.TimerTick = PublicVar.TimerDelay
         Timer1.Enabled = True
     End Sub
-    Private Sub ToolStripSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripSave.Click
         CheckOut("cash")
     End Sub
 
@@ -78,14 +78,14 @@ Partial Public Class FrmPOS
         CheckOut("edc")
     End Sub
 
-    Private Sub ToolStripMember_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMember_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMember.Click
         Dim FrmSelMem As New FrmSelectMember
         If FrmSelMem.ShowDialog = Windows.Forms.DialogResult.OK Then
             SetMemberAndBenefit(FrmSelMem.MemID)
         End If
         FrmSelMem.Dispose()
     End Sub
-    Private Sub ToolStripDelRow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripDelRow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripDelRow.Click
         Dim No As Integer
         If fgSaleRow.Rows.Count < 2 Then
             MsgBox("No item to delete", MsgBoxStyle.Critical)
@@ -99,27 +99,27 @@ Partial Public Class FrmPOS
         CalUpdate()
     End Sub
 
-    Private Sub ToolStripCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripCancel.Click
         If MsgBox("ต้องการลบข้อมูลการยิงของบิลนี้?", MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub
         ClearScreen()
     End Sub
 
-    Private Sub ToolStripExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripExit.Click
         Me.Close()
     End Sub
 
 
-    Private Sub ToolStripReturn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim F1 As New FrmReturnGoods
+    Private Sub ToolStripReturn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripReturn.Click
+        Dim F1 As New FrmBillVoid
         F1.Printer_Slip_Name = Printer_Slip_Name
         F1.ShowDialog()
     End Sub
 
-    Private Sub ToolStripBillVoid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripBillVoid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripBillVoid.Click
         Dim F2 As New FrmBillVoid
         F2.ShowDialog()
     End Sub
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' At zero the screen locks. The timer is off meanwhile so ticks cannot run again during
         ' Lockscreen. The decrement below also runs on this tick.
         If PublicVar.TimerTick = 0 Then
@@ -150,7 +150,7 @@ Partial Public Class FrmPOS
         CmdSearchRefNo.Top = TxtBarcodeScan.Top
     End Sub
 
-    Private Sub CmdSearchRefNo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmdSearchRefNo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSearchRefNo.Click
         Dim Fm As New FrmSelectGood
         Dim I As Integer
         Fm.Multi = True
@@ -164,7 +164,7 @@ Partial Public Class FrmPOS
         End If
     End Sub
 
-    Private Sub ToolStripOnTop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripOnTop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripOnTop.Click
         Dim arr() As String
         Dim bOnTopID As Long
         Dim BillDiscFormula As String
@@ -209,7 +209,7 @@ Partial Public Class FrmPOS
         Fm.Dispose()
     End Sub
 
-    Private Sub fgSaleRow_CellButtonClick(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub fgSaleRow_CellButtonClick(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles fgSaleRow.CellButtonClick
         Dim CutBrch As String()
 
         Select Case sender.col
@@ -249,7 +249,7 @@ Partial Public Class FrmPOS
         End Select
     End Sub
 
-    Private Sub fgSaleRow_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub fgSaleRow_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles fgSaleRow.BeforeEdit
 
         Select Case e.Col
             Case fgSaleRow.Cols("Discount").Index
@@ -260,7 +260,7 @@ Partial Public Class FrmPOS
         End Select
     End Sub
 
-    Private Sub DeleteRowToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DeleteRowToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteRowToolStripMenuItem.Click
         Dim i As Integer
         If MsgBox("ต้องการลบรายการ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub
         fgSaleRow.RemoveItem(fgSaleRow.Row)
@@ -272,7 +272,7 @@ Partial Public Class FrmPOS
         CalUpdate()
     End Sub
 
-    Private Sub ToolStripInvIssue_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ToolStripInvIssue_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripInvIssue.Click
         Dim NewData() As String
         Dim Fm As New FrmCustDetail
         ' The form is prefilled only once a postcode has been stored. The seven fields must stay
@@ -305,11 +305,11 @@ Partial Public Class FrmPOS
         End If
     End Sub
 
-    Private Sub TxtOnTopCode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TxtOnTopCode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtOnTopCode.LostFocus
         SO.OnTopCode = TxtOnTopCode.Text.Trim
     End Sub
 
-    Private Sub CmdClearOnTop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmdClearOnTop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdClearOnTop.Click
         If MsgBox("ต้องการยกเลิกส่วนลด?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub
         SO.ClearOnTop()
         LblOnTopDesc.Text = "[]"
@@ -334,7 +334,7 @@ Partial Public Class FrmPOS
         TxtShipRemark.Clear()
     End Sub
 
-    Private Sub TxtShipPostcode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtShipPostcode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtShipPostalCode.KeyPress
         If e.KeyChar = Chr(13) Then
             Dim Dt As DataTable = PublicFunction.LoadProvince(TxtShipPostalCode.Text.Trim)
             ' An unknown postcode leaves the address lists as they were.

@@ -4,8 +4,6 @@ Namespace POS
 Partial Public Class FrmRptSale
     Inherits System.Windows.Forms.Form
 
-    Private crConnectionInfo As CrystalDecisions.Shared.ConnectionInfo
-    Private crtableLogoninfo As CrystalDecisions.Shared.TableLogOnInfo
 
     Private Sub FrmRptSale_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim BorderStyle As C1.Win.C1FlexGrid.CellStyle

@@ -385,15 +385,15 @@ Public Class Main
     End Sub
 
     Private Sub SearchStockToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SearchStockToolStripMenuItem.Click
-        If ChkFormOpen("FrmStockSearch") = False Then
-            Dim FrmStockSearch As New FrmStockSearch
+        If ChkFormOpen("FrmSearchStock") = False Then
+            Dim FrmStockSearch As New FrmSearchStock
             FrmStockSearch.MdiParent = Me
             FrmStockSearch.Show()
         End If
     End Sub
 
     Private Sub ReturnGoodsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReturnGoodsToolStripMenuItem.Click
-        Dim FrmReturnGoods As New FrmReturnGoods
+        Dim FrmReturnGoods As New FrmBillVoid
         FrmReturnGoods.MdiParent = Me
         FrmReturnGoods.ShowDialog()
     End Sub

@@ -23,6 +23,20 @@ Module WH
         End If
     End Function
 
+    ''' <summary>
+    ''' True when the good's remaining quantity in the warehouse, counting documents dated up to
+    ''' and including UntilDate, covers Qty.
+    ''' </summary>
+    Public Function HasStockRemain(ByVal GoodID As Int64, ByVal Qty As Single, ByVal InveID As Int64, ByVal UntilDate As Date) As Boolean
+        Dim dt As New DataTable
+        Dim da As New SqlClient.SqlDataAdapter("Select ISNULL(sum(RemaQty),0) as SumQty From ICStockDetail Where GoodID=@GoodID AND InveID=@InveID AND DocuDate<=@UntilDate", Conn)
+        da.SelectCommand.Parameters.AddWithValue("@GoodID", GoodID)
+        da.SelectCommand.Parameters.AddWithValue("@InveID", InveID)
+        da.SelectCommand.Parameters.AddWithValue("@UntilDate", UntilDate.Date)
+        da.Fill(dt)
+        Return CSng(dt.Rows(0)("SumQty")) >= Qty
+    End Function
+
     Public Function StockRemain(ByVal BrchID As Int64, ByVal UntilDate As Date) As DataTable
         Dim dt As New DataTable
         Dim SQL As String
