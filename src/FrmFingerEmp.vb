@@ -247,7 +247,7 @@ Public Class FrmFingerEmp
 
     Private Sub FrmFingerEmp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            ConnERP = ConnectDB.ConnectSqlServer("192.168.0.4", "WebSP", "sa", "<password>")
+            ConnERP = ConnectDB.ConnectSqlServer(erp_server, "WebSP", "sa", "<password>")
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try

@@ -220,7 +220,7 @@ Public Class FrmFingerScanReg
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ConnERP = ConnectSqlServer("192.168.0.4", "WebSP", "sa", "<password>")
+        ConnERP = ConnectSqlServer(erp_server, "WebSP", "sa", "<password>")
     End Sub
 
     Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

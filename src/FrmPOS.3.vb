@@ -237,11 +237,15 @@ Partial Public Class FrmPOS
             ProRow = If(Frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK, Frm.rowindex, -1)
             Frm.Dispose()
         End If
+        Dim ProPrice As Decimal = 0
+        If Pro.Rows.Count > 0 AndAlso ProRow >= 0 Then ProPrice = CDec(Val(Pro.Rows(ProRow)("RetailPro").ToString))
+        If ProPrice > 0 Then Price = ProPrice
+        ' Price goes in before any discount, which AfterEdit works out from it.
+        fg(r, "Price") = Price
+        fg(r, "PriceBase") = Price
         If Pro.Rows.Count > 0 AndAlso ProRow >= 0 Then
             ' A promotion line: its price and discount are the campaign's, kept from later edits.
-            Dim ProPrice As Decimal = CDec(Val(Pro.Rows(ProRow)("RetailPro").ToString))
             Dim ProDisc As String = Pro.Rows(ProRow)("GoodDiscFormula").ToString.Trim
-            If ProPrice > 0 Then Price = ProPrice
             fg(r, "FromPrice") = "Camp"
             fg(r, "SetPriceID") = Pro.Rows(ProRow)("SetPriceID")
             fg(r, "DiscLock") = 1
@@ -268,8 +272,6 @@ Partial Public Class FrmPOS
                 fg(r, "Discount") = AutoDisc
             End If
         End If
-        fg(r, "Price") = Price
-        fg(r, "PriceBase") = Price
         fg.AutoSizeCols()
     End Sub
 

@@ -76,7 +76,7 @@ Public Class LoginFormPC
             MsgBox("รหัสพนักงานไม่ใช่ตัวเลข", MsgBoxStyle.Critical)
         Else
             Try
-                ConnERP = ConnectSqlServer("192.168.0.4", "WebSP", "sa", "<password>")
+                ConnERP = ConnectSqlServer(erp_server, "WebSP", "sa", "<password>")
             Catch ex As Exception
                 MsgBox("ไม่สามารถติดต่อฐานข้อมูลได้", MsgBoxStyle.Critical)
             End Try

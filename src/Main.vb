@@ -19,7 +19,7 @@ Public Class Main
     ''' False.
     ''' </summary>
     Public Function HasNewVer() As Boolean
-        Dim URL As String = "https://updates.example/update_POS/Version_Now.txt"
+        Dim URL As String = update_url
         Dim PatchPath As String = "D:\IT\POS"
 
 
@@ -109,8 +109,8 @@ Public Class Main
     End Sub
 
     ''' <summary>
-    ''' Order matters: the version is written and checked first, then config.ini is read, and then
-    ''' Conn must exist before any query runs.
+    ''' Order matters: the version is written first, then config.ini is read and the update URL it
+    ''' names checked, and then Conn must exist before any query runs.
     ''' </summary>
     Private Sub Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -121,10 +121,6 @@ Public Class Main
         Dim PDVer As String = Ver.ToString
         WriteVersion(PDVer)
         POS_Version = PDVer
-
-        If HasNewVer() = True Then
-            StatusNewVersion.Visible = True
-        End If
 
         ' Defaults are written only when config.ini is missing. An existing file is never
         ' overwritten.
@@ -140,6 +136,8 @@ Public Class Main
             Connini.SetKeyValue(ConfigProfile, "password", "CHANGE_ME")
             Connini.SetKeyValue(ConfigProfile, "api_url", "https://api.example/index.php")
             Connini.SetKeyValue(ConfigProfile, "jwt_url", "https://kb.example/jwt/index.php")
+            Connini.SetKeyValue(ConfigProfile, "erp_server", erp_server)
+            Connini.SetKeyValue(ConfigProfile, "update_url", update_url)
 
             Connini.Save(IniPath)
         End If
@@ -151,6 +149,12 @@ Public Class Main
         dbPass = Connini.GetKeyValue(ConfigProfile, "password")
         api_url = Connini.GetKeyValue(ConfigProfile, "api_url")
         jwt_url = Connini.GetKeyValue(ConfigProfile, "jwt_url")
+        If Connini.GetKeyValue(ConfigProfile, "erp_server") <> "" Then erp_server = Connini.GetKeyValue(ConfigProfile, "erp_server")
+        If Connini.GetKeyValue(ConfigProfile, "update_url") <> "" Then update_url = Connini.GetKeyValue(ConfigProfile, "update_url")
+
+        If HasNewVer() = True Then
+            StatusNewVersion.Visible = True
+        End If
         ' api_token is derived from the database password, so changing the password in config.ini
         ' also changes the token.
         api_token = PublicFunction.MD5(dbPass)

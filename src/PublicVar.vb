@@ -114,7 +114,7 @@ Public Module PublicVar
     Public Function GetServerTimeERP() As Date
         Dim strSql As String = ""
         Dim dt As DataTable
-        Dim Connection = ConnectDB.ConnectSqlServer("192.168.0.4", "WebSP", "sa", "YOUR_DB_PASSWORD")
+        Dim Connection = ConnectDB.ConnectSqlServer(erp_server, "WebSP", "sa", "YOUR_DB_PASSWORD")
 
         strSql = "Select TOP 1 Getdate() AS CurDate From Employee"
         dt = GetDataTable(strSql, Connection)
@@ -174,6 +174,11 @@ Public Module PublicVar
     Public api_url As String = ""
     Public api_token As String = ""
     Public jwt_url As String = ""
+    ''' <summary>
+    ''' The ERP database server and the update-version URL; Main_Load reads them from config.ini.
+    ''' </summary>
+    Public erp_server As String = "192.168.0.4"
+    Public update_url As String = "https://updates.example/update_POS/Version_Now.txt"
 
     Public CurrentConfig As String = "Default"
     Public ConfigProfile As String = "Default"

@@ -145,7 +145,6 @@ Friend Class Session
     End Sub
 
     Private Function Login(msg As Byte()) As Boolean
-        Dim r As New TdsReader(msg)
         Dim tdsVersion = BitConverter.ToUInt32(msg, 4)
         Dim pkt = BitConverter.ToInt32(msg, 8)
         Dim Field = Function(o As Integer) Encoding.Unicode.GetString(msg, BitConverter.ToUInt16(msg, o), BitConverter.ToUInt16(msg, o + 2) * 2)

@@ -312,7 +312,10 @@ Friend Module Translator
             If t.Kw("WITH") AndAlso nx IsNot Nothing AndAlso IsHintGroup(nx) Then
                 i += 2 : Continue While
             End If
-            If IsHintGroup(t) AndAlso i > 0 AndAlso toks(i - 1).Kind = TK.Ident Then
+            If i = 0 AndAlso nx IsNot Nothing AndAlso ((t.Kw("INSERT") AndAlso Not nx.Kw("INTO")) OrElse (t.Kw("DELETE") AndAlso Not nx.Kw("FROM"))) Then
+                o.Add(t) : o.Add(New Tok(TK.Ident, If(t.Kw("INSERT"), "INTO", "FROM"))) : i += 1 : Continue While ' INSERT T / DELETE T
+            End If
+            If (IsHintGroup(t) AndAlso i > 0 AndAlso toks(i - 1).Kind = TK.Ident) OrElse t.Kw("CLUSTERED", "NONCLUSTERED") Then
                 i += 1 : Continue While
             End If
             Select Case t.Kind
@@ -484,7 +487,7 @@ Friend Module Translator
                 ElseIf t.Kw("DEFAULT") Then
                     Dim e As New List(Of Tok)
                     p += 1
-                    While p < it.Count AndAlso Not it(p).Kw("NOT", "NULL", "PRIMARY", "UNIQUE", "CONSTRAINT", "CHECK", "REFERENCES")
+                    While p < it.Count AndAlso (e.Count = 0 OrElse Not it(p).Kw("NOT", "NULL", "PRIMARY", "UNIQUE", "CONSTRAINT", "CHECK", "REFERENCES"))
                         e.Add(it(p)) : p += 1
                     End While
                     sb.Append(" DEFAULT (" & Render(Translate(e)) & ")")
