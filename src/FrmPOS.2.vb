@@ -58,6 +58,8 @@ Partial Public Class FrmPOS
         TxtBillRemark.Clear()
         TxtBillTaxID.Clear()
         TxtBillTaxBrch.Clear()
+        TxtOrderNoRef.Clear()
+        PictureBox1.Image = Nothing
 
         LblBuyer.Text = "เงินสด"
     End Sub

@@ -31,6 +31,12 @@ Partial Public Class FrmPOS
         ' handler may not have run; the code is copied again here so the saved bill carries what
         ' is typed.
         SO.OnTopCode = TxtOnTopCode.Text.Trim
+        ' A code of an on-top with LimitUse serves one bill only.
+        If SO.OnTopID <> 0 AndAlso ChkDupOnTopCode(SO.OnTopID, SO.OnTopCode) Then
+            MsgBox("รหัส On Top นี้ถูกใช้ไปแล้ว" & vbCrLf & SO.OnTopCode, MsgBoxStyle.Critical)
+            TxtOnTopCode.Focus()
+            Exit Sub
+        End If
         'Check Stock First
         Dim dr As DataRow
         ' When MinusCanSale is on, stock may go negative and no line is checked.
@@ -95,6 +101,10 @@ Partial Public Class FrmPOS
         ' because row 0 is the header.
         No = Val(InputBox("Enter item no.", , "0"))
         If No = 0 Then Exit Sub
+        If No < 0 OrElse No >= fgSaleRow.Rows.Count Then
+            MsgBox("No item to delete", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         fgSaleRow.RemoveItem(No)
         CalUpdate()
     End Sub

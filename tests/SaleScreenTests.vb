@@ -8,20 +8,170 @@ Public Class SaleScreenTests
         Return Ui.Child(Of FrmPOS)(main)
     End Function
 
+    Private Shared Function Sale(ByVal db As Db, ParamArray barcodes As String()) As FrmPOS
+        Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+        For Each b As String In barcodes
+            Ui.Enter(pos.TxtBarcodeScan, b)
+        Next
+        Return pos
+    End Function
+
+    Private Shared Sub CalUpdate(ByVal pos As FrmPOS)
+        GetType(FrmPOS).GetMethod("CalUpdate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pos, Nothing)
+    End Sub
+
+    <Fact>
+    Public Sub ScreenShowsRankingAndNewsAndOpensANewsItem()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                db.Exec("INSERT INTO AMNewsType (NewsTypeID, TypeCode) VALUES (1, 'INFO')")
+                db.Exec("INSERT INTO AMNewsHD (NewsID, NewsTypeID, NewsDate, Subject, StartDate, ToDate, Priority, Active) VALUES (7, 1, '2024-01-01', 'New stock', '2024-01-01', '2099-12-31', 1, 1)")
+                db.Exec("INSERT INTO AMNewsBrchGroup (NewsID, BrchGroupID) VALUES (7, 1)")
+                Dim opened As Long = 0
+                ui.OnDialog(Of FrmNewsDetail)(Sub(f)
+                                                  opened = f.NewsID
+                                                  f.Close()
+                                              End Sub)
+                Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+                Assert.True(pos.fgBranchSale.Rows.Count > 1)
+                Assert.Equal(2, pos.fgNewsFeed.Rows.Count)
+                pos.RefreshMenuItem1.PerformClick()
+                Assert.Equal(2, pos.fgNewsFeed.Rows.Count)
+                Ui.DoubleClick(pos.fgNewsFeed, 1)
+                Assert.Equal(7L, opened)
+            End Using
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub ScanAddsTheItemAndUnknownBarcodeSaysSo()
-        Using db As New Db, ui As New Ui
-            Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
-            Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
-            Ui.Enter(pos.TxtBarcodeScan, "8850000000041")
-            Assert.Equal(3, pos.fgSaleRow.Rows.Count)
-            Assert.Equal("TS-001-BLK-M", pos.fgSaleRow(1, "Code"))
-            Assert.Equal("30%", pos.fgSaleRow(2, "Discount"))
-            Assert.Equal("395.00", pos.LblNetSale.Text)
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                Dim pos As FrmPOS = Sale(db, "8850000000010", "8850000000041")
+                Assert.Equal(3, pos.fgSaleRow.Rows.Count)
+                Assert.Equal("TS-001-BLK-M", pos.fgSaleRow(1, "Code"))
+                Assert.Equal("30%", pos.fgSaleRow(2, "Discount"))
+                Assert.Equal("395.00", pos.LblNetSale.Text)
 
-            Ui.Enter(pos.TxtBarcodeScan, "0000")
-            Assert.Equal(3, pos.fgSaleRow.Rows.Count)
-            Assert.Contains("ไม่พบสินค้า 0000", ui.Messages)
-        End Using
+                Ui.Enter(pos.TxtBarcodeScan, "0000")
+                Assert.Equal(3, pos.fgSaleRow.Rows.Count)
+                Assert.Contains("ไม่พบสินค้า 0000", ui.Messages)
+            End Using
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ScanTakesTheSetPriceAndItsDiscount()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                db.Exec("INSERT INTO EMSetPriceHD (SetPriceID, DocuNo, Remark1, BeginDate, EndDate, DocuFlag, DocuType, AllBrch) VALUES (5, 'SP01', 'Sale', '2024-01-01', '2099-12-31', 'Y', 752, 1)")
+                db.Exec("INSERT INTO EMSetPriceDT (SetPriceID, ListID, GoodDiscFormula, GoodPrice, GoodUnitID, StartGoodQty, EndGoodQty) VALUES (5, 1, '10%', 250, 1, 0, 999)")
+                Dim pos As FrmPOS = Sale(db, "8850000000010")
+                Assert.Equal("Camp", pos.fgSaleRow(1, "FromPrice"))
+                Assert.Equal(5, CInt(pos.fgSaleRow(1, "SetPriceID")))
+                Assert.Equal("225.00", pos.LblNetSale.Text)
+                ' A campaign's discount is locked against the cashier's own.
+                Ui.ClickCell(pos.fgSaleRow, 1, "Discount")
+                Assert.Equal("10%", pos.fgSaleRow(1, "Discount"))
+            End Using
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SearchAddsEveryTickedGood()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                ui.OnDialog(Of FrmSelectGood)(Sub(f)
+                                                  f.TxtDesign.Text = "TS-001"
+                                                  f.CmdSearch.PerformClick()
+                                                  f.CmdOK.PerformClick()
+                                                  f.fgDesign(1, "Chk") = True
+                                                  f.fgDesign(2, "Chk") = True
+                                                  f.CmdOK.PerformClick()
+                                              End Sub)
+                Dim pos As FrmPOS = Sale(db)
+                pos.CmdSearchRefNo.PerformClick()
+                Assert.Equal({"ยังไม่ได้เลือกสินค้า"}, ui.Messages)
+                Assert.Equal(3, pos.fgSaleRow.Rows.Count)
+                Assert.Equal("580.00", pos.LblNetSale.Text)
+            End Using
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub QuantityAndDiscountEditsKeepTheTotals()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                Dim pos As FrmPOS = Sale(db, "8850000000010")
+                Ui.EditCell(pos.fgSaleRow, 1, "Qty", "2")
+                Assert.Equal("580.00", pos.LblNetSale.Text)
+                Ui.EditCell(pos.fgSaleRow, 1, "Qty", "0")
+                Assert.Equal(2, CInt(pos.fgSaleRow(1, "Qty")))
+                Ui.EditCell(pos.fgSaleRow, 1, "Discount", "10%")
+                Assert.Equal("522.00", pos.LblNetSale.Text)
+                ' An amount discount follows the quantity per unit: 58 on 2 is 87 on 3.
+                Ui.EditCell(pos.fgSaleRow, 1, "Discount", "58")
+                Ui.EditCell(pos.fgSaleRow, 1, "Qty", "3")
+                Assert.Equal("783.00", pos.LblNetSale.Text)
+                Ui.EditCell(pos.fgSaleRow, 1, "Discount", "abc")
+                Assert.Equal({"ค่าที่ใส่ไม่ใช่ตัวเลข หรือต้องมากกว่า 0", "Not valid value!"}, ui.Messages)
+                Assert.Equal("783.00", pos.LblNetSale.Text)
+
+                ui.OnDialog(Of FrmAddDisc)(Sub(f) f.Cmd50.PerformClick())
+                Ui.ClickCell(pos.fgSaleRow, 1, "Discount")
+                Assert.Equal("50%", pos.fgSaleRow(1, "Discount"))
+                Assert.Equal("435.00", pos.LblNetSale.Text)
+                pos.fgSaleRow(1, "DiscLock") = 1
+                Ui.ClickCell(pos.fgSaleRow, 1, "Discount")
+                Assert.Equal("50%", pos.fgSaleRow(1, "Discount"))
+            End Using
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LineShipsFromAnotherBranchOnlyOnOmniBranches()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                ui.OnDialog(Of FrmCutBranch)(Sub(f) Ui.DoubleClick(f.fgCutBrch, Enumerable.Range(1, f.fgCutBrch.Rows.Count - 1).First(Function(r) CInt(f.fgCutBrch(r, "BrchID")) = 1)))
+                Dim pos As FrmPOS = Sale(db, "8850000000010")
+                Ui.ClickCell(pos.fgSaleRow, 1, "CutBrchName")
+                Assert.Equal(1, CInt(pos.fgSaleRow(1, "CutBrchID")))
+                Assert.Equal(1L, CLng(pos.fgSaleRow(1, "CutInveID")))
+                CurBranchOmni = False
+                Ui.ClickCell(pos.fgSaleRow, 1, "CutBrchName")
+                Assert.Contains("สาขานี้ไม่สามารถใช้ O2O ได้", ui.Messages)
+            End Using
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteALineAndCancelTheBill()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                Dim pos As FrmPOS = Sale(db)
+                Ui.Key(pos, Keys.F4)
+                Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
+                Ui.Enter(pos.TxtBarcodeScan, "8850000000027")
+                Ui.Enter(pos.TxtBarcodeScan, "8850000000034")
+                ui.InputText = "5"
+                Ui.Key(pos, Keys.F4)
+                ui.InputText = "1"
+                Ui.Key(pos, Keys.F4)
+                Assert.Equal({"No item to delete", "Enter item no.", "No item to delete", "Enter item no."}, ui.Messages)
+                Assert.Equal("TS-001-WHT-L", pos.fgSaleRow(1, "Code"))
+                pos.fgSaleRow.Row = 1
+                pos.DeleteRowToolStripMenuItem.PerformClick()
+                Assert.Equal("990.00", pos.LblNetSale.Text)
+                Assert.Equal(1, CInt(pos.fgSaleRow(1, "Item")))
+
+                ui.Answer = DialogResult.No
+                Ui.Key(pos, Keys.F6)
+                Assert.Equal(2, pos.fgSaleRow.Rows.Count)
+                ui.Answer = DialogResult.Yes
+                Ui.Key(pos, Keys.F6)
+                Assert.Equal(1, pos.fgSaleRow.Rows.Count)
+                Assert.Equal("0.00", pos.LblNetSale.Text)
+            End Using
+        End Sub)
     End Sub
 End Class

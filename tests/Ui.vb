@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.Windows.Forms
 Imports POS
 
@@ -12,12 +13,47 @@ Public Class Ui
     Public ReadOnly Messages As New List(Of String)
     ''' <summary>The button a Yes/No message box gets.</summary>
     Public Answer As DialogResult = DialogResult.Yes
+    ''' <summary>What an InputBox gets typed before OK.</summary>
+    Public InputText As String = ""
     Private ReadOnly Handlers As New Dictionary(Of Type, Action(Of Form))
     Private ReadOnly Seen As New HashSet(Of Form)
     Private WithEvents Clock As New Timer With {.Interval = 30}
 
     Public Sub New()
         Clock.Start()
+    End Sub
+
+    Private Shared ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
+    Private Shared UiThread As Threading.Thread
+
+    ''' <summary>
+    ''' Runs a test's body on the one thread that holds every form, as the program has one UI
+    ''' thread; Mono's Windows Forms serves modal loops and timers on that thread only.
+    ''' </summary>
+    Public Shared Sub Run(ByVal body As Action)
+        If UiThread Is Nothing Then
+            UiThread = New Threading.Thread(Sub()
+                                                 For Each a As Action In Work.GetConsumingEnumerable()
+                                                     a()
+                                                 Next
+                                             End Sub)
+            UiThread.IsBackground = True
+            UiThread.SetApartmentState(Threading.ApartmentState.STA)
+            UiThread.Start()
+        End If
+        Dim failure As Exception = Nothing
+        Using done As New Threading.ManualResetEventSlim
+            Work.Add(Sub()
+                         Try
+                             body()
+                         Catch ex As Exception
+                             failure = ex
+                         End Try
+                         done.Set()
+                     End Sub)
+            done.Wait()
+        End Using
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
     ''' <summary>Starts Main against the stand-in with the branch POSTEST named after this computer.</summary>
@@ -56,7 +92,44 @@ Public Class Ui
         Raise(c, "OnKeyUp", New KeyEventArgs(keyData))
     End Sub
 
-    Private Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
+    ''' <summary>Types a value into a grid cell and presses Enter, as a cashier edits it.</summary>
+    Public Shared Sub EditCell(ByVal fg As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As String, ByVal text As String)
+        fg.Row = row
+        fg.Col = fg.Cols(col).Index
+        Press(fg, text(0))
+        Dim editor As TextBox = fg.Controls.OfType(Of TextBox)().Last()
+        editor.Text = text
+        Key(editor, Keys.Enter)
+    End Sub
+
+    ''' <summary>Clicks a grid cell: on its "..." button, or on its check box.</summary>
+    Public Shared Sub ClickCell(ByVal fg As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As String)
+        Dim rect As Rectangle = fg.GetCellRect(row, fg.Cols(col).Index)
+        ' A cell past the grid's right edge is scrolled into view, as a user drags the scroll bar.
+        If rect.Right > fg.ClientSize.Width - 20 Then
+            Dim bar As HScrollBar = fg.Controls.OfType(Of HScrollBar)().First()
+            bar.Value = Math.Min(bar.Maximum, bar.Value + rect.Right - fg.ClientSize.Width + 40)
+        End If
+        rect = fg.GetCellRect(row, fg.Cols(col).Index)
+        Raise(fg, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, rect.Right - 4, rect.Top + 4, 0))
+    End Sub
+
+    ''' <summary>Double-clicks the given row of a grid, or any control.</summary>
+    Public Shared Sub DoubleClick(ByVal c As Control, Optional ByVal row As Integer = -1)
+        If row >= 0 Then CType(c, C1.Win.C1FlexGrid.C1FlexGrid).Row = row
+        Raise(c, "OnDoubleClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Lets the message loop run for a while (timers, queued events).</summary>
+    Public Shared Sub Wait(ByVal ms As Integer)
+        Dim until As Date = Date.Now.AddMilliseconds(ms)
+        Do While Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    Public Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
         GetType(Control).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {e})
     End Sub
 
@@ -68,9 +141,17 @@ Public Class Ui
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 Dim buttons = CType(f.GetType().GetField("msgbox_buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), MessageBoxButtons)
                 f.DialogResult = If(buttons = MessageBoxButtons.YesNo OrElse buttons = MessageBoxButtons.YesNoCancel, Answer, DialogResult.OK)
+            ElseIf f.GetType() Is GetType(Form) AndAlso f.Controls.OfType(Of TextBox)().Count = 1 Then
+                ' Visual Basic's InputBox: a plain form with a prompt, a text box, OK and Cancel.
+                Seen.Add(f)
+                Messages.Add(f.Controls.OfType(Of Label)().First().Text)
+                f.Controls.OfType(Of TextBox)().First().Text = InputText
+                f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
             ElseIf Handlers.ContainsKey(f.GetType()) Then
                 Seen.Add(f)
-                Handlers(f.GetType())(f)
+                ' Run after this tick returns, so that message boxes the handler raises still close.
+                Dim handle As Action(Of Form) = Handlers(f.GetType())
+                f.BeginInvoke(New MethodInvoker(Sub() handle(f)))
             End If
         Next
     End Sub
