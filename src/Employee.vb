@@ -13,8 +13,6 @@ Public Class Employee
     End Sub
     Private Sub GetEmpFinger(ByVal EmpNo As Long)
         Dim xSql As String
-        ' Sorted by FingerNo because the Finger setter picks a row by position: finger 3 goes to
-        ' row index 2.
         xSql = "Select * From EmployeeFinger Where EmployeeRun=" & EmpNo & " Order By FingerNo"
         dt_emp_finger = GetDataTable(xSql, ConnERP)
     End Sub
@@ -27,13 +25,13 @@ Public Class Employee
         End If
         GetEmpFinger(EmpNo)
     End Sub
-    Public Function GetEmpData(ByVal Fld As String) As VariantType
+    Public Function GetEmpData(ByVal Fld As String) As Object
 
         ' Reads the first row only; fails if the employee was not found.
         Return dt_emp_data.Rows(0).Item(Fld).ToString
 
     End Function
-    Public Property Finger(ByVal FingerNo As Integer) As VariantType
+    Public Property Finger(ByVal FingerNo As Integer) As Object
         Get
             Dim dr_finger As DataRow
             For Each dr_finger In dt_emp_finger.Rows
@@ -43,13 +41,13 @@ Public Class Employee
             Next
             Return Nothing
         End Get
-        Set(ByVal Value As VariantType)
+        Set(ByVal Value As Object)
             Dim dr_finger As DataRow
             For Each dr_finger In dt_emp_finger.Rows
                 If dr_finger("FingerNo") = FingerNo Then
+                    dr_finger.Item("FingerTxt") = Value
                 End If
             Next
-            dt_emp_finger.Rows(FingerNo - 1).Item("FingerTxt") = Value
         End Set
     End Property
 End Class

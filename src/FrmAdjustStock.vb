@@ -27,8 +27,8 @@ Public Class FrmAdjustStock
         ' zero-padded to four digits.
         strSQL = "SELECT ISNULL(MAX(RIGHT(DocuNo, 4)), 0) AS MaxRunNo"
         strSQL &= " FROM AMStockCountHD"
-        strSQL &= " WHERE MONTH(GETDATE()) = " & Date.Today.Month.ToString
-        strSQL &= " AND YEAR(GETDATE()) = " & Date.Today.Year.ToString
+        strSQL &= " WHERE MONTH(DocuDate) = " & Date.Today.Month.ToString
+        strSQL &= " AND YEAR(DocuDate) = " & Date.Today.Year.ToString
         dt = GetDataTable(strSQL, Conn)
         MaxRunNo = Val(dt.Rows(0)("MaxRunNo")) + 1
         ' Run 42 pads to "0042". A run above 9999 makes the pad count negative, and New String
@@ -435,10 +435,9 @@ Public Class FrmAdjustStock
             ' The upload button is disabled on a new document, so DocID here belongs to a saved
             ' header.
             Call UploadTxtFile(DocID, OpenFileDialog1)
-            fgCountStk.Clear()
-            dt_compare = LoadCompareStock(DocID)
-            fgCountStk.DataSource = dt_compare
-            fgCountStk.AutoSizeCols()
+            ' Reloading shows "Yes" and the comparison tree in the grid's named columns, which
+            ' ShowCompareStk fills.
+            LoadDocData(DocID)
             MsgBox("Success")
         End If
     End Sub

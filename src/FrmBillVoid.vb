@@ -95,6 +95,8 @@ Public Class FrmBillVoid
         sql = "Select * From ICStockDetail"
         sql = sql & " Where DocuID = " & RefInvID.ToString
         sql = sql & " AND ListNo=" & ListNo.ToString
+        ' Other documents (stock counts, transfers) share DocuID numbers with the bills.
+        sql = sql & " AND DocuType=107"
         da = New SqlClient.SqlDataAdapter(sql, PublicVar.Conn)
         da.Fill(ds, "IC")
         Dim newic As DataRow = ds.Tables("IC").NewRow
@@ -227,14 +229,127 @@ Public Class FrmBillVoid
         fgBill.Cols("Select").Caption = ""
         fgBill.Cols("Qty").Format = "n0"
         fgBill.Cols("Amnt").Format = "n2"
+        ' A line is picked by ticking it.
+        fgBill.Cols("Select").DataType = GetType(Boolean)
         fgBill.AutoSizeCols()
+        ChkChange_CheckedChanged(sender, e)
+        ' The designer leaves an old date here; a return is dated today unless changed.
+        DTRtnDate.Value = Date.Today
     End Sub
 
     Private Sub TxtBarcodeScan_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtBarcodeScan.KeyPress
         If e.KeyChar <> Chr(13) Then Exit Sub
-        ' The text is converted to Long, so non-numeric input throws.
-        LoadBill(TxtBarcodeScan.Text, fgBill, 0)
+        ' The bill number is the bill's SOInvID.
+        VoidedBillID = 0
+        If IsNumeric(TxtBarcodeScan.Text) Then LoadBill(TxtBarcodeScan.Text, fgBill, 0)
+        If Not IsNumeric(TxtBarcodeScan.Text) OrElse fgBill.Rows.Count < 2 Then
+            fgBill.Rows.Count = 1
+            MsgBox("ไม่พบเลขที่บิล", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+        VoidedBillID = CLng(TxtBarcodeScan.Text)
     End Sub
+
+    Private Sub CmdSearchRefNo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSearchRefNo.Click
+        TxtBarcodeScan_KeyPress(sender, New KeyPressEventArgs(Chr(13)))
+    End Sub
+
+    ''' <summary>The good given in exchange is picked only for an exchange.</summary>
+    Private Sub ChkChange_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkChange.CheckedChanged
+        TxtNewGoodBarcode.Enabled = ChkChange.Checked
+        TxtNewGoodDisc.Enabled = ChkChange.Checked
+        CmdSearchChangeGood.Enabled = ChkChange.Checked
+    End Sub
+
+    Private Sub ShowNewGood(ByVal Good As Goods)
+        If Not Good.Found Then
+            MsgBox("ไม่พบรหัสสินค้า", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+        LblNewGoodID.Text = Good.GetGoodData("GoodID")
+        LblNewGoodCode.Text = Good.GetGoodData("GoodCode")
+        LblNewGoodRetail.Text = Format(Good.GetGoodData("GoodPrice1"), "n2")
+    End Sub
+
+    Private Sub TxtNewGoodBarcode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtNewGoodBarcode.KeyPress
+        If e.KeyChar <> Chr(13) Then Exit Sub
+        ShowNewGood(New Goods(TxtNewGoodBarcode.Text.Trim))
+    End Sub
+
+    Private Sub CmdSearchChangeGood_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSearchChangeGood.Click
+        Dim Frm As New FrmSelectGood
+        Frm.Multi = False
+        If Frm.ShowDialog() = Windows.Forms.DialogResult.OK Then ShowNewGood(New Goods(Frm.Barcode(0)))
+    End Sub
+
+    ''' <summary>
+    ''' Returns each ticked line of the loaded bill on its own credit note; an exchange (one line)
+    ''' also hands out the new good on an exchange document.
+    ''' </summary>
+    Private Sub CmdRun_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdRun.Click
+        Dim Lines As New List(Of Integer)
+        For r As Integer = 1 To fgBill.Rows.Count - 1
+            If fgBill(r, "Select") = True Then Lines.Add(r)
+        Next
+        If VoidedBillID = 0 OrElse Lines.Count = 0 Then
+            MsgBox("ยังไม่ได้เลือกรายการ", MsgBoxStyle.Critical)
+        ElseIf Lines.Exists(Function(r) fgBill(r, "Status") <> "") Then
+            MsgBox("รายการนี้คืนสินค้าไปแล้ว", MsgBoxStyle.Critical)
+        ElseIf ChkChange.Checked AndAlso (Lines.Count > 1 OrElse Not IsNumeric(LblNewGoodID.Text)) Then
+            MsgBox("เปลี่ยนสินค้าได้ครั้งละหนึ่งรายการ และต้องเลือกสินค้าที่เปลี่ยน", MsgBoxStyle.Critical)
+        ElseIf ChkChange.Checked AndAlso Not (TxtNewGoodDisc.Text.Trim = "" OrElse (IsNumeric(TxtNewGoodDisc.Text) AndAlso Val(TxtNewGoodDisc.Text) >= 0 AndAlso Val(TxtNewGoodDisc.Text) <= 100)) Then
+            MsgBox("ส่วนลดต้องเป็นตัวเลข 0 ถึง 100", MsgBoxStyle.Critical)
+        ElseIf PublicFunction.ChkLockDate(DTRtnDate.Value) Then
+            MsgBox("ไม่สามารถบันทึกตามวันที่เลือกได้ เนื่องจากปิดงวดไปแล้ว", MsgBoxStyle.Critical)
+        Else
+            For Each r As Integer In Lines
+                Dim CNID As Long = InsertReturnDoc(VoidedBillID, fgBill(r, "No"))
+                If ChkChange.Checked Then InsertChangeDoc(CNID, CLng(LblNewGoodID.Text), CSng(LblNewGoodRetail.Text), Val(TxtNewGoodDisc.Text))
+            Next
+            LoadBill(VoidedBillID, fgBill)
+            MsgBox("Success", MsgBoxStyle.Information)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Copies the one-line credit note CNID into an exchange document (DocuType 115, CH-YYMM#####,
+    ''' Sign 1) that hands out good NewGoodID instead, at Retail less DiscPercent %, with a stock row
+    ''' taking that good out. Returns the new SOInvID.
+    ''' </summary>
+    Public Function InsertChangeDoc(ByVal CNID As Long, ByVal NewGoodID As Long, ByVal Retail As Single, ByVal DiscPercent As Single) As Long
+        Dim NewID As Long = GetNewSOInvID()
+        Dim NewDocNo As String = GetNewDocNo("CH")
+        Dim Good As New Goods(NewGoodID)
+        Dim Amnt As Double = Math.Round(Retail * (100 - DiscPercent) / 100, 2)
+        Dim Base As Double = Math.Round(Amnt * 100 / 107, 2)
+        Dim Sqls() As String = {"SELECT * FROM SOInvHD WHERE SOInvID=", "SELECT * FROM SOInvDT WHERE SOInvID=", "SELECT * FROM ICStockDetail WHERE DocuType=109 AND DocuID="}
+        Dim Adapters(2) As SqlClient.SqlDataAdapter, Builders(2) As SqlClient.SqlCommandBuilder, Copies(2) As DataRow
+        For i As Integer = 0 To 2
+            Adapters(i) = New SqlClient.SqlDataAdapter(Sqls(i) & CNID, PublicVar.Conn)
+            Builders(i) = New SqlClient.SqlCommandBuilder(Adapters(i))
+            Dim dt As New DataTable
+            Adapters(i).Fill(dt)
+            Copies(i) = dt.NewRow
+            Copies(i).ItemArray = dt.Rows(0).ItemArray
+            dt.Rows.Add(Copies(i))
+        Next
+        Dim hd As DataRow = Copies(0), line As DataRow = Copies(1), ic As DataRow = Copies(2)
+        hd("SOInvID") = NewID : hd("DocuNo") = NewDocNo : hd("InvNo") = NewDocNo : hd("DocuType") = 115 : hd("Sign") = 1
+        hd("SumIncludeAmnt") = Amnt : hd("SumGoodAmnt") = Amnt : hd("NetAmnt") = Amnt : hd("RemaAmnt") = Amnt
+        hd("BillAftrDiscAmnt") = Base : hd("AftrAdvnAmnt") = Base : hd("TotaBaseAmnt") = Base : hd("VATAmnt") = Amnt - Base
+        hd("BillDiscFormula") = DBNull.Value : hd("BaseDiscAmnt") = 0 : hd("BillDiscAmnt") = 0
+        For Each r As DataRow In {line, ic}
+            r("GoodID") = NewGoodID : r("GoodName") = Good.GetGoodData("GoodName1") : r("GoodGradeID") = Good.GetGoodData("GoodGradeID")
+            r("GoodPrice2") = Retail : r("GoodAmnt") = Amnt : r("GoodDiscAmnt") = Retail - Amnt : r("DocuType") = 115
+        Next
+        line("SOInvID") = NewID : line("GoodDiscFomula") = DiscPercent & "%" : line("TotaExcludeAmnt") = Base
+        ic("DocuID") = NewID : ic("DocuNo") = NewDocNo : ic("GoodDiscFormula") = DiscPercent & "%" : ic("RemaQty") = -ic("RemaQty")
+        ic("SaveTime") = Date.Now
+        For i As Integer = 0 To 2
+            Adapters(i).Update(Copies(i).Table)
+        Next
+        Return NewID
+    End Function
 
 End Class
 End Namespace

@@ -236,13 +236,15 @@ Public Class FrmCustDetail
     Private Sub TxtBillSearch_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TxtBillSearch.KeyPress
         If e.KeyChar = Chr(13) Then
 
-            dt_bill = SearchBill(TxtBillSearch.Text.Trim)
+            ' An unknown number leaves the bill found before (and shown) as the one to save.
+            Dim found As DataTable = SearchBill(TxtBillSearch.Text.Trim)
 
-            If dt_bill.Rows.Count = 0 Then
+            If found.Rows.Count = 0 Then
                 MsgBox("ไม่พบเลขที่ใบเสร็จ", MsgBoxStyle.Critical)
-                dt_bill.Dispose()
+                found.Dispose()
                 Exit Sub
             End If
+            dt_bill = found
 
             '------ Found -------------------------------------------------------------------------------------
 
@@ -254,14 +256,17 @@ Public Class FrmCustDetail
             TxtAddr1.Text = dt_bill.Rows(0)("BillAddr1") & ""                   ' ที่อยู่
             TxtPostcode.Text = dt_bill.Rows(0)("PostCode") & ""                ' รหัสไปรษณย์
             ' Reuses the postcode handler so the province and amphur lists exist before the stored
-            ' Amphur and District are selected. The order matters.
-            e.KeyChar = Chr(13)
-            TxtPostcode_KeyPress(sender, e)
+            ' Amphur and District are selected. The order matters. A bill with no postcode yet
+            ' has no address to show.
+            If TxtPostcode.Text <> "" Then
+                e.KeyChar = Chr(13)
+                TxtPostcode_KeyPress(sender, e)
 
-            CmbAmphur.SelectedValue = dt_bill.Rows(0)("Amphur")         ' เขต/อำเภอ
-            CmbAmphur_SelectionChangeCommitted(sender, e)
+                CmbAmphur.SelectedValue = dt_bill.Rows(0)("Amphur")         ' เขต/อำเภอ
+                CmbAmphur_SelectionChangeCommitted(sender, e)
 
-            CmbDistrict.SelectedValue = dt_bill.Rows(0)("District")       ' แขวง/ตำบล
+                CmbDistrict.SelectedValue = dt_bill.Rows(0)("District")       ' แขวง/ตำบล
+            End If
 
             '----- แสดงรายการ -----
             dt_items = BillItems(dt_bill.Rows(0)("SOInvID"))
@@ -286,8 +291,12 @@ Public Class FrmCustDetail
     End Sub
 
     Private Sub CmdPrint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdPrint.Click
+        If dt_bill Is Nothing Then
+            MsgBox("ไม่พบเลขที่ใบเสร็จ", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         Dim prdg As New PrintDialog
-        prdg.ShowDialog()
+        If prdg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         cryRpt.Load(Application.StartupPath + "\Report\POS_Slip.rpt")
         With crConnectionInfo
@@ -308,7 +317,7 @@ Public Class FrmCustDetail
 
         cryRpt.PrintOptions.PrinterName = prdg.PrinterSettings.PrinterName
 
-        ' Needs dt_bill from a bill search. Without one, Rows(0) fails.
+        ' dt_bill holds the searched bill (checked at the top).
         cryRpt.SetParameterValue("SOInvID", dt_bill.Rows(0)("SOInvID"))
         cryRpt.PrintToPrinter(1, False, 0, 0)
 

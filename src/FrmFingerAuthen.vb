@@ -267,10 +267,14 @@ Public Class FrmFingerAuthen
 
     Private Sub ZKFPEngX1_OnImageReceived(ByVal sender As Object, ByVal e As AxZKFPEngXControl.IZKFPEngXEvents_OnImageReceivedEvent) Handles ZKFPEngX1.OnImageReceived
         'PrintImageAt
-        Dim ScreenDC As Integer = Me.CreateGraphics.GetHdc.ToInt32
-        ' The image goes 5 pixels below the status label, which matches the form height set in
-        ' Load.
-        ZKFPEngX1.PrintImageAt(ScreenDC, LblStatus.Left, LblStatus.Top + LblStatus.Height + 5, ZKFPEngX1.ImageWidth, ZKFPEngX1.ImageHeight)
+        ' The device context is released and the Graphics disposed once the image is drawn.
+        Using G As Graphics = Me.CreateGraphics
+            Dim ScreenDC As Integer = G.GetHdc.ToInt32
+            ' The image goes 5 pixels below the status label, which matches the form height set in
+            ' Load.
+            ZKFPEngX1.PrintImageAt(ScreenDC, LblStatus.Left, LblStatus.Top + LblStatus.Height + 5, ZKFPEngX1.ImageWidth, ZKFPEngX1.ImageHeight)
+            G.ReleaseHdc()
+        End Using
     End Sub
 
     Private Sub FrmFingerAuthen_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

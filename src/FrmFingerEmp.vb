@@ -127,6 +127,9 @@ Public Class FrmFingerEmp
             End If
 
             LblFullName.Text = "***New***"
+            ' Until Payroll has the employee, the fingers are kept under the number typed.
+            mEmpNo = EmpNo
+            mEmpID = CLng(EmpNo)
         Else
             LblFullName.Text = dt_emp_data.Rows(0).Item("FirstName") & " " & dt_emp_data.Rows(0).Item("LastName")
             mEmpNo = CStr(dt_emp_data.Rows(0).Item("EmpNo"))
@@ -240,7 +243,7 @@ Public Class FrmFingerEmp
     End Sub
 
     Private Sub FrmFingerEmp_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        If ConnERP.State = ConnectionState.Open Then
+        If ConnERP IsNot Nothing AndAlso ConnERP.State = ConnectionState.Open Then
             ConnERP.Close()
         End If
     End Sub

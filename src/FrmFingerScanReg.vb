@@ -34,13 +34,13 @@ Public Class FrmFingerScanReg
             Exit Sub
         End If
         ' Names go into slots 1 to N in row order, so slot 0 stays empty. Each cache entry is
-        ' added under the row's FingerNo, not under its position.
+        ' added under its slot, which identification hands back to index the names.
         FingerCount = 1
         ReDim FFingerNames(FingerCount)
         For Each R As DataRow In dtb.Rows
             ReDim Preserve FFingerNames(FingerCount)
             Dim str As String = R.Item("FingerTxt")
-            ZK.AddRegTemplateStrToFPCacheDB(fpcHandle, R.Item("FingerNo"), str)
+            ZK.AddRegTemplateStrToFPCacheDB(fpcHandle, FingerCount, str)
             FFingerNames(FingerCount) = R.Item("EmployeeRun")
             FingerCount = FingerCount + 1
         Next
@@ -177,9 +177,13 @@ Public Class FrmFingerScanReg
 
     Private Sub ZKFPEngX1_OnImageReceived(ByVal sender As Object, ByVal e As AxZKFPEngXControl.IZKFPEngXEvents_OnImageReceivedEvent) Handles ZKFPEngX1.OnImageReceived
         Dim LngHDC As Integer
-        LngHDC = Me.CreateGraphics.GetHdc.ToInt32
-        ' Draws the scan directly under the Preview label, at the sensor's native image size.
-        ZKFPEngX1.PrintImageAt(LngHDC, LblPreview.Left, LblPreview.Top + LblPreview.Height, ZKFPEngX1.ImageWidth, ZKFPEngX1.ImageHeight)
+        ' The device context is released and the Graphics disposed once the image is drawn.
+        Using G As Graphics = Me.CreateGraphics
+            LngHDC = G.GetHdc.ToInt32
+            ' Draws the scan directly under the Preview label, at the sensor's native image size.
+            ZKFPEngX1.PrintImageAt(LngHDC, LblPreview.Left, LblPreview.Top + LblPreview.Height, ZKFPEngX1.ImageWidth, ZKFPEngX1.ImageHeight)
+            G.ReleaseHdc()
+        End Using
     End Sub
 
     Private Sub CmdInit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdInit.Click

@@ -234,7 +234,7 @@ Public Class FrmICRecvGoods
         Dim params As String = "id=123&role=admin"
 
         ' Combine the URL and parameters
-        Dim url As String = "https://intranet.company.example/api/index.php" & "?"
+        Dim url As String = api_url & "?"
 
         ' Make the POST request and get the response
         url = url + params

@@ -147,8 +147,8 @@ Public Class FrmICRecvGoods_By_One
             fg(da.Rows.IndexOf(dr) + 1, "No") = da.Rows.IndexOf(dr) + 1
             fg(da.Rows.IndexOf(dr) + 1, "GoodID") = dr.Item("GoodID")
             fg(da.Rows.IndexOf(dr) + 1, "GoodCode") = "(" & dr.Item("GoodClassCode") & ") " & dr.Item("GoodCode") & " (" & dr.Item("GoodTypeName") & ") (" & dr.Item("GoodGradeCode") & ")"
-            fg(da.Rows.IndexOf(dr) + 1, "GoodQty") = Format(dr.Item("SumGoodQty2"), "#,##0")
-            fg(da.Rows.IndexOf(dr) + 1, "GoodUnit") = dr.Item("GoodUnitCode")
+            fg(da.Rows.IndexOf(dr) + 1, "Qty") = Format(dr.Item("SumGoodQty2"), "#,##0")
+            fg(da.Rows.IndexOf(dr) + 1, "Unit") = dr.Item("GoodUnitCode")
             fg(da.Rows.IndexOf(dr) + 1, "GoodUnitID") = dr.Item("GoodUnitID2")
             fg(da.Rows.IndexOf(dr) + 1, "GoodPrice") = Format(dr.Item("GoodPrice1"), "#,##0.00")
             ' DiscPer is a fraction, so 0.15 shows as "15 %".
@@ -159,7 +159,7 @@ Public Class FrmICRecvGoods_By_One
         Next
 
         ' Group -1 adds one grand-total row below the data, as set by SubtotalPosition above.
-        fg.Subtotal(C1.Win.C1FlexGrid.AggregateEnum.Sum, -1, "", "GoodQty", "Total")
+        fg.Subtotal(C1.Win.C1FlexGrid.AggregateEnum.Sum, -1, "", "Qty", "Total")
         fg.Subtotal(C1.Win.C1FlexGrid.AggregateEnum.Sum, -1, "", "GoodAmnt", "Total")
 
         fg.AutoSizeCols()
@@ -458,9 +458,9 @@ Public Class FrmICRecvGoods_By_One
     Private Sub FrmICRecvGoods_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         fgTrfItem.Rows.Count = 1
-        ' These names are the keys InsertToGrid writes to. GoodID and GoodUnitID stay hidden but
-        ' keep their values.
-        fgTrfItem.Cols.Count = 7
+        ' These names are the keys InsertToGrid and SearchTrfOutDoc write to. GoodID and GoodUnitID
+        ' stay hidden but keep their values.
+        fgTrfItem.Cols.Count = 10
         fgTrfItem.Cols(0).Name = "No"
         fgTrfItem.Cols(1).Name = "GoodID"
         fgTrfItem.Cols(2).Name = "GoodCode"
@@ -468,6 +468,9 @@ Public Class FrmICRecvGoods_By_One
         fgTrfItem.Cols(4).Name = "Qty"
         fgTrfItem.Cols(5).Name = "Unit"
         fgTrfItem.Cols(6).Name = "GoodUnitID"
+        fgTrfItem.Cols(7).Name = "GoodPrice"
+        fgTrfItem.Cols(8).Name = "Disc"
+        fgTrfItem.Cols(9).Name = "GoodAmnt"
         fgTrfItem.Cols("GoodID").Visible = False
         fgTrfItem.Cols("GoodUnitID").Visible = False
 

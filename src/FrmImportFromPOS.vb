@@ -14,15 +14,15 @@ Public Class FrmImportFromPOS
 
 
     ''' <summary>
-    ''' Next header ID is the highest SOInvID plus one, read on the back-office connection; an empty
-    ''' table gives 1, and a highest ID of 41 gives 42.
+    ''' Next header ID is the highest DocID plus one, read from the SOInvHD the import writes
+    ''' (ConnPOS); an empty table gives 1, and a highest ID of 41 gives 42.
     ''' </summary>
     Private Function GetNewSOInvID() As Long
         Dim Cmd As New SqlCommand
         Dim NewID As Long
 
-        Cmd.CommandText = "Select ISNULL(MAX(SOInvID),0) AS MaxID From SOInvHD"
-        Cmd.Connection = Conn
+        Cmd.CommandText = "Select ISNULL(MAX(DocID),0) AS MaxID From SOInvHD"
+        Cmd.Connection = ConnPOS
         NewID = Cmd.ExecuteScalar()
         NewID += 1
         Cmd.Dispose()
@@ -81,9 +81,11 @@ Public Class FrmImportFromPOS
         ProgressBar1.Value = 0
 
         For Each rc In dtbl.Rows
+            ' A receipt is skipped when the SOInvHD the import writes already holds its POS DocuID,
+            ' from an earlier run or from an earlier line of this receipt.
             Sql = "Select * From SOInvHD"
-            Sql &= " Where DocuNo='" & SqlText(rc("DocuID")) & "'"
-            dtbl2 = GetDataTable(Sql, Conn)
+            Sql &= " Where POS_DocID=" & rc("DocuID")
+            dtbl2 = GetDataTable(Sql, ConnPOS)
             If dtbl2.Rows.Count = 0 Then
                 NewID = GetNewSOInvID()
                 ' Kept for the stock rows written inside the line loop.

@@ -57,7 +57,8 @@ Public Class FrmOffline
     End Function
 
     Private Sub FrmOffline_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        ConnOffline.Close()
+        ' Nothing when the offline server could not be reached.
+        If ConnOffline IsNot Nothing Then ConnOffline.Close()
     End Sub
 
     Private Sub FrmOffline_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -192,8 +193,9 @@ Public Class FrmOffline
         Dim Da As SqlDataAdapter
 
         Sql = "SELECT * FROM SOInvHD"
+        ' Every sale of this branch not sent yet, whatever its date: OfflineSentDate marks what has
+        ' gone, and the form offers no date to choose.
         Sql = Sql & " WHERE BrchID=" & CurBranch
-        Sql = Sql & " AND DocuDate='2/16/2020'"
         Sql = Sql & " AND OfflineSentDate IS NULL"
         Sql = Sql & " ORDER BY SOInvID"
         SOTb = GetDataTable(Sql, ConnOffline)

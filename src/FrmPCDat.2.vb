@@ -61,7 +61,7 @@ Partial Public Class FrmPCDat
         For Each dr As DataRow In data_table.Rows
             Dim brch_id As String = dr("BrchID").ToString()
             Dim shift_id As String = dr("ShiftID").ToString()
-            Dim weekday_code As String = dr("Weekday").ToString()
+            Dim weekday_code As String = dr("WeekdayCode").ToString()
 
             ' Initialize nested dictionaries if they don't exist
             If Not brch_time_flat_data.ContainsKey(brch_id) Then
@@ -122,10 +122,6 @@ Partial Public Class FrmPCDat
             ' culture's calendar. The key, e.g. "2024-03-05", must match the date keys of
             ' scheduleData and scanData.
             Dim d_str As String = d.Year & d.ToString("-MM-dd")
-            ' This key is the English full day name, e.g. "Monday", fixed to en-US so it does not
-            ' change with the machine's culture. The lookup below keys the weekday level by this
-            ' name, not by the number used above.
-            Dim d_short_str As String = d.ToString("dddd", New CultureInfo("en-US"))
 
             ' --- A. Check Schedule (Did they work?) ---
             ' We need the specific Branch ID and ShiftID for this day from the schedule
@@ -203,7 +199,8 @@ Partial Public Class FrmPCDat
                 Dim brchCodeText As String = ""
 
                 ' Branch opening hours (Start1 - Stop3) of the default shift
-                Dim weekdayCode As String = CStr(Weekday(DateValue(d_str), FirstDayOfWeek.Sunday) - 1)
+                ' The weekday as GetBrchTimetable keys it: WeekdayCode, 0 = Sunday.
+                Dim weekdayCode As String = CStr(CInt(d.DayOfWeek))
                 If brchTimeData.ContainsKey(branchID) AndAlso
                     brchTimeData(branchID).ContainsKey("0") AndAlso
                     brchTimeData(branchID)("0").ContainsKey(weekdayCode) Then
@@ -239,8 +236,8 @@ Partial Public Class FrmPCDat
 
                 If brchTimeData.ContainsKey(branchID) AndAlso
                         brchTimeData(branchID).ContainsKey(lookupShift) AndAlso
-                        brchTimeData(branchID)(lookupShift).ContainsKey(d_short_str) Then
-                    Dim brchRecStart1 As String = brchTimeData(branchID)(lookupShift)(d_short_str).start1
+                        brchTimeData(branchID)(lookupShift).ContainsKey(weekdayCode) Then
+                    Dim brchRecStart1 As String = brchTimeData(branchID)(lookupShift)(weekdayCode).start1
                     If Not String.IsNullOrEmpty(brchRecStart1) Then
                         ' A start1 that does not parse sets starShiftHour to 0, replacing the
                         ' default of 10.
@@ -416,16 +413,18 @@ Partial Public Class FrmPCDat
         If dt_EmpChild.Rows.Count <> 0 Then 'Has child
             If CurEmpAdmin <> True Then '2013-12-28 Admin can see all, if not admin don't see it own PC but see only PChild
             End If
-            ' With child employees the combo stays hidden and both check-in buttons are disabled.
-            CmbEmployee.Visible = False
-            LblSelectPC.Visible = False
+            ' With child employees the combo (in the name's place) picks whose times are shown, for
+            ' any date, and both check-in buttons are disabled.
+            CmbEmployee.Visible = True
+            LblSelectPC.Visible = True
             CmbEmployee.DataSource = dt_EmpChild
             CmbEmployee.DisplayMember = "FirstName"
             CmbEmployee.ValueMember = "EmpID"
             ' Binding selects the first item, so the index is reset to show no selection.
             CmbEmployee.SelectedIndex = -1
-            LblFullName.Visible = True
+            LblFullName.Visible = False
             LblFullName.Text = CurEmpNo & " " & CurEmpName & " " & CurEmpLastName
+            DTChkDate.Enabled = True
             CmdChkTime.Enabled = False
             CmdFingerChkTime.Enabled = False
         Else
@@ -435,6 +434,11 @@ Partial Public Class FrmPCDat
             LblSelectPC.Visible = False
             CmdChkTime.Enabled = True
             CmdFingerChkTime.Enabled = True
+            ' The two buttons share one place: the fingerprint for an employee with one on file,
+            ' the plain button otherwise.
+            CmdChkTime.Visible = Not HasFinger
+            CmdFingerChkTime.Visible = HasFinger
+            CmbChooseDayType.Enabled = True
         End If
 
         Try
@@ -461,7 +465,7 @@ Partial Public Class FrmPCDat
         fgShowChkTime.Cols(1).Caption = "เวลาที่ลง"
         fgShowChkTime.Cols(2).Caption = "สาขา"
         fgShowChkTime.Cols(3).Caption = "กะทำงาน"
-        ' Both branches above hide CmbEmployee, so this always loads the current employee's times.
+        ' With staff the combo shows, and nothing is listed until an employee is chosen.
         If CmbEmployee.Visible = True Then
             If CmbEmployee.SelectedIndex <> -1 Then
                 LoadChkTime(DTChkDate.Value, CmbEmployee.SelectedValue)
@@ -534,6 +538,9 @@ Partial Public Class FrmPCDat
 
         ' Text was set to the server year just above, so Int reads a plain number.
         LoadCalendar(Int(CmbTimeTableYear.Text), CmbTimeTableMonth.SelectedIndex + 1)
+        CmbTimeTableYear.Enabled = True
+        CmbTimeTableMonth.Enabled = True
+        CmdShowTimeTable.Enabled = True
 
         '-------------------------------------------
         For Y As Integer = 0 To -1 Step -1
@@ -547,6 +554,290 @@ Partial Public Class FrmPCDat
 
         '------------------------------------------------------
     End Sub
+
+#Region "Handlers"
+    ''' <summary>
+    ''' The employee whose times the tabs show: the one chosen in CmbEmployee when the logged-in
+    ''' employee has staff (0 until one is chosen), otherwise the logged-in employee.
+    ''' </summary>
+    Private Function SelEmpID() As Long
+        If CmbEmployee.DataSource Is Nothing Then Return CurEmpID
+        Return If(CmbEmployee.SelectedIndex = -1, 0, CLng(CmbEmployee.SelectedValue))
+    End Function
+
+    ''' <summary>Runs a SELECT on Conn with its parameters given as name, value pairs.</summary>
+    Private Function GetParamTable(ByVal SQL As String, ByVal ParamArray NameValues() As Object) As DataTable
+        Dim DT As New DataTable
+        Dim da As New SqlClient.SqlDataAdapter(SQL, Conn)
+        For i As Integer = 0 To NameValues.Length - 1 Step 2
+            da.SelectCommand.Parameters.AddWithValue(NameValues(i), NameValues(i + 1))
+        Next
+        da.Fill(DT)
+        Return DT
+    End Function
+
+    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        ' The server's time read at Load plus the seconds counted since.
+        SecondCount += 1
+        LblServerTime.Text = ServerTime.AddSeconds(SecondCount)
+    End Sub
+
+    Private Sub FrmPCDat_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        ' The tabs fill the form below the name (91 pixels, as designed), and each tab's grid or
+        ' schedule, docked at the bottom, gains or loses what the tabs do against their designed 493.
+        Dim Grow As Integer = Me.ClientSize.Height - 91 - 493
+        Dim Designed As New Dictionary(Of Control, Integer) From {
+            {Panel1, 493}, {fgChkInShow, 286}, {fgShowChkTime, 255}, {fgShowSalDay, 240}, {C1SchedulePC, 397}}
+        For Each Ctl As Control In Designed.Keys
+            Ctl.Height = Math.Max(Designed(Ctl) + Grow, 0)
+        Next
+    End Sub
+
+    Private Sub CmbEmployee_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbEmployee.SelectionChangeCommitted, DTChkDate.ValueChanged
+        LoadChkTime(DTChkDate.Value, SelEmpID())
+    End Sub
+
+    Private Sub CmdChkTime_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdChkTime.Click
+        SaveChkTime(False)
+    End Sub
+
+    Private Sub CmdFingerChkTime_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdFingerChkTime.Click
+        ' The finger must be one of the employee's own in AMEmpFinger; FrmFingerAuthen says why not.
+        Dim FrmFinger As New FrmFingerAuthen
+        FrmFinger.mEmpID = CurEmpID
+        FrmFinger.FMatchType = 2
+        Select Case FrmFinger.ShowDialog()
+            Case DialogResult.OK
+                SaveChkTime(True)
+            Case DialogResult.Abort
+                MsgBox("ไม่พบเครื่องสแกนนิ้ว", MsgBoxStyle.Critical)
+        End Select
+        FrmFinger.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Records the server's time as a check time of the logged-in employee at this branch, in the
+    ''' chosen shift (0, the normal one, when none is chosen), and lists the day's check times.
+    ''' </summary>
+    Private Sub SaveChkTime(ByVal FingerFlag As Boolean)
+        Dim ChkNow As Date = GetServerTime()
+        Dim Cmd As New SqlClient.SqlCommand("INSERT INTO AMEmpChkTime (EmpID,ChkDate,ChkTime,BrchID,ShiftID,FingerFlag,ComName,SaveTime)" &
+            " VALUES (@EmpID,@ChkDate,@ChkTime,@BrchID,@ShiftID,@FingerFlag,@ComName,GETDATE())", Conn)
+        Cmd.Parameters.AddWithValue("@EmpID", CurEmpID)
+        Cmd.Parameters.AddWithValue("@ChkDate", ChkNow.Date)
+        Cmd.Parameters.AddWithValue("@ChkTime", New TimeSpan(ChkNow.Hour, ChkNow.Minute, ChkNow.Second))
+        Cmd.Parameters.AddWithValue("@BrchID", CurBranch)
+        Cmd.Parameters.AddWithValue("@ShiftID", If(CmbChooseDayType.SelectedIndex = -1, 0, CmbChooseDayType.SelectedValue))
+        Cmd.Parameters.AddWithValue("@FingerFlag", FingerFlag)
+        Cmd.Parameters.AddWithValue("@ComName", Strings.Left(GetComputerName, 50))
+        Cmd.ExecuteNonQuery()
+        LoadChkTime(ChkNow, CurEmpID)
+    End Sub
+
+    ''' <summary>
+    ''' A year's periods are its calendar months: the period combo lists them as "first - last
+    ''' day", and the hidden lists beside it hold the first and last dates at the same index.
+    ''' </summary>
+    Private Sub CmbYear_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbYear.SelectedIndexChanged, CmbChkInYear.SelectedIndexChanged
+        Dim Cmb As ComboBox = If(sender Is CmbYear, CmbPeriodDate, CmbChkInPeriod)
+        Dim LstStart As ListBox = If(sender Is CmbYear, LstStartDate, LstChkInStartDate)
+        Dim LstStop As ListBox = If(sender Is CmbYear, LstStopDate, LstChkInStopDate)
+        Cmb.Items.Clear()
+        LstStart.Items.Clear()
+        LstStop.Items.Clear()
+        For M As Integer = 1 To 12
+            Dim StartDate As New Date(CInt(CType(sender, ComboBox).SelectedItem), M, 1)
+            Dim StopDate As Date = StartDate.AddMonths(1).AddDays(-1)
+            Cmb.Items.Add(Format(StartDate, "dd/MM/yyyy") & " - " & Format(StopDate, "dd/MM/yyyy"))
+            LstStart.Items.Add(StartDate)
+            LstStop.Items.Add(StopDate)
+        Next
+        If sender Is CmbYear Then CmdShowSalDay.Enabled = False
+    End Sub
+
+    Private Sub CmbPeriodDate_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbPeriodDate.SelectionChangeCommitted
+        LstStartDate.SelectedIndex = CmbPeriodDate.SelectedIndex
+        LstStopDate.SelectedIndex = CmbPeriodDate.SelectedIndex
+        CmdShowSalDay.Enabled = True
+    End Sub
+
+    Private Sub CmdShowTimeTable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdShowTimeTable.Click
+        LoadCalendar(CInt(CmbTimeTableYear.Text), CmbTimeTableMonth.SelectedIndex + 1)
+    End Sub
+
+    ''' <summary>
+    ''' Fills the hourly grid for the chosen period from the employee's timetable (AMEmpTimeTable)
+    ''' and check times (AMEmpChkTime), keyed by date and EmpID as PopulateGridForEmployee reads them.
+    ''' </summary>
+    Private Sub CmdChkInShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdChkInShow.Click
+        If CmbChkInPeriod.SelectedIndex = -1 Then Exit Sub
+        Dim StartDate As Date = LstChkInStartDate.Items(CmbChkInPeriod.SelectedIndex)
+        Dim StopDate As Date = LstChkInStopDate.Items(CmbChkInPeriod.SelectedIndex)
+        Dim EmpID As String = SelEmpID().ToString()
+        Dim Schedule As New Dictionary(Of String, Dictionary(Of String, Dictionary(Of String, Object)))
+        Dim Scans As New Dictionary(Of String, Dictionary(Of String, List(Of ChkTimeRecord)))
+
+        For Each dr As DataRow In GetParamTable("Select AMEmpTimeTable.*,EMBrch.BrchCode From AMEmpTimeTable" &
+                " LEFT JOIN EMBrch ON AMEmpTimeTable.BrchID=EMBrch.BrchID" &
+                " Where EmpID=@EmpID AND WorkDate>=@StartDate AND WorkDate<@StopDate",
+                "@EmpID", EmpID, "@StartDate", StartDate, "@StopDate", StopDate.AddDays(1)).Rows
+            Dim Key As String = CDate(dr("WorkDate")).Year & CDate(dr("WorkDate")).ToString("-MM-dd")
+            Schedule(Key) = New Dictionary(Of String, Dictionary(Of String, Object)) From {{EmpID, New Dictionary(Of String, Object) From {
+                {"brchid", dr("BrchID").ToString()}, {"brchcode", dr("BrchCode").ToString()},
+                {"dayoff", dr("DayOff").ToString()}, {"leavetype", dr("LeaveType").ToString()}}}}
+        Next
+
+        For Each dr As DataRow In GetParamTable("Select AMEmpChkTime.*,EMBrch.BrchCode From AMEmpChkTime" &
+                " LEFT JOIN EMBrch ON AMEmpChkTime.BrchID=EMBrch.BrchID" &
+                " Where EmpID=@EmpID AND ChkDate>=@StartDate AND ChkDate<@StopDate Order By ChkDate,ChkTime",
+                "@EmpID", EmpID, "@StartDate", StartDate, "@StopDate", StopDate.AddDays(1)).Rows
+            Dim Key As String = CDate(dr("ChkDate")).Year & CDate(dr("ChkDate")).ToString("-MM-dd")
+            If Not Scans.ContainsKey(Key) Then Scans(Key) = New Dictionary(Of String, List(Of ChkTimeRecord)) From {{EmpID, New List(Of ChkTimeRecord)}}
+            Dim Rec As New ChkTimeRecord()
+            Rec.brchcode = dr("BrchCode").ToString()
+            Rec.chktime = CType(dr("ChkTime"), TimeSpan).ToString("hh\:mm\:ss")
+            Rec.shiftid = dr("ShiftID").ToString()
+            Scans(Key)(EmpID).Add(Rec)
+        Next
+
+        SetupFlexGrid()
+        PopulateGridForEmployee(Schedule, Scans, GetBrchTimetable(), StartDate.ToString(), StopDate.ToString(), EmpID)
+    End Sub
+
+    ''' <summary>
+    ''' Lists in fgShowSalDay each day of the chosen period with a timetable entry or a check time:
+    ''' the branch and shift (as planned, else as checked in), the first and last check time and,
+    ''' against the branch's hours for that shift and weekday, the minutes of DayMinutes; or the
+    ''' day off, the leave, or "ขาด" for a past working day without a check time. Below go the
+    ''' totals and, per kind of leave, the year's right (AMEmpLeaveRight), the days used up to the
+    ''' period's end (a day off counts as วันหยุดประจำ) and the days left.
+    ''' </summary>
+    Private Sub CmdShowSalDay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdShowSalDay.Click
+        Dim StartDate As Date = LstStartDate.SelectedItem
+        Dim StopDate As Date = LstStopDate.SelectedItem
+        Dim EmpID As Long = SelEmpID()
+        Dim BrchTime = GetBrchTimetable()
+        Dim ServerDate As Date = GetServerTime().Date
+        Dim DTPlan As DataTable = GetParamTable("Select AMEmpTimeTable.*,EMBrch.BrchCode,AMEmpShift.ShiftName From AMEmpTimeTable" &
+            " LEFT JOIN EMBrch ON AMEmpTimeTable.BrchID=EMBrch.BrchID LEFT JOIN AMEmpShift ON AMEmpTimeTable.ShiftID=AMEmpShift.ShiftID" &
+            " Where EmpID=@EmpID AND WorkDate>=@StartDate AND WorkDate<@StopDate",
+            "@EmpID", EmpID, "@StartDate", New Date(StartDate.Year, 1, 1), "@StopDate", StopDate.AddDays(1))
+        Dim DTChk As DataTable = GetParamTable("Select AMEmpChkTime.*,EMBrch.BrchCode,AMEmpShift.ShiftName From AMEmpChkTime" &
+            " LEFT JOIN EMBrch ON AMEmpChkTime.BrchID=EMBrch.BrchID LEFT JOIN AMEmpShift ON AMEmpChkTime.ShiftID=AMEmpShift.ShiftID" &
+            " Where EmpID=@EmpID AND ChkDate>=@StartDate AND ChkDate<@StopDate Order By ChkDate,ChkTime",
+            "@EmpID", EmpID, "@StartDate", StartDate, "@StopDate", StopDate.AddDays(1))
+        Dim Totals(3) As Integer
+        Dim MinuteCols() As String = {"Late", "OutEarly", "OTCut", "OTAct"}
+
+        fgShowSalDay.Rows.Count = 1
+        Dim D As Date = StartDate
+        Do While D <= StopDate
+            Dim Plan As DataRow = Nothing
+            Dim DayChk As New List(Of DataRow)
+            For Each dr As DataRow In DTPlan.Rows
+                If CDate(dr("WorkDate")).Date = D Then Plan = dr
+            Next
+            For Each dr As DataRow In DTChk.Rows
+                If CDate(dr("ChkDate")).Date = D Then DayChk.Add(dr)
+            Next
+            If Plan IsNot Nothing OrElse DayChk.Count > 0 Then
+                Dim r As Integer = fgShowSalDay.Rows.Count
+                fgShowSalDay.Rows.Add()
+                Dim Leave As String = If(Plan Is Nothing, "", Plan("LeaveType").ToString())
+                Dim DayOff As Boolean = Plan IsNot Nothing AndAlso Plan("DayOff").Equals(True)
+                If Plan Is Nothing Then Plan = DayChk(0)
+                fgShowSalDay(r, "Weekday") = WeekdayName(Weekday(D), True)
+                fgShowSalDay(r, "ChkDate") = Format(D, "dd/MM/yyyy")
+                fgShowSalDay(r, "ChkBrch") = If(DayChk.Count > 0, DayChk(0), Plan)("BrchCode").ToString()
+                fgShowSalDay(r, "DayType") = Plan("ShiftName").ToString()
+                If Leave <> "" Then
+                    fgShowSalDay(r, "Absent") = "ลา: " & Leave
+                ElseIf DayOff Then
+                    fgShowSalDay(r, "Absent") = "วันหยุด"
+                ElseIf DayChk.Count = 0 AndAlso D < ServerDate Then
+                    fgShowSalDay(r, "Absent") = "ขาด"
+                End If
+
+                If DayChk.Count > 0 Then
+                    Dim ChkIn As TimeSpan = DayChk(0)("ChkTime")
+                    Dim ChkOut As TimeSpan = DayChk(DayChk.Count - 1)("ChkTime")
+                    fgShowSalDay(r, "ChkIn") = ChkIn.ToString("hh\:mm")
+                    fgShowSalDay.SetCellStyle(r, fgShowSalDay.Cols("ChkIn").Index, fgShowSalDay.Styles("ChkTime"))
+                    If DayChk.Count > 1 Then
+                        fgShowSalDay(r, "ChkOut") = ChkOut.ToString("hh\:mm")
+                        fgShowSalDay.SetCellStyle(r, fgShowSalDay.Cols("ChkOut").Index, fgShowSalDay.Styles("ChkTime"))
+                    End If
+
+                    ' The branch's hours for the shift (else the normal shift 0) and weekday.
+                    Dim BrchID As String = Plan("BrchID").ToString()
+                    Dim Shift As String = Plan("ShiftID").ToString()
+                    Dim WeekdayCode As String = CStr(CInt(D.DayOfWeek))
+                    If BrchTime.ContainsKey(BrchID) AndAlso Not BrchTime(BrchID).ContainsKey(Shift) Then Shift = "0"
+                    If Leave = "" AndAlso Not DayOff AndAlso BrchTime.ContainsKey(BrchID) AndAlso BrchTime(BrchID).ContainsKey(Shift) AndAlso
+                            BrchTime(BrchID)(Shift).ContainsKey(WeekdayCode) AndAlso BrchTime(BrchID)(Shift)(WeekdayCode).start1 <> "" Then
+                        Dim Minutes() As Integer = DayMinutes(Int(ChkIn.TotalMinutes), If(DayChk.Count > 1, Int(ChkOut.TotalMinutes), -1), BrchTime(BrchID)(Shift)(WeekdayCode))
+                        For i As Integer = 0 To 3
+                            Totals(i) += Minutes(i)
+                            If Minutes(i) > 0 Then fgShowSalDay(r, MinuteCols(i)) = Minutes(i)
+                            If i < 2 AndAlso Minutes(i) > 0 Then fgShowSalDay.SetCellStyle(r, fgShowSalDay.Cols(MinuteCols(i)).Index, fgShowSalDay.Styles("Late"))
+                        Next
+                    End If
+                End If
+            End If
+            D = D.AddDays(1)
+        Loop
+        fgShowSalDay.AutoSizeCols()
+        LblInLateTotal.Text = Totals(0)
+        LblOutEarlyTotal.Text = Totals(1)
+        LblOTTotal.Text = Format(Totals(3) / 60, "0.00")
+
+        Dim LeaveLabels As New Dictionary(Of String, Label()) From {
+            {"ลาป่วย", {Lbl_sick_day, Lbl_sick_day_use, Lbl_sick_day_bal}}, {"ลากิจ", {Lbl_lea_day, Lbl_lea_day_use, Lbl_lea_day_bal}},
+            {"วันหยุดพักร้อน", {Lbl_vac_day, Lbl_vac_day_use, Lbl_vac_day_bal}}, {"วันหยุดประเพณี", {Lbl_hol_day, Lbl_hol_day_use, Lbl_hol_day_bal}},
+            {"วันหยุดประจำ", {Lbl_off_day, Lbl_off_day_use, Lbl_off_day_bal}}}
+        Dim DTRight As DataTable = GetParamTable("Select LeaveType,RightDays From AMEmpLeaveRight Where EmpID=@EmpID AND LeaveYear=@LeaveYear",
+            "@EmpID", EmpID, "@LeaveYear", StartDate.Year)
+        For Each Kind As String In LeaveLabels.Keys
+            Dim RightDays As Decimal = 0
+            Dim Used As Integer = 0
+            For Each dr As DataRow In DTRight.Rows
+                If dr("LeaveType").ToString() = Kind Then RightDays = CDec(dr("RightDays"))
+            Next
+            For Each dr As DataRow In DTPlan.Rows
+                If If(dr("LeaveType").ToString() <> "", dr("LeaveType").ToString(), If(dr("DayOff").Equals(True), "วันหยุดประจำ", "")) = Kind Then Used += 1
+            Next
+            LeaveLabels(Kind)(0).Text = RightDays.ToString("0.##")
+            LeaveLabels(Kind)(1).Text = Used
+            LeaveLabels(Kind)(2).Text = (RightDays - Used).ToString("0.##")
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' One day's minutes {late, leaving early, OT cut, OT worked} against the branch's hours Rec,
+    ''' from the day's check-in and check-out in minutes (OutMin -1 when there is no check-out).
+    ''' Late counts from Start1 and early up to the last Stop, each only when more than its
+    ''' allowance (InLateAllow, OutEarlyAllow). Being late or leaving early by at least its
+    ''' CutOTBegin cuts OT by the CutOTInterval blocks it starts. OT is the time after the last Stop
+    ''' less the cut. E.g. 10:00-22:00, allowances 5/0, cuts 15+30/1+30: in 10:20 is 20 late and
+    ''' cuts 30; out 21:30 is 30 early and cuts 30; out 23:40 with no cut is 100 OT.
+    ''' </summary>
+    Private Shared Function DayMinutes(ByVal InMin As Integer, ByVal OutMin As Integer, ByVal Rec As BrchTimeRecord) As Integer()
+        Dim StartMin As Integer = TimeSpan.Parse(Rec.start1).TotalMinutes
+        Dim StopMin As Integer = TimeSpan.Parse(If(Rec.stop3 <> "", Rec.stop3, If(Rec.stop2 <> "", Rec.stop2, Rec.stop1))).TotalMinutes
+        Dim Late As Integer = InMin - StartMin
+        If Late <= Val(Rec.inlate_allow) Then Late = 0
+        Dim Early As Integer = If(OutMin < 0, 0, StopMin - OutMin)
+        If Early <= Val(Rec.outearly_allow) Then Early = 0
+        Dim Cut As Integer = OTCut(Late, Rec.inlate_cut_ot_begin, Rec.inlate_cut_ot_interval) +
+            OTCut(Early, Rec.outearly_cut_ot_begin, Rec.outearly_cut_ot_interval)
+        Return New Integer() {Late, Early, Cut, Math.Max(OutMin - StopMin - Cut, 0)}
+    End Function
+
+    Private Shared Function OTCut(ByVal Minutes As Integer, ByVal CutBegin As String, ByVal CutInterval As String) As Integer
+        If Minutes = 0 OrElse Minutes < Val(CutBegin) OrElse Val(CutInterval) <= 0 Then Return 0
+        Return Math.Ceiling(Minutes / Val(CutInterval)) * Val(CutInterval)
+    End Function
+#End Region
 
 End Class
 End Namespace

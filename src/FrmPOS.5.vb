@@ -79,7 +79,8 @@ Partial Public Class FrmPOS
             End If
         Else
             SO.PaymentID(0) = 1
-            SO.PaymentAmnt(0) = SO.NetBill
+            ' The cash line is the amount due, after the rounding, as the bill's NetAmnt.
+            SO.PaymentAmnt(0) = SO.NetBill - SO.RoundingAmnt
             SO.PaymentRefNo(0) = ""
         End If
 
@@ -379,7 +380,7 @@ Partial Public Class FrmPOS
             sSQL += ",NULL"                                 'GPRate
             sSQL += ",NULL"                               'GPRateEx
             sSQL += ",NULL"                             'NetforGP
-            sSQL &= "," & IIf(Me.fgSaleRow(i, "FromPrice").ToString = "Camp", Me.fgSaleRow(i, "SetPriceID"), 0)                        'Camp
+            sSQL &= "," & IIf(Convert.ToString(Me.fgSaleRow(i, "FromPrice")) = "Camp", Me.fgSaleRow(i, "SetPriceID"), 0)                        'Camp
             sSQL &= "," & Me.fgSaleRow(i, "CutBrchID")                'CutBrchID
             If Me.fgSaleRow(i, "CutBrchID") <> PublicVar.CurBranch Then
                 sSQL += ",'P'"                               'ShipFlag

@@ -18,8 +18,9 @@ Partial Public Class FrmPOS
         If POSOpt.SelfCashier Then
             Dim tfrm As New FrmPOSPaidEDC
             tfrm.NetAmnt = CDec(SO.NetBill)
-            tfrm.OnTopRound = CDec(0)
-            tfrm.RoundAmnt = 0
+            ' The terminal charges the bill less its rounding, the NetAmnt written below.
+            tfrm.OnTopRound = CDec(POSOpt.OnTopRound)
+            tfrm.RoundAmnt = CDec(SO.RoundingAmnt)
             tfrm.ShowDialog()
             If tfrm.DialogResult = DialogResult.OK Then
                 SO.CashAmnt = tfrm.CashRecv
@@ -43,6 +44,8 @@ Partial Public Class FrmPOS
             SO.PaymentID(0) = 1
             SO.PaymentAmnt(0) = SO.NetBill
             SO.PaymentRefNo(0) = ""
+            ' The one payment line has no terminal result: its EDC columns are written empty.
+            SO.PaymentEDCParam = New HypercomResult() {New HypercomResult}
         End If
 
         tSOInvID = CInt(GetNewSOInvID())
@@ -375,7 +378,7 @@ Partial Public Class FrmPOS
             tSQL &= ",NULL"   'GPRate
             tSQL &= ",NULL"   'GPRateEx
             tSQL &= ",NULL"   'NetforGP
-            tSQL &= "," & IIf(fgSaleRow(i, "FromPrice").ToString = "Camp", fgSaleRow(i, "SetPriceID"), 0)   'SetPriceID
+            tSQL &= "," & IIf(SqlText(fgSaleRow(i, "FromPrice")) = "Camp", fgSaleRow(i, "SetPriceID"), 0)   'SetPriceID
             tSQL &= "," & fgSaleRow(i, "CutBrchID")           'CutBrchID
             If fgSaleRow(i, "CutBrchID") <> PublicVar.CurBranch Then
                 tSQL &= ",'P'"           'ShipFlag Dummy to get Order
@@ -558,6 +561,17 @@ Partial Public Class FrmPOS
             frmShP.DocuID = tSOInvID
             frmShP.StartPosition = FormStartPosition.CenterScreen
             frmShP.ShowDialog(Me)
+        End If
+
+        ' The shipping report is made ready but not shown.
+        If POSOpt.Print_Shipping Then
+            Dim F2 As New FrmShowReport
+            F2.RptName = "Shipping"
+            F2.DocuID = tSOInvID
+            F2.StartPosition = FormStartPosition.CenterScreen
+        End If
+
+        If POSOpt.Send_SMS Then
         End If
 
         tCmd.Dispose()

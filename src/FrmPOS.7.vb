@@ -23,7 +23,7 @@ Partial Public Class FrmPOS
         dt = GetDataTable(Str, Conn)
 
         If dt.Rows.Count > 0 Then
-            ret = dt.Rows(r.Next(0, dt.Rows.Count - 1))("CouponCode")
+            ret = dt.Rows(r.Next(0, dt.Rows.Count))("CouponCode")
         End If
 
         dt.Dispose()
@@ -397,8 +397,6 @@ Partial Public Class FrmPOS
                     ConfigFile.SetKeyValue(PublicVar.ConfigProfile, "print_slip_name", Printer_Slip_Name)
                     ConfigFile.Save(f)
                 End If
-                Dim frmExt = New FrmPOS_Ext
-                frmExt.WindowState = FormWindowState.Maximized
             End If
 
             ConfigFile = Nothing
@@ -411,6 +409,11 @@ Partial Public Class FrmPOS
         Else
             ToolStripInvIssue.Visible = False
         End If
+
+        ' The customer display shows this screen's net amount.
+        Dim frmExt = New FrmPOS_Ext
+        frmExt.WindowState = FormWindowState.Maximized
+        frmExt.Follow(LblNetSale, Me)
 
         Call Setgrid()
         Call ClearScreen()
@@ -468,8 +471,12 @@ Partial Public Class FrmPOS
             Exit Sub
         End If
 
-        FrmPOSPaid.NetAmnt = SO.Netsale
-        FrmPOSPaid.ShowDialog()
+        ' A new dialog each time, so that its Load shows this bill's amount due after the bill
+        ' discount and the rounding.
+        Dim Paid As New FrmPOSPaid
+        Paid.NetAmnt = SO.NetBill
+        Paid.RoundAmnt = SO.RoundingAmnt
+        Paid.ShowDialog()
     End Sub
 
     Private Sub CmdMember_Click(sender As Object, e As EventArgs) Handles CmdMember.Click

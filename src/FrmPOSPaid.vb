@@ -51,6 +51,10 @@ Public Class FrmPOSPaid
         TxtPayCash.Focus()
     End Sub
 
+    Private Sub ToolStripCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripCancel.Click
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+    End Sub
+
     Private Sub ToolStripFinish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripFinish.Click
         CalPaid()
         Me.DialogResult = Windows.Forms.DialogResult.OK

@@ -270,6 +270,7 @@ Partial Class FrmPOSPaidEDC
         Me.Controls.Add(Me.LblNetAmnt)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.ToolStrip1)
+        Me.KeyPreview = True
         Me.Name = "FrmPOSPaidEDC"
         Me.Text = "FrmPOSPaidEDC"
         Me.ToolStrip1.ResumeLayout(False)

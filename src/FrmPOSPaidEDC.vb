@@ -366,7 +366,7 @@ Public Class FrmPOSPaidEDC
                                 "Text : " & SafeText(r.ResponseText), _
                                 "KBank EDC", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
-            Case HypercomFinalStatus.UserCancelled
+            Case HypercomFinalStatus.Cancelled
                 MessageBox.Show("ลูกค้ายกเลิกรายการที่เครื่อง EDC" & vbCrLf & _
                                 "Code : " & SafeText(r.ResponseCode) & vbCrLf & _
                                 "Text : " & SafeText(r.ResponseText), _
@@ -906,6 +906,18 @@ Public Class FrmPOSPaidEDC
         PaymentEDCParam(0) = r
 
         DialogResult = Windows.Forms.DialogResult.OK
+    End Sub
+
+    ''' <summary>
+    ''' Cancel(ESC) closes the form with DialogResult Cancel, so nothing is saved; OnFormClosing keeps it
+    ''' open while the terminal works.
+    ''' </summary>
+    Private Sub ToolStripCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripCancel.Click
+        DialogResult = Windows.Forms.DialogResult.Cancel
+    End Sub
+
+    Private Sub FrmPOSPaidEDC_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+        If e.KeyCode = Keys.Escape Then ToolStripCancel.PerformClick()
     End Sub
 
     Private Sub CmdPortRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdPortRefresh.Click

@@ -52,8 +52,8 @@ Public Class FrmPOSPaidNew
             totalAmnt += CDbl(fgPayment(rowIdx, "PaidAmount"))
             If fgPayment(rowIdx, "isCash") Then
                 CashAmnt += CDbl(fgPayment(rowIdx, "PaidAmount"))
-            ElseIf fgPayment(rowIdx, "PaymentID") = 0 Then
-                ''Coupon
+            ElseIf fgPayment(rowIdx, "PointRedeemFlag") Then
+                ' Points redeemed as baht are kept as the bill's coupon amount.
                 CouponRecv += CDbl(fgPayment(rowIdx, "PaidAmount"))
             End If
         Next
@@ -75,6 +75,9 @@ Public Class FrmPOSPaidNew
         End If
 
         LblChangeAmnt.Text = Format(CashChange, "#,##0.00")
+        ' Finish is enabled only when the payment lines cover the amount due and the cash can pay
+        ' the change.
+        CmdFinish.Enabled = totalAmnt >= NetAmnt - RoundAmnt AndAlso CashChange >= 0
         Return totalAmnt
     End Function
     Private Sub LoadPaymentType(ByVal cmb As ComboBox)
@@ -98,9 +101,13 @@ Public Class FrmPOSPaidNew
                 ' Escape hides the form without setting DialogResult.
                 Me.Hide()
             Case Keys.F10
-                CalPaid()
-                Me.DialogResult = Windows.Forms.DialogResult.OK
+                ' F10 finishes as the Finish button does, and only when it may.
+                If CmdFinish.Enabled Then CmdFinish_Click(sender, e)
         End Select
+    End Sub
+
+    Private Sub ToolStripCancel_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripCancel.Click
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
     Private Sub FrmPOSPaidNew_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
@@ -139,9 +146,7 @@ Public Class FrmPOSPaidNew
     End Sub
 
     Private Sub ToolStripFinish_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripFinish.Click
-        CalPaid()
-
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        If CmdFinish.Enabled Then CmdFinish_Click(sender, e)
     End Sub
 
     Private Sub CmdFinish_Click(sender As System.Object, e As System.EventArgs) Handles CmdFinish.Click
@@ -150,8 +155,6 @@ Public Class FrmPOSPaidNew
         Dim totalAmnt As Single
 
         totalAmnt = CalGrid()
-        ' The total is checked again here because deleting a row recalculates the grid but does
-        ' not update the Finish button's enabled state.
         If totalAmnt < NetAmnt - RoundAmnt Then
             MsgBox("ยอดรับเงินไม่เพียงพอกับยอดค่าสินค้า", MsgBoxStyle.Critical)
             Exit Sub
@@ -231,9 +234,9 @@ Public Class FrmPOSPaidNew
 
         RedeemTHB = 0
         PayCode = ""
-        ' The channel with PaymentID 0 opens the member redeem dialog and starts with the redeemed
-        ' baht. Every other channel starts at 0 and is typed into the grid.
-        If CmbPaymentType.SelectedValue = 0 Then
+        ' The points channel (PointRedeemFlag) opens the member redeem dialog and starts with the
+        ' redeemed baht. Every other channel starts at 0 and is typed into the grid.
+        If dt_payment.Rows(CmbPaymentType.SelectedIndex)("PointRedeemFlag") Then
             ' Redemption is refused when the goods total, before rounding, is below
             ' MinNetSalesRedeem.
             If NetAmnt < MinNetSalesRedeem Then
@@ -276,23 +279,7 @@ Public Class FrmPOSPaidNew
             End If
         End If
 
-        Dim ChangeAmnt As Single
-        ChangeAmnt = CalGrid()
-
-        LblTotalPaid.Text = Format(ChangeAmnt, "#,##0.00")
-
-        ' Finish is enabled only when the payment lines cover the amount due and the cash can pay
-        ' the change.
-        If ChangeAmnt < NetAmnt - RoundAmnt Then
-            CmdFinish.Enabled = False
-        Else
-            If CashChange < 0 Then
-                CmdFinish.Enabled = False
-            Else
-                CmdFinish.Enabled = True
-            End If
-        End If
-
+        CalGrid()
         fgPayment.AutoSizeCols()
     End Sub
 

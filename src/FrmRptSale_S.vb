@@ -75,9 +75,9 @@ Public Class FrmRptSale_S
         Sql &= " INNER JOIN SOInvDT ON SOInvHD.SOInvID=SOInvDT.SOInvID"
         Sql &= " INNER JOIN "
         ' The bill discount and rounding sums are taken per DocuType for the same day and branch,
-        ' so each group carries one value. Net is then NetSale minus both, e.g. 1,000.00 - 50.00 -
-        ' 0.25 = 949.75.
-        Sql &= "                (SELECT SOInvHD_1.DocuType , SUM(SOInvHD_1.BillDiscAmnt) AS SumBillDisc ,Sum(SOInvHD_1.RoundingAmnt) AS SumRounding"
+        ' signed like the lines, so each group carries one value. Net is then NetSale minus both,
+        ' e.g. 1,000.00 - 50.00 - 0.25 = 949.75, and a return's -290.00 less -10.00 is -280.00.
+        Sql &= "                (SELECT SOInvHD_1.DocuType , SUM(SOInvHD_1.BillDiscAmnt * SOInvHD_1.Sign) AS SumBillDisc ,Sum(SOInvHD_1.RoundingAmnt * SOInvHD_1.Sign) AS SumRounding"
         Sql &= "                 From SOInvHD AS SOInvHD_1"
         Sql &= "                 WHERE SOInvHD_1.Docudate='" & SaleDate.Month & "/" & SaleDate.Day & "/" & SaleDate.Year & "'"
         Sql &= "                 AND SOInvHD_1.BrchID=" & BrchID
@@ -181,16 +181,16 @@ Public Class FrmRptSale_S
         ' filters on SOInvHD.BrchID. Keep both in mind when changing the branch rule.
         Sql &= " INNER JOIN EMInve ON SOInvDT.InveID=EMInve.InveID"
         Sql &= " INNER JOIN EMBrch ON EMInve.BrchID=EMBrch.BrchID"
-        ' The derived table sums rounding and bill discount per DocuDate across all document
-        ' types. Every DocuType row of one date is therefore joined to the same day-wide totals.
-        Sql &= " INNER JOIN (SELECT SOInvHD_1.DocuDate,SUM(SOInvHD_1.RoundingAmnt) AS RoundingAmnt"
-        Sql &= "             ,Sum(SOInvHD_1.BillDiscAmnt) AS BillDiscAmnt"
+        ' The derived table sums rounding and bill discount per DocuDate and DocuType, signed like
+        ' the lines, so each row subtracts only its own type's bill amounts.
+        Sql &= " INNER JOIN (SELECT SOInvHD_1.DocuDate,SOInvHD_1.DocuType,SUM(SOInvHD_1.RoundingAmnt * SOInvHD_1.Sign) AS RoundingAmnt"
+        Sql &= "             ,Sum(SOInvHD_1.BillDiscAmnt * SOInvHD_1.Sign) AS BillDiscAmnt"
         Sql &= "             FROM SOInvHD AS SOInvHD_1"
         Sql &= "             WHERE YEAR(SOInvHD_1.DocuDate)=" & Year.ToString
         Sql &= "             AND MONTH(SOInvHD_1.DocuDate)=" & Month.ToString
         Sql &= "             AND SOInvHD_1.BrchID=" & BrchID.ToString
-        Sql &= "             GROUP BY SOInvHD_1.DocuDate"
-        Sql &= " ) AS tblBillDisc ON SOInvHD.DocuDate=tblBillDisc.DocuDate"
+        Sql &= "             GROUP BY SOInvHD_1.DocuDate,SOInvHD_1.DocuType"
+        Sql &= " ) AS tblBillDisc ON SOInvHD.DocuDate=tblBillDisc.DocuDate AND SOInvHD.DocuType=tblBillDisc.DocuType"
         Sql &= " Where YEAR(SOInvHD.DocuDate)=" & Year.ToString
         Sql &= " AND MONTH(SOInvHD.DocuDate)=" & Month.ToString
         Sql &= " AND EMBrch.BrchID=" & BrchID.ToString
@@ -215,11 +215,12 @@ Public Class FrmRptSale_S
             End If
         Next
         fg.AutoSizeCols()
-        Sql = "SELECT SOInvHD.Docutype, SUM(SOInvDT.GoodQty2* SOInvHD.Sign) AS SumQty, SUM(SOInvDT.GoodAmnt* SOInvHD.Sign) AS SumNetSale"
+        ' The summary's net, like the grid's, is less the type's signed bill discount and rounding.
+        Sql = "SELECT SOInvHD.Docutype, SUM(SOInvDT.GoodQty2* SOInvHD.Sign) AS SumQty, SUM(SOInvDT.GoodAmnt* SOInvHD.Sign) - tblBillDisc.BillDiscAmnt - tblBillDisc.RoundingAmnt AS SumNetSale"
         Sql &= ", SUM(SOInvDT.GoodPrice2 * SOInvHD.Sign) AS SumRetail FROM SOInvHD"
         Sql &= " INNER JOIN SOInvDT ON SOInvHD.SOInvID = SOInvDT.SOInvID"
-        Sql &= " INNER JOIN (SELECT SOInvHD_1.DocuType,SUM(SOInvHD_1.RoundingAmnt) AS RoundingAmnt"
-        Sql &= "             ,Sum(SOInvHD_1.BillDiscAmnt) AS BillDiscAmnt"
+        Sql &= " INNER JOIN (SELECT SOInvHD_1.DocuType,SUM(SOInvHD_1.RoundingAmnt * SOInvHD_1.Sign) AS RoundingAmnt"
+        Sql &= "             ,Sum(SOInvHD_1.BillDiscAmnt * SOInvHD_1.Sign) AS BillDiscAmnt"
         Sql &= "             FROM SOInvHD AS SOInvHD_1"
         Sql &= "             WHERE YEAR(SOInvHD_1.DocuDate)=" & Year.ToString
         Sql &= "             AND MONTH(SOInvHD_1.DocuDate)=" & Month.ToString
@@ -229,7 +230,7 @@ Public Class FrmRptSale_S
         Sql &= " Where YEAR(SOInvHD.DocuDate)=" & Year.ToString
         Sql &= " AND MONTH(SOInvHD.DocuDate)=" & Month.ToString
         Sql &= " AND SOInvHD.BrchID=" & BrchID.ToString
-        Sql &= " GROUP BY SOInvHD.Docutype"
+        Sql &= " GROUP BY SOInvHD.Docutype,tblBillDisc.BillDiscAmnt,tblBillDisc.RoundingAmnt"
         Sql &= " ORDER BY SOInvHD.Docutype"
         Dt = PublicVar.GetDataTable(Sql, PublicVar.Conn)
         ' Clearing first means a type with no rows this month shows blank rather than the last
@@ -509,9 +510,10 @@ Public Class FrmRptSale_S
 
     Private Sub CmdPrintDaily_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdPrintDaily.Click
         Dim FrmPre As FrmShowReport
+        ' The preview shows the same _S slip layout that the print sends to the slip printer.
         If ChkDailyPreview.Checked = True Then
             FrmPre = New FrmShowReport
-            FrmPre.RptName = "RptSaleDaily"
+            FrmPre.RptName = "RptSaleDaily_S"
             FrmPre.RptBrchID = PublicVar.CurBranch
             FrmPre.StartDate = DTSaleDate.Value
             FrmPre.StartPosition = FormStartPosition.CenterScreen
@@ -544,7 +546,7 @@ Public Class FrmRptSale_S
         Dim FrmPre As FrmShowReport
         If ChkMonthlyPreview.Checked = True Then
             FrmPre = New FrmShowReport
-            FrmPre.RptName = "RptSaleMonthly"
+            FrmPre.RptName = "RptSaleMonthly_S"
             FrmPre.RptBrchID = PublicVar.CurBranch
             FrmPre.StartDate = StartDate
             FrmPre.StopDate = StopDate

@@ -105,6 +105,69 @@ Public Class FrmSearchStock
         Next
     End Sub
 
+    Private Sub ChkAllSeason_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkAllSeason.CheckedChanged
+        Dim I As Integer
+        For I = 0 To ChkLstSeason.Items.Count - 1
+            ChkLstSeason.SetItemChecked(I, ChkAllSeason.Checked)
+        Next
+    End Sub
+
+    Private Sub ChkAllGroup_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkAllGroup.CheckedChanged
+        Dim I As Integer
+        For I = 0 To ChkLstGroup.Items.Count - 1
+            ChkLstGroup.SetItemChecked(I, ChkAllGroup.Checked)
+        Next
+    End Sub
+
+    Private Sub ChkAllCate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkAllCate.CheckedChanged
+        Dim I As Integer
+        For I = 0 To ChkLstCate.Items.Count - 1
+            ChkLstCate.SetItemChecked(I, ChkAllCate.Checked)
+        Next
+    End Sub
+
+    Private Sub ChkAllType_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkAllType.CheckedChanged
+        Dim I As Integer
+        For I = 0 To ChkLstType.Items.Count - 1
+            ChkLstType.SetItemChecked(I, ChkAllType.Checked)
+        Next
+    End Sub
+
+    Private Sub ChkAllFabric_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkAllFabric.CheckedChanged
+        Dim I As Integer
+        For I = 0 To ChkLstFabric.Items.Count - 1
+            ChkLstFabric.SetItemChecked(I, ChkAllFabric.Checked)
+        Next
+    End Sub
+
+    Private Sub ChkAllColor_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkAllColor.CheckedChanged
+        Dim I As Integer
+        For I = 0 To ChkLstColor.Items.Count - 1
+            ChkLstColor.SetItemChecked(I, ChkAllColor.Checked)
+        Next
+    End Sub
+
+    Private Sub ChkAllSize_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkAllSize.CheckedChanged
+        Dim I As Integer
+        For I = 0 To ChkLstSize.Items.Count - 1
+            ChkLstSize.SetItemChecked(I, ChkAllSize.Checked)
+        Next
+    End Sub
+
+    Private Sub ChkAllGrade_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkAllGrade.CheckedChanged
+        Dim I As Integer
+        For I = 0 To ChkLstGrade.Items.Count - 1
+            ChkLstGrade.SetItemChecked(I, ChkAllGrade.Checked)
+        Next
+    End Sub
+
+    Private Sub ChkAllBrch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkAllBrch.CheckedChanged
+        Dim I As Integer
+        For I = 0 To ChkLstBrch.Items.Count - 1
+            ChkLstBrch.SetItemChecked(I, ChkAllBrch.Checked)
+        Next
+    End Sub
+
     Private Sub FrmSearchStock_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Keeps the grid below the button row. For example, a height of 580 with CmdShow.Top 247
         ' gives 263.

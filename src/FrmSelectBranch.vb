@@ -40,6 +40,9 @@ Public Class FrmSelectBranch
         sql &= " INNER JOIN EMBrchGroup ON EMBrch.BrchGroupID=EMBrchGroup.BrchGroupID"
         sql &= " Where EMBrch.BrchID = " & CurBranch
         dt = GetDataTable(sql, Conn)
+        ' Load filled dt_branch with every branch; it holds the current branch's row again, as
+        ' after Main_Load.
+        dt_branch = dt.Copy
         CurBranchGroupID = CInt(dt.Rows(0)("BrchGroupID"))
         CurBranchTargetTypeID = CInt(dt.Rows(0)("TargetTypeID"))
         CurBranchShort = CStr(dt.Rows(0)("BrchNameEng"))

@@ -50,14 +50,15 @@ Public Class FrmShowReport
                 cryRpt.SetParameterValue("SOInvID", DocuID)
                 cryRpt.SetParameterValue("OriginalText", StrVal)
 
-            Case "RptSaleDaily"
-                cryRpt.Load(Application.StartupPath & "\Report\POS_SaleReportDaily.rpt")
+            ' FrmRptSale_S previews its own slip layouts, the _S files it also prints.
+            Case "RptSaleDaily", "RptSaleDaily_S"
+                cryRpt.Load(Application.StartupPath & "\Report\POS_SaleReportDaily" & Mid(RptName, 13) & ".rpt")
                 ' The branch comes from PublicVar.CurBranch, not from a field set by the caller.
                 cryRpt.SetParameterValue("BrchID", PublicVar.CurBranch)
                 cryRpt.SetParameterValue("SaleDate", StartDate)
 
-            Case "RptSaleMonthly"
-                cryRpt.Load(Application.StartupPath & "\Report\POS_SaleReportMonthly.rpt")
+            Case "RptSaleMonthly", "RptSaleMonthly_S"
+                cryRpt.Load(Application.StartupPath & "\Report\POS_SaleReportMonthly" & Mid(RptName, 15) & ".rpt")
                 cryRpt.SetParameterValue("BrchID", PublicVar.CurBranch)
                 cryRpt.SetParameterValue("StartDate", StartDate)
                 cryRpt.SetParameterValue("StopDate", StopDate)

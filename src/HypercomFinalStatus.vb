@@ -1,15 +1,14 @@
 Namespace POS
 ''' <summary>
 ''' Outcome of one EDC call as HypercomResult.FinalStatus. KbankHypercomClient sets Cancelled for a
-''' terminal reply that reads as a cancel; FrmPOSPaidEDC also tests UserCancelled and
-''' TransportError, which the client does not set.
+''' terminal reply that reads as a cancel; FrmPOSPaidEDC also tests TransportError, which the client
+''' does not set (its transport failures are Error).
 ''' </summary>
 Public Enum HypercomFinalStatus
     Unknown = 0
     Approved
     Declined
     Cancelled
-    UserCancelled
     Timeout
     TransportError
     [Error]

@@ -336,16 +336,34 @@ Public Class Main
         End If
     End Sub
 
-    Private Sub POSOptionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub POSOptionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles POSOptionToolStripMenuItem.Click
         FrmPOSOption.MinimizeBox = False
         FrmPOSOption.MaximizeBox = False
         FrmPOSOption.ShowDialog()
     End Sub
 
     Private Sub SelectBranchToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectBranchToolStripMenuItem.Click
-        FrmSelectBranch.MdiParent = Me
-        FrmSelectBranch.TopLevel = False
-        FrmSelectBranch.Show()
+        Dim Frm As FrmSelectBranch = FrmSelectBranch
+        Frm.MdiParent = Me
+        Frm.TopLevel = False
+        ' Once a branch is chosen the title, status bar and menus follow it.
+        AddHandler Frm.FormClosed, Sub(s, ev) If Frm.DialogResult = Windows.Forms.DialogResult.OK Then ShowBranch()
+        Frm.Show()
+    End Sub
+
+    ''' <summary>
+    ''' Title, status bar and menus for a branch chosen by Select Branch or Select Branch From ID.
+    ''' </summary>
+    Private Sub ShowBranch()
+        Me.Text = "Main (Branch: " & CurBranchName & ")"
+        StatusVersion.Text = "Version : " & POS_Version
+        StatusServer.Text = "Server : " & dbServer
+        StatusDatabase.Text = "Database : " & dbName
+        StatusUsername.Text = "User : " & CurUser.GetUserData("description")
+        POSToolStripMenuItem.Visible = True
+        PCMenuToolStripMenuItem.Visible = True
+        StockToolStripMenuItem.Visible = True
+        TransferStockToolStripMenuItem.Visible = True
     End Sub
 
     ''' <summary>
@@ -399,7 +417,7 @@ Public Class Main
     Private Sub ReturnGoodsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReturnGoodsToolStripMenuItem.Click
         Dim FrmReturnGoods As New FrmBillVoid
         FrmReturnGoods.MdiParent = Me
-        FrmReturnGoods.ShowDialog()
+        FrmReturnGoods.Show()
     End Sub
 
     ''' <summary>
@@ -475,19 +493,8 @@ Public Class Main
     Private Sub SelectBranchFromIDToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SelectBranchFromIDToolStripMenuItem.Click
         Dim FrmSelectBranchFromID As New FrmSelectBranchFromID
 
-        Dim Ver As New Version(Application.ProductVersion)
-        ' For a four-part version this gives the same text as Version.ToString in Main_Load.
-        Dim PDVer As String = Ver.Major & "." & Ver.Minor & "." & Ver.Build & "." & Ver.Revision
-
         If FrmSelectBranchFromID.ShowDialog = Windows.Forms.DialogResult.OK Then
-            StatusVersion.Text = "Version : " & PDVer
-            StatusServer.Text = "Server : " & dbServer
-            StatusDatabase.Text = "Database : " & dbName
-            StatusUsername.Text = "User : " & CurUser.GetUserData("description")
-            POSToolStripMenuItem.Visible = True
-            PCMenuToolStripMenuItem.Visible = True
-            StockToolStripMenuItem.Visible = True
-            TransferStockToolStripMenuItem.Visible = True
+            ShowBranch()
         End If
     End Sub
 

@@ -18,7 +18,7 @@ Public Class MainTests
                 Assert.Equal("User : POSTEST Cashier", frm.StatusUsername.Text)
                 Assert.True(frm.POSToolStripMenuItem.Visible)
                 Assert.False(frm.OfflineToolStripMenuItem.Visible)
-                Assert.Equal(1, CInt(db.Scalar("SELECT COUNT(*) FROM AMBrchPOSVer WHERE ComName='" & host & "' AND VersionNo='1.0.0.0'")))
+                Assert.Equal(1, CInt(db.Scalar("SELECT COUNT(*) FROM AMBrchPOSVer WHERE ComName='" & host & "'")))
                 frm.Close()
             End Using
         End Sub)

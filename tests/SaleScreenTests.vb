@@ -174,4 +174,130 @@ Public Class SaleScreenTests
             End Using
         End Sub)
     End Sub
+    <Fact>
+    Public Sub MemberByCardTokenOrPickerGetsTheBenefitAndClearRemovesIt()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                db.Exec("INSERT INTO AMMemberToken (TokenID, TokenNo, MemberID, Expire) VALUES (1, 'QR-OK', 1, '2099-01-01')")
+                db.Exec("INSERT INTO AMMemberToken (TokenID, TokenNo, MemberID, Expire) VALUES (2, 'QR-OLD', 1, '2020-01-01')")
+                Dim pos As FrmPOS = Sale(db, "8850000000010")
+                Ui.Enter(pos.TxtMemberSearch, "1000000001")
+                Assert.Equal("มานี มีนา", pos.LblBuyer.Text)
+                Assert.Equal("14.50", pos.LblBillDiscAmnt.Text)
+                Assert.Equal("275.50", pos.LblNetSale.Text)
+                pos.CmdClearMemberID.PerformClick()
+                Assert.Equal("เงินสด", pos.LblBuyer.Text)
+                Assert.Equal("290.00", pos.LblNetSale.Text)
+
+                Ui.Enter(pos.TxtMemberSearch, "QR-NONE")
+                Ui.Enter(pos.TxtMemberSearch, "QR-OLD")
+                Assert.Equal({"QR Code ไม่ถูกต้อง", "QR Code หมดอายุ"}, ui.Messages)
+                Assert.Equal("เงินสด", pos.LblBuyer.Text)
+                Ui.Enter(pos.TxtMemberSearch, "QR-OK")
+                Assert.Equal("275.50", pos.LblNetSale.Text)
+
+                pos.CmdClearMemberID.PerformClick()
+                ui.OnDialog(Of FrmSelectMember)(Sub(f)
+                                                    Ui.Enter(f.TxtSearch, "0899999999")
+                                                    Ui.DoubleClick(f.fgSearchMember, 1)
+                                                End Sub)
+                db.Exec("UPDATE EMMember SET Mobile='0899999999' WHERE MemberID=1")
+                Ui.Key(pos, Keys.F3)
+                Assert.Equal("มานี มีนา", pos.LblBuyer.Text)
+                Assert.Equal("275.50", pos.LblNetSale.Text)
+            End Using
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OnTopDiscountNeedsItsMinimumAndItsCodeServesOneBill()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                db.Exec("INSERT INTO EMOnTop (OnTopID, OnTopCode, OnTopName, DateStart, DateEnd, DiscFormula, MinNetSale, KB1, GradeS, GradeSPC, ACC, FullPrice, LimitUse, Active, ForMember, AllBrch, MemberTypeID) VALUES (2, 'OT10', 'Ten off', '2024-01-01', '2099-12-31', '10%', 500, 0, 0, 0, 0, 0, 1, 1, 0, 1, 0)")
+                db.Exec("INSERT INTO SOInvHD (SOInvID, BrchID, DocuType, OnTopID, OnTopCode) VALUES (900, 2, 107, 2, 'USED1')")
+                ui.OnDialog(Of FrmSelectOnTop)(Sub(f) Ui.DoubleClick(f.fgOnTop, Enumerable.Range(1, f.fgOnTop.Rows.Count - 1).First(Function(r) CStr(f.fgOnTop(r, "Name")) = "Ten off")))
+                Dim pos As FrmPOS = Sale(db, "8850000000010")
+                Ui.Key(pos, Keys.F5)
+                Assert.Equal("290.00", pos.LblNetSale.Text)
+                Ui.Enter(pos.TxtBarcodeScan, "8850000000034")
+                Assert.Equal("128.00", pos.LblBillDiscAmnt.Text)
+                Assert.Equal("1,152.00", pos.LblNetSale.Text)
+
+                pos.TxtOnTopCode.Text = "USED1"
+                Ui.Key(pos, Keys.F2)
+                Assert.Equal({"รหัส On Top นี้ถูกใช้ไปแล้ว" & vbCrLf & "USED1"}, ui.Messages)
+                Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM SOInvHD WHERE SOInvID<>900")))
+
+                ui.Answer = DialogResult.No
+                pos.CmdClearOnTop.PerformClick()
+                Assert.Equal("1,152.00", pos.LblNetSale.Text)
+                ui.Answer = DialogResult.Yes
+                pos.CmdClearOnTop.PerformClick()
+                Assert.Equal("1,280.00", pos.LblNetSale.Text)
+            End Using
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ShippingAddressFollowsThePostcodeAndContactsAreCheckedAtSave()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                Dim pos As FrmPOS = Sale(db, "8850000000010")
+                Ui.Enter(pos.TxtShipPostalCode, "99999")
+                Ui.Enter(pos.TxtShipPostalCode, "10500")
+                Assert.Equal({"รหัสไปรษณีย์ไม่ถูกต้อง"}, ui.Messages)
+                Assert.Equal("กรุงเทพมหานคร", pos.CmbShipProvince.Text)
+                Assert.Equal(2, pos.CmbShipAmphur.Items.Count)
+                pos.CmbShipAmphur.SelectedValue = "บางรัก"
+                GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pos.CmbShipAmphur, New Object() {EventArgs.Empty})
+                Assert.Equal(5, pos.CmbShipDistrict.Items.Count)
+
+                pos.TxtShipTel.Text = "02-123"
+                Ui.Key(pos, Keys.F2)
+                pos.TxtShipTel.Text = "0812345678"
+                pos.TxtShipEmail.Text = "somchai@"
+                Ui.Key(pos, Keys.F2)
+                Assert.Equal({"รหัสไปรษณีย์ไม่ถูกต้อง", "หมายเลขมือถือไม่ถูกต้อง", "อีเมล์ไม่ถูกต้อง"}, ui.Messages)
+            End Using
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClosedPeriodAndFutureSaleDatesAreRefused()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                Dim pos As FrmPOS = Sale(db, "8850000000010")
+                pos.DTSaleDate.Value = #12/31/2023#
+                Ui.Key(pos, Keys.F2)
+                pos.DTSaleDate.Value = Date.Today.AddDays(1)
+                Ui.Key(pos, Keys.F2)
+                Assert.Equal({"ไม่สามารถบันทึกตามวันที่เลือกได้ เนื่องจากปิดงวดไปแล้ว", "วันที่ขายเกินจากวันที่ปัจจุบัน ตรวจสอบวันที่ขาย"}, ui.Messages)
+                Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM SOInvHD")))
+            End Using
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ScreenLocksOnCtrlLAndCtrlPChoosesThePrinter()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                Dim locks As Integer = 0
+                ui.OnDialog(Of FrmScreenSaver)(Sub(f)
+                                                   locks += 1
+                                                   f.Close()
+                                               End Sub)
+                ui.OnDialog(Of FrmSelectPrinter)(Sub(f)
+                                                     f.PrinterSelected = "Counter-2"
+                                                     f.DialogResult = DialogResult.OK
+                                                 End Sub)
+                Dim pos As FrmPOS = Sale(db)
+                Ui.Key(pos, Keys.Control Or Keys.L)
+                Assert.Equal(1, locks)
+                Ui.Key(pos, Keys.Control Or Keys.P)
+                Dim ini As New IniFile
+                ini.Load(Db.ConfigPath, False)
+                Assert.Equal("Counter-2", ini.GetKeyValue("Default", "print_slip_name"))
+            End Using
+        End Sub)
+    End Sub
 End Class

@@ -17,10 +17,13 @@ Public Class Ui
     Public InputText As String = ""
     Private ReadOnly Handlers As New Dictionary(Of Type, Action(Of Form))
     Private ReadOnly Seen As New HashSet(Of Form)
-    Private WithEvents Clock As New Timer With {.Interval = 30}
+    Private ReadOnly Watcher As Threading.Timer
+
+    Private ReadOnly Anchor As New Form
 
     Public Sub New()
-        Clock.Start()
+        Dim handle As IntPtr = Anchor.Handle
+        Watcher = New Threading.Timer(AddressOf Post, Nothing, 30, 30)
     End Sub
 
     Private Shared ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
@@ -133,31 +136,58 @@ Public Class Ui
         GetType(Control).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {e})
     End Sub
 
-    Private Sub Clock_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Clock.Tick
+    ' A thread of its own asks the UI thread to look for dialogs, through the newest window shown:
+    ' Mono serves no timer while a dialog that a timer opened is up, and nothing posted to a window
+    ' that a dialog disables, but it still runs what is posted to the dialog itself.
+    Private Sub Post(ByVal state As Object)
+        Try
+            Dim target As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.IsHandleCreated)
+            If target Is Nothing Then target = Anchor
+            target.BeginInvoke(New MethodInvoker(AddressOf Look))
+        Catch ex As Exception
+            ' A window closed meanwhile, or the harness is being disposed.
+        End Try
+    End Sub
+
+    ' Every window shown is kept from the garbage collector: Mono's finalizer of an undisposed form
+    ' that had an owner lays out its disposed controls and ends the process.
+    Private Shared ReadOnly Kept As New HashSet(Of Form)
+
+    Private Sub Look()
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.Visible Then Kept.Add(f)
             If Not f.Visible OrElse Seen.Contains(f) Then Continue For
-            If f.GetType().Name = "MessageBoxForm" Then
+            If f.GetType().Name = "MessageBoxForm" OrElse f.GetType() Is GetType(Form) OrElse Handlers.ContainsKey(f.GetType()) Then
                 Seen.Add(f)
-                Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                Dim buttons = CType(f.GetType().GetField("msgbox_buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), MessageBoxButtons)
-                f.DialogResult = If(buttons = MessageBoxButtons.YesNo OrElse buttons = MessageBoxButtons.YesNoCancel, Answer, DialogResult.OK)
-            ElseIf f.GetType() Is GetType(Form) AndAlso f.Controls.OfType(Of TextBox)().Count = 1 Then
-                ' Visual Basic's InputBox: a plain form with a prompt, a text box, OK and Cancel.
-                Seen.Add(f)
-                Messages.Add(f.Controls.OfType(Of Label)().First().Text)
-                f.Controls.OfType(Of TextBox)().First().Text = InputText
-                f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
-            ElseIf Handlers.ContainsKey(f.GetType()) Then
-                Seen.Add(f)
-                ' Run after this tick returns, so that message boxes the handler raises still close.
-                Dim handle As Action(Of Form) = Handlers(f.GetType())
-                f.BeginInvoke(New MethodInvoker(Sub() handle(f)))
+                ' Answered after this look returns, so that dialogs its handler raises are seen too.
+                f.BeginInvoke(New MethodInvoker(Sub() Reply(f)))
             End If
         Next
     End Sub
 
+    Private Sub Reply(ByVal f As Form)
+        If f.IsDisposed Then Return
+        If f.GetType().Name = "MessageBoxForm" Then
+            Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+            Dim buttons = CType(f.GetType().GetField("msgbox_buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), MessageBoxButtons)
+            f.DialogResult = If(buttons = MessageBoxButtons.YesNo OrElse buttons = MessageBoxButtons.YesNoCancel, Answer, DialogResult.OK)
+        ElseIf f.GetType() Is GetType(Form) AndAlso f.Controls.OfType(Of TextBox)().Count = 1 Then
+            ' Visual Basic's InputBox: a plain form with a prompt, a text box, OK and Cancel.
+            Messages.Add(f.Controls.OfType(Of Label)().First().Text)
+            f.Controls.OfType(Of TextBox)().First().Text = InputText
+            f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+        ElseIf Handlers.ContainsKey(f.GetType()) Then
+            Handlers(f.GetType())(f)
+        End If
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
-        Clock.Stop()
+        Using stopped As New Threading.ManualResetEvent(False)
+            Watcher.Dispose(stopped)
+            stopped.WaitOne()
+        End Using
+        Application.DoEvents()
+        Anchor.Dispose()
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             f.Close()
         Next

@@ -1,0 +1,76 @@
+Imports System.Windows.Forms
+Imports POS
+
+''' <summary>Undoing a sale: returns on a credit note and exchanges, through FrmBillVoid.</summary>
+<Collection("Database")>
+Public Class ReturnTests
+    ''' <summary>Sells TS-001-BLK-M (290) and BG-003-NAT-F (150 less 30%) on bill 1 and leaves the sale screen open.</summary>
+    Private Shared Function SaleScreenAfterABill(ByVal db As Db) As FrmPOS
+        Dim main As Main = Ui.StartMain(db)
+        main.PointOfSaleToolStripMenuItem.PerformClick()
+        Dim pos As FrmPOS = Ui.Child(Of FrmPOS)(main)
+        Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
+        Ui.Enter(pos.TxtBarcodeScan, "8850000000041")
+        Ui.Key(pos, Keys.F2)
+        Return pos
+    End Function
+
+    <Fact>
+    Public Sub F7ReturnsALineOnACreditNote()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                Dim pos As FrmPOS = SaleScreenAfterABill(db)
+                Dim status As String = ""
+                ui.OnDialog(Of FrmBillVoid)(Sub(f)
+                        f.CmdRun.PerformClick()
+                        Ui.Enter(f.TxtBarcodeScan, "BL")
+                        Ui.Enter(f.TxtBarcodeScan, "1")
+                        Ui.ClickCell(f.fgBill, 2, "Select")
+                        f.CmdRun.PerformClick()
+                        status = f.fgBill(2, "Status")
+                        Ui.ClickCell(f.fgBill, 2, "Select")
+                        f.CmdRun.PerformClick()
+                        f.Close()
+                    End Sub)
+                Ui.Key(pos, Keys.F7)
+                Assert.Equal({"Success", "ยังไม่ได้เลือกรายการ", "ไม่พบเลขที่บิล", "Success", "รายการนี้คืนสินค้าไปแล้ว"}, ui.Messages.ToArray())
+                Assert.Equal("คืนสินค้า", status)
+                Dim cn As String = "CN-" & Format(Date.Today, "yyMM") & "00001"
+                Dim hd As DataRow = CheckoutTests.Rows("SELECT DocuNo, DocuType, Sign, RefNo, NetAmnt FROM SOInvHD WHERE SOInvID=2").Rows(0)
+                Assert.Equal({cn, "BL-" & Format(Date.Today, "yyMM") & "0001"}, {hd("DocuNo"), hd("RefNo")})
+                Assert.Equal({109D, -1D, 105D}, {CDec(hd("DocuType")), CDec(hd("Sign")), CDec(hd("NetAmnt"))})
+                Assert.Equal(cn, db.Scalar("SELECT CNNo FROM SOInvDT WHERE SOInvID=1 AND ListNo=2"))
+                Assert.Equal(4, CInt(db.Scalar("SELECT GoodID FROM SOInvDT WHERE SOInvID=2")))
+                Assert.Equal(1D, CDec(db.Scalar("SELECT RemaQty FROM ICStockDetail WHERE DocuType=109 AND DocuID=2 AND GoodID=4 AND InveID=2")))
+            End Using
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub F9ExchangesALineForAnotherGood()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                Dim pos As FrmPOS = SaleScreenAfterABill(db)
+                ui.OnDialog(Of FrmBillVoid)(Sub(f)
+                        Ui.Enter(f.TxtBarcodeScan, "1")
+                        Ui.ClickCell(f.fgBill, 1, "Select")
+                        f.ChkChange.PerformClick()
+                        f.CmdRun.PerformClick()
+                        Ui.Enter(f.TxtNewGoodBarcode, "8850000000027")
+                        f.TxtNewGoodDisc.Text = "10"
+                        f.CmdRun.PerformClick()
+                        f.Close()
+                    End Sub)
+                Ui.Key(pos, Keys.F9)
+                Assert.Equal({"Success", "เปลี่ยนสินค้าได้ครั้งละหนึ่งรายการ และต้องเลือกสินค้าที่เปลี่ยน", "Success"}, ui.Messages.ToArray())
+                Assert.Equal(290D, CDec(db.Scalar("SELECT NetAmnt FROM SOInvHD WHERE DocuType=109")))
+                Dim hd As DataRow = CheckoutTests.Rows("SELECT SOInvID, DocuNo, Sign, NetAmnt FROM SOInvHD WHERE DocuType=115").Rows(0)
+                Assert.Equal("CH-" & Format(Date.Today, "yyMM") & "00001", hd("DocuNo"))
+                Assert.Equal({1D, 261D}, {CDec(hd("Sign")), CDec(hd("NetAmnt"))})
+                Dim line As DataRow = CheckoutTests.Rows("SELECT GoodID, GoodPrice2, GoodAmnt FROM SOInvDT WHERE SOInvID=" & hd("SOInvID")).Rows(0)
+                Assert.Equal({2D, 290D, 261D}, {CDec(line(0)), CDec(line(1)), CDec(line(2))})
+                Assert.Equal(-1D, CDec(db.Scalar("SELECT RemaQty FROM ICStockDetail WHERE DocuType=115 AND GoodID=2 AND InveID=2")))
+            End Using
+        End Sub)
+    End Sub
+End Class
