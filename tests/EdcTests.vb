@@ -60,35 +60,39 @@ Public Class EdcTests
     <InlineData("CmdAliPay", 6, "AliPay", "ALIPAY", "")>
     <InlineData("CmdWeChatPay", 7, "WeChatPay", "WECHAT PAY", "")>
     Public Sub SaveCreditPaysOnTheTerminalAndSavesItsAnswer(ByVal button As String, ByVal channel As Integer, ByVal text As String, ByVal cardType As String, ByVal cardNo As String)
-        Using db As New Db, ui As New Ui, edc As New Edc
-            Dim pos As FrmPOS = Bill(db)
-            Pay(ui, edc, button)
-            pos.ToolStripSaveCredit.PerformClick()
-            Assert.Equal({"Success"}, ui.Messages)
-            Assert.Equal({channel.ToString(), "290", "AP0001", "000001", "000001", "000000029000", "00", "APPROVED", cardType, cardNo, "Success"},
-                         Payment("PaymentID", "PaidAmnt", "ApprovalCode", "InvoiceNo", "BatchNo", "Amount", "ResponseCode", "ResponseText", "CardType", "CardNo", "Status"))
-            Dim p As String() = Payment("TxnDate", "TxnTime", "RefNo", "PaymentRefNo")
-            Assert.Equal({6, 6}, {p(0).Length, p(1).Length})
-            Assert.Equal(p(0) & "000001", p(2))
-            Assert.StartsWith("B2-", p(3))
-            Assert.Equal(290D, CDec(db.Scalar("SELECT CreditCardAmnt FROM SOInvHD")))
-            Assert.StartsWith(text, db.Scalar("SELECT PaymentText FROM SOInvHD").ToString())
-            Assert.Equal(1, pos.fgSaleRow.Rows.Count)
-        End Using
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui, edc As New Edc
+                Dim pos As FrmPOS = Bill(db)
+                Pay(ui, edc, button)
+                pos.ToolStripSaveCredit.PerformClick()
+                Assert.Equal({"Success"}, ui.Messages)
+                Assert.Equal({channel.ToString(), "290", "AP0001", "000001", "000001", "000000029000", "00", "APPROVED", cardType, cardNo, "Success"},
+                             Payment("PaymentID", "PaidAmnt", "ApprovalCode", "InvoiceNo", "BatchNo", "Amount", "ResponseCode", "ResponseText", "CardType", "CardNo", "Status"))
+                Dim p As String() = Payment("TxnDate", "TxnTime", "RefNo", "PaymentRefNo")
+                Assert.Equal({6, 6}, {p(0).Length, p(1).Length})
+                Assert.Equal(p(0) & "000001", p(2))
+                Assert.StartsWith("B2-", p(3))
+                Assert.Equal(290D, CDec(db.Scalar("SELECT CreditCardAmnt FROM SOInvHD")))
+                Assert.StartsWith(text, db.Scalar("SELECT PaymentText FROM SOInvHD").ToString())
+                Assert.Equal(1, pos.fgSaleRow.Rows.Count)
+            End Using
+        End Sub)
     End Sub
 
     <Theory>
     <InlineData("0.09", "รายการถูกปฏิเสธ" & vbCrLf & "Code : 51" & vbCrLf & "Text : DECLINED")>
     <InlineData("0.08", "ลูกค้ายกเลิกรายการที่เครื่อง EDC" & vbCrLf & "Code : UC" & vbCrLf & "Text : USER CANCEL")>
     Public Sub DeclinedOrCancelledOnTheTerminalSavesNothing(ByVal discount As String, ByVal message As String)
-        Using db As New Db, ui As New Ui, edc As New Edc
-            Dim pos As FrmPOS = Bill(db, discount)
-            Pay(ui, edc, "CmdSaleCR", message)
-            pos.ToolStripSaveCredit.PerformClick()
-            Assert.Equal({message}, ui.Messages)
-            Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM SOInvHD")))
-            Assert.Equal(2, pos.fgSaleRow.Rows.Count)
-        End Using
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui, edc As New Edc
+                Dim pos As FrmPOS = Bill(db, discount)
+                Pay(ui, edc, "CmdSaleCR", message)
+                pos.ToolStripSaveCredit.PerformClick()
+                Assert.Equal({message}, ui.Messages)
+                Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM SOInvHD")))
+                Assert.Equal(2, pos.fgSaleRow.Rows.Count)
+            End Using
+        End Sub)
     End Sub
 
     <Theory>
@@ -96,49 +100,55 @@ Public Class EdcTests
     <InlineData("0.05", "พบรายการอนุมัติจากเครื่อง EDC แต่รหัสอ้างอิง R1 ไม่ตรงกันทั้งหมด", True)>
     <InlineData("0.06", "สถานะรายการไม่แน่นอน (UNKNOWN)", False)>
     Public Sub TimeoutIsResolvedByTheInquiry(ByVal discount As String, ByVal message As String, ByVal saved As Boolean)
-        Using db As New Db, ui As New Ui, edc As New Edc
-            Dim pos As FrmPOS = Bill(db, discount)
-            Pay(ui, edc, "CmdSaleCR", If(saved, "", message), 1500)
-            pos.ToolStripSaveCredit.PerformClick()
-            If message <> "" Then Assert.StartsWith(message, ui.Messages(0))
-            Assert.Equal(saved, ui.Messages.Contains("Success"))
-            Dim p As String() = Payment("Amount")
-            Assert.Equal(saved, p IsNot Nothing)
-            If saved Then Assert.Equal("0000000289" & (100 - CInt(Val(discount) * 100)).ToString(), p(0))
-        End Using
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui, edc As New Edc
+                Dim pos As FrmPOS = Bill(db, discount)
+                Pay(ui, edc, "CmdSaleCR", If(saved, "", message), 1500)
+                pos.ToolStripSaveCredit.PerformClick()
+                If message <> "" Then Assert.StartsWith(message, ui.Messages(0))
+                Assert.Equal(saved, ui.Messages.Contains("Success"))
+                Dim p As String() = Payment("Amount")
+                Assert.Equal(saved, p IsNot Nothing)
+                If saved Then Assert.Equal("0000000289" & (100 - CInt(Val(discount) * 100)).ToString(), p(0))
+            End Using
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub PortListPicksTheTerminalAndRefreshFindsANewOne()
-        Using db As New Db, ui As New Ui, edc As New Edc
-            Dim pos As FrmPOS = Bill(db)
-            Dim ports As New List(Of String), picked As String = "", refreshed As Boolean
-            ui.OnDialog(Of FrmPOSPaidEDC)(
-                Sub(f)
-                    ports.AddRange(f.CmbPort.Items.Cast(Of String)())
-                    picked = f.CmbPort.Text
-                    Using other As New Edc
-                        f.CmdPortRefresh.PerformClick()
-                        refreshed = f.CmbPort.Items.Contains(other.Port)
-                    End Using
-                    f.ToolStripCancel.PerformClick()
-                End Sub)
-            pos.ToolStripSaveCredit.PerformClick()
-            Assert.Contains(edc.Port, ports)
-            ' Without WMI the form falls back on the last port in name order.
-            Assert.Equal(ports.Max(Function(p) p), picked)
-            Assert.True(refreshed)
-            Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM SOInvHD")))
-        End Using
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui, edc As New Edc
+                Dim pos As FrmPOS = Bill(db)
+                Dim ports As New List(Of String), picked As String = "", refreshed As Boolean
+                ui.OnDialog(Of FrmPOSPaidEDC)(
+                    Sub(f)
+                        ports.AddRange(f.CmbPort.Items.Cast(Of String)())
+                        picked = f.CmbPort.Text
+                        Using other As New Edc
+                            f.CmdPortRefresh.PerformClick()
+                            refreshed = f.CmbPort.Items.Contains(other.Port)
+                        End Using
+                        f.ToolStripCancel.PerformClick()
+                    End Sub)
+                pos.ToolStripSaveCredit.PerformClick()
+                Assert.Contains(edc.Port, ports)
+                ' Without WMI the form falls back on the last port in name order.
+                Assert.Equal(ports.Max(Function(p) p), picked)
+                Assert.True(refreshed)
+                Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM SOInvHD")))
+            End Using
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub SaveCreditWithoutSelfCashierSavesTheBillAsOnePayment()
-        Using db As New Db, ui As New Ui
-            Dim pos As FrmPOS = Bill(db, selfCashier:=0)
-            pos.ToolStripSaveCredit.PerformClick()
-            Assert.Equal({"Success"}, ui.Messages)
-            Assert.Equal({"1", "290", "", "Success"}, Payment("PaymentID", "PaidAmnt", "ApprovalCode", "Status"))
-        End Using
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                Dim pos As FrmPOS = Bill(db, selfCashier:=0)
+                pos.ToolStripSaveCredit.PerformClick()
+                Assert.Equal({"Success"}, ui.Messages)
+                Assert.Equal({"1", "290", "", "Success"}, Payment("PaymentID", "PaidAmnt", "ApprovalCode", "Status"))
+            End Using
+        End Sub)
     End Sub
 End Class
