@@ -52,6 +52,9 @@ Public Class SaleScreenTests
                 Assert.Equal("TS-001-BLK-M", pos.fgSaleRow(1, "Code"))
                 Assert.Equal("30%", pos.fgSaleRow(2, "Discount"))
                 Assert.Equal("395.00", pos.LblNetSale.Text)
+                ' Prices include VAT at 7%: 290 is 271.03 before VAT and 18.97 VAT.
+                Assert.Equal(271.03D, CDec(pos.fgSaleRow(1, "AmntExVAT")))
+                Assert.Equal(18.97D, CDec(pos.fgSaleRow(1, "VatAmnt")))
 
                 Ui.Enter(pos.TxtBarcodeScan, "0000")
                 Assert.Equal(3, pos.fgSaleRow.Rows.Count)
