@@ -17,6 +17,7 @@ Public Class FrmPOS_Ext
         Show()
         ' The sale screen stays in front of the cashier.
         Dim Front As Form = If(SaleScreen.MdiParent, SaleScreen)
+        Front.BringToFront()
         Front.Activate()
     End Sub
 
