@@ -25,8 +25,6 @@ Partial Class FrmICRTV
     Private Sub InitializeComponent()
         Me.CmdFind = New System.Windows.Forms.Button()
         Me.CmdPrint = New System.Windows.Forms.Button()
-        Me.CmdPrintAll = New System.Windows.Forms.Button()
-        Me.CmdPickup = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.LblDocNo = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
@@ -61,26 +59,6 @@ Partial Class FrmICRTV
         Me.CmdPrint.TabIndex = 1
         Me.CmdPrint.Text = "พิมพ์"
         Me.CmdPrint.UseVisualStyleBackColor = True
-        '
-        'CmdPrintAll
-        '
-        Me.CmdPrintAll.Enabled = False
-        Me.CmdPrintAll.Location = New System.Drawing.Point(168, 6)
-        Me.CmdPrintAll.Name = "CmdPrintAll"
-        Me.CmdPrintAll.Size = New System.Drawing.Size(95, 26)
-        Me.CmdPrintAll.TabIndex = 15
-        Me.CmdPrintAll.Text = "พิมพ์ทั้ง RTV"
-        Me.CmdPrintAll.UseVisualStyleBackColor = True
-        '
-        'CmdPickup
-        '
-        Me.CmdPickup.Enabled = False
-        Me.CmdPickup.Location = New System.Drawing.Point(269, 6)
-        Me.CmdPickup.Name = "CmdPickup"
-        Me.CmdPickup.Size = New System.Drawing.Size(95, 26)
-        Me.CmdPickup.TabIndex = 16
-        Me.CmdPickup.Text = "ใบจัดสินค้า"
-        Me.CmdPickup.UseVisualStyleBackColor = True
         '
         'Label1
         '
@@ -209,8 +187,6 @@ Partial Class FrmICRTV
         Me.ClientSize = New System.Drawing.Size(632, 466)
         Me.Controls.Add(Me.CmdFind)
         Me.Controls.Add(Me.CmdPrint)
-        Me.Controls.Add(Me.CmdPrintAll)
-        Me.Controls.Add(Me.CmdPickup)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.LblDocNo)
         Me.Controls.Add(Me.Label2)
@@ -233,8 +209,6 @@ Partial Class FrmICRTV
     End Sub
     Friend WithEvents CmdFind As System.Windows.Forms.Button
     Friend WithEvents CmdPrint As System.Windows.Forms.Button
-    Friend WithEvents CmdPrintAll As System.Windows.Forms.Button
-    Friend WithEvents CmdPickup As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents LblDocNo As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label

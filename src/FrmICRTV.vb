@@ -1,8 +1,7 @@
 Namespace POS
 ''' <summary>
 ''' The branch's transfer-out (RTV) documents: ค้นหา picks one through FrmSelectRTVDoc, the form
-''' shows its header and goods, and FrmShowReport prints it: พิมพ์ the document ("TrfDoc"),
-''' พิมพ์ทั้ง RTV every box of its RTV number ("TrfDocAll"), ใบจัดสินค้า its pickup form ("Pickup").
+''' shows its header and goods, and พิมพ์ opens it in FrmShowReport ("TrfDoc").
 ''' </summary>
 Public Class FrmICRTV
 
@@ -67,8 +66,6 @@ Public Class FrmICRTV
         Next
         fgRTVItem.AutoSizeCols()
         CmdPrint.Enabled = True
-        CmdPrintAll.Enabled = True
-        CmdPickup.Enabled = True
     End Sub
 
     Private Sub FrmICRTV_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -96,28 +93,9 @@ Public Class FrmICRTV
     End Sub
 
     Private Sub CmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdPrint.Click
-        ShowReport("TrfDoc", Nothing)
-    End Sub
-
-    Private Sub CmdPickup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdPickup.Click
-        ShowReport("Pickup", Nothing)
-    End Sub
-
-    ' Every box of this document's RTV number sent from the same branch, in one report.
-    Private Sub CmdPrintAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdPrintAll.Click
-        Dim strSQL As String = "SELECT DocuID FROM ICStockHD WHERE DocuID=@DocuID"
-        strSQL &= " OR (DocuType=710 AND DocuTypeCode=2"
-        strSQL &= " AND BrchID=(SELECT BrchID FROM ICStockHD WHERE DocuID=@DocuID)"
-        strSQL &= " AND RTVNo=(SELECT RTVNo FROM ICStockHD WHERE DocuID=@DocuID))"
-        strSQL &= " ORDER BY DocuID"
-        ShowReport("TrfDocAll", GetTable(strSQL).Rows.Cast(Of DataRow)().Select(Function(r) CLng(r("DocuID"))).ToArray())
-    End Sub
-
-    Private Sub ShowReport(ByVal RptName As String, ByVal arrDocuID() As Long)
         Dim FrmShow As New FrmShowReport
-        FrmShow.RptName = RptName
+        FrmShow.RptName = "TrfDoc"
         FrmShow.DocuID = DocuID
-        FrmShow.arrDocuID = arrDocuID
         FrmShow.RptBrchID = CurBranch
         FrmShow.StartPosition = FormStartPosition.CenterScreen
         FrmShow.ShowDialog(Me)

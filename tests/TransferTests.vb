@@ -206,13 +206,11 @@ Public Class TransferTests
                 Dim printed As New List(Of String)
                 ui.OnDialog(Of FrmShowReport)(
                     Sub(f)
-                        printed.Add(f.RptName & " " & If(f.RptName = "TrfDocAll", String.Join(",", f.arrDocuID), CStr(f.DocuID)))
+                        printed.Add(f.RptName & " " & CStr(f.DocuID))
                         f.Close()
                     End Sub)
                 frm.CmdPrint.PerformClick()
-                frm.CmdPrintAll.PerformClick()
-                frm.CmdPickup.PerformClick()
-                Assert.Equal({"TrfDoc 1002", "TrfDocAll 1002,1003", "Pickup 1002"}, printed)
+                Assert.Equal({"TrfDoc 1002"}, printed)
             End Using
         End Sub)
     End Sub
