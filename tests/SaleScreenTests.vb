@@ -303,4 +303,45 @@ Public Class SaleScreenTests
             End Using
         End Sub)
     End Sub
+    <Fact>
+    Public Sub TaxInvoiceDetailsOrderReferenceAndSlipGoOnTheBillOnly()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                Dim pos As FrmPOS = Sale(db, "8850000000010")
+                pos.ChkUseBillContact.Checked = True
+                pos.TxtBillTaxID.Text = "0105536048651"
+                pos.TxtBillTaxBrch.Text = "00001"
+                pos.TxtShipName.Text = "Somchai Co."
+                pos.TxtOrderNoRef.Text = "ORD-1"
+                Dim png As New IO.MemoryStream
+                Call New Drawing.Bitmap(4, 4).Save(png, Drawing.Imaging.ImageFormat.Png)
+                pos.PictureBox1.Image = Drawing.Image.FromStream(png)
+                Ui.Key(pos, Keys.F2)
+                Assert.Equal({"Success"}, ui.Messages)
+                Dim bill As DataRow = GetDataTable("SELECT BillTAXID, BillBrchTxt, ContactName, OrderNoRef, PaymentSlip FROM SOInvHD", Conn).Rows(0)
+                Assert.Equal({"0105536048651", "00001", "Somchai Co.", "ORD-1"}, {bill("BillTAXID"), bill("BillBrchTxt"), bill("ContactName"), bill("OrderNoRef")})
+                Assert.False(IsDBNull(bill("PaymentSlip")))
+                ' The next bill starts without the last one's reference and slip.
+                Assert.Equal("", pos.TxtOrderNoRef.Text)
+                Assert.Null(pos.PictureBox1.Image)
+
+                pos.PictureBox1.Image = Drawing.Image.FromStream(png)
+                pos.TabGoodsDetail.SelectedTab = pos.TabPageShipment
+                ui.Answer = DialogResult.No
+                pos.CmdClearImg.PerformClick()
+                Assert.NotNull(pos.PictureBox1.Image)
+                ui.Answer = DialogResult.Yes
+                pos.CmdClearImg.PerformClick()
+                Assert.Equal("ต้องการเคลียร์รูปภาพ?", ui.Messages.Last())
+                Assert.Null(pos.PictureBox1.Image)
+                Dim uploads As Integer = 0
+                ui.OnDialog(Of FrmSlipUpload)(Sub(f)
+                                                  uploads += 1
+                                                  f.Close()
+                                              End Sub)
+                pos.ToolStripUploadSlip.PerformClick()
+                Assert.Equal(1, uploads)
+            End Using
+        End Sub)
+    End Sub
 End Class
