@@ -4,10 +4,6 @@ Imports POS
 ''' <summary>Ending a sale on the sale screen: save, pay, points, print.</summary>
 <Collection("Database")>
 Public Class CheckoutTests
-    Private Shared Function OpenSaleScreen(ByVal main As Main) As FrmPOS
-        main.PointOfSaleToolStripMenuItem.PerformClick()
-        Return Ui.Child(Of FrmPOS)(main)
-    End Function
 
     Friend Shared Function Rows(ByVal sql As String) As DataTable
         Dim dt As New DataTable
@@ -28,7 +24,7 @@ Public Class CheckoutTests
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
                 db.Exec("UPDATE POSOption SET OnTopRound=1 WHERE BrchID=2")
-                Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000041")
                 Ui.Enter(pos.TxtMemberSearch, "1000000001")
@@ -55,7 +51,7 @@ Public Class CheckoutTests
     Public Sub CustomerDisplayShowsTheNetAmount()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
-                Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
                 Dim ext As FrmPOS_Ext = Application.OpenForms.OfType(Of FrmPOS_Ext)().Single()
                 Assert.True(ext.Visible)
                 Assert.Equal("0.00", ext.LblNetSale.Text)
@@ -77,7 +73,7 @@ Public Class CheckoutTests
                 db.Exec("UPDATE EMBrch SET BrchBenefit=1 WHERE BrchID=2")
                 db.Exec("UPDATE ICStockDetail SET ShelfID=1 WHERE InveID=2")
                 ui.OnDialog(Of FrmCutBranch)(Sub(f) Ui.DoubleClick(f.fgCutBrch, Enumerable.Range(1, f.fgCutBrch.Rows.Count - 1).First(Function(r) CInt(f.fgCutBrch(r, "BrchID")) = 1)))
-                Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000027")
                 Ui.ClickCell(pos.fgSaleRow, 2, "CutBrchName")
@@ -100,7 +96,7 @@ Public Class CheckoutTests
                 db.Exec("INSERT INTO SOInvHD (SOInvID, BrchID, DocuDate, DocuNo) VALUES (10, 2, '" & Format(Date.Today, "yyyy-MM-dd") & "', 'BL-" & Format(Date.Today, "yyMM") & "0007')")
                 db.Exec("INSERT INTO SOInvHD (SOInvID, BrchID, DocuDate, DocuNo) VALUES (11, 1, '" & Format(Date.Today, "yyyy-MM-dd") & "', 'BL-" & Format(Date.Today, "yyMM") & "0050')")
                 db.Exec("INSERT INTO SOInvHD (SOInvID, BrchID, DocuDate, DocuNo) VALUES (12, 2, '" & Format(lastMonth, "yyyy-MM-dd") & "', 'BL-" & Format(lastMonth, "yyMM") & "0099')")
-                Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
                 pos.ToolStripSave.PerformClick()
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
@@ -117,7 +113,7 @@ Public Class CheckoutTests
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
                 db.Exec("UPDATE POSOption SET MinusCanSale=0 WHERE BrchID=2")
-                Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
                 Ui.EditCell(pos.fgSaleRow, 1, "Qty", "10")
@@ -139,7 +135,7 @@ Public Class CheckoutTests
                 db.Exec("INSERT INTO POSCoupon (CouponCode) VALUES ('C-001')")
                 Dim log As List(Of String) = CrystalDecisions.CrystalReports.Engine.ReportDocument.Log
                 log.Clear()
-                Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
                 ui.OnDialog(Of FrmShowReport)(Sub(f) f.Close())
                 Ui.Key(pos, Keys.F2)
@@ -162,7 +158,7 @@ Public Class CheckoutTests
     Public Sub LegacyPayDialogGivesTheChange()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
-                Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
                 Ui.Enter(pos.TxtMemberSearch, "1000000001")
                 Dim due As String = "", change As New List(Of String), result As DialogResult
@@ -188,7 +184,7 @@ Public Class CheckoutTests
     Public Sub RecordsALostSale()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
-                Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
                 ui.OnDialog(Of FrmLostOppo)(Sub(f)
                         f.CmdSave.PerformClick()
                         Ui.Enter(f.TxtBarcodeScan, "0000")
@@ -211,7 +207,7 @@ Public Class CheckoutTests
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
                 db.Exec("UPDATE POSOption SET SelfCashier=1 WHERE BrchID=2")
-                Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000034")
                 Dim change As String = ""
                 ui.OnDialog(Of FrmPOSPaidNew)(Sub(f)
@@ -243,7 +239,7 @@ Public Class CheckoutTests
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
                 db.Exec("UPDATE POSOption SET SelfCashier=1 WHERE BrchID=2")
-                Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
                 Dim finish As New List(Of Boolean)
                 ui.OnDialog(Of FrmPOSPaidNew)(Sub(f)
@@ -274,7 +270,7 @@ Public Class CheckoutTests
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
                 db.Exec("UPDATE POSOption SET SelfCashier=1 WHERE BrchID=2")
-                Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000034")
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
                 ui.OnDialog(Of FrmSelectMember)(Sub(f) Ui.DoubleClick(f.fgSearchMember, 1))

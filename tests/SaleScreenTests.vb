@@ -3,13 +3,8 @@ Imports POS
 
 <Collection("Database")>
 Public Class SaleScreenTests
-    Private Shared Function OpenSaleScreen(ByVal main As Main) As FrmPOS
-        main.PointOfSaleToolStripMenuItem.PerformClick()
-        Return Ui.Child(Of FrmPOS)(main)
-    End Function
-
     Private Shared Function Sale(ByVal db As Db, ParamArray barcodes As String()) As FrmPOS
-        Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+        Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
         For Each b As String In barcodes
             Ui.Enter(pos.TxtBarcodeScan, b)
         Next
@@ -32,7 +27,7 @@ Public Class SaleScreenTests
                                                   opened = f.NewsID
                                                   f.Close()
                                               End Sub)
-                Dim pos As FrmPOS = OpenSaleScreen(Ui.StartMain(db))
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
                 Assert.True(pos.fgBranchSale.Rows.Count > 1)
                 Assert.Equal(2, pos.fgNewsFeed.Rows.Count)
                 pos.RefreshMenuItem1.PerformClick()

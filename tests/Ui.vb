@@ -73,6 +73,12 @@ Public Class Ui
         Return main.MdiChildren.OfType(Of T)().Single()
     End Function
 
+    ''' <summary>Opens the sale screen from Main's menu, POS ▸ Point of sale.</summary>
+    Public Shared Function OpenSaleScreen(ByVal main As Main) As FrmPOS
+        main.PointOfSaleToolStripMenuItem.PerformClick()
+        Return Child(Of FrmPOS)(main)
+    End Function
+
     ''' <summary>Each dialog of type T that opens is handed to handle, which fills and closes it.</summary>
     Public Sub OnDialog(Of T As Form)(ByVal handle As Action(Of T))
         Handlers(GetType(T)) = Sub(f) handle(CType(f, T))
