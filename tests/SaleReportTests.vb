@@ -77,19 +77,6 @@ Public Class SaleReportTests
         If Errors.Count > 0 Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Errors(0)).Throw()
     End Sub
 
-    ''' <summary>Types path into the next open-file dialog and presses Open, as a user does.</summary>
-    Private Shared Sub PickFile(ByVal path As String)
-        Dim t As New Timer With {.Interval = 30}
-        AddHandler t.Tick, Sub()
-                               Dim dlg As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "DialogForm")
-                               If dlg Is Nothing Then Return
-                               t.Stop()
-                               dlg.Controls.OfType(Of ComboBox)().ElementAt(1).Text = path
-                               dlg.BeginInvoke(New MethodInvoker(Sub() dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()))
-                           End Sub
-        t.Start()
-    End Sub
-
     ''' <summary>
     ''' The prints and previews the Crystal stand-in logged since mark, without the report folder
     ''' and the times of day.
@@ -308,7 +295,7 @@ Public Class SaleReportTests
                 Handle(Of FrmSlipUpload)(ui,
                     Sub(f)
                         menus.Add(f.TxtDocuNo.Text)
-                        PickFile(image)
+                        Ui.PickFile(image)
                         f.CmdBrowse.PerformClick()
                         f.CmdSave.PerformClick()
                     End Sub)

@@ -34,6 +34,23 @@ Public Class SaleScreenTests
                 Assert.Equal(2, pos.fgNewsFeed.Rows.Count)
                 Ui.DoubleClick(pos.fgNewsFeed, 1)
                 Assert.Equal(7L, opened)
+
+                ' Nothing fills the promotion tab's grid (the tab is hidden): given a set price's row,
+                ' its double-click shows that set price with its branches and goods.
+                db.Exec("INSERT INTO EMSetPriceHD (SetPriceID, DocuNo, DocuDate, Remark1, Remark2, BeginDate, EndDate) VALUES (5, 'SP01', '2024-01-01', 'Sale', 'Tees', '2024-01-01', '2099-12-31')")
+                db.Exec("INSERT INTO EMSetPriceBrch (SetPriceID, BrchID) VALUES (5, 2)")
+                db.Exec("INSERT INTO EMSetPriceDT (SetPriceID, ListID, GoodDiscFormula) VALUES (5, 1, '10%')")
+                Dim promotion As String = ""
+                ui.OnDialog(Of FrmProDetail)(Sub(f)
+                                                 promotion = f.LblDocNo.Text & " " & f.fgProBrch(1, "BrchCode") & " " & f.fgProDesign(1, "DesignCode") & " " & f.fgProDesign(1, "DiscFormula")
+                                                 f.Close()
+                                             End Sub)
+                pos.fgCurPromotion.Cols.Count = 2
+                pos.fgCurPromotion.Cols(1).Name = "DocuID"
+                pos.fgCurPromotion.Rows.Count = 2
+                pos.fgCurPromotion(1, "DocuID") = 5
+                Ui.DoubleClick(pos.fgCurPromotion, 1)
+                Assert.Equal("SP01 " & UCase(Net.Dns.GetHostName()) & " TS-001 10%", promotion)
             End Using
         End Sub)
     End Sub
@@ -122,6 +139,14 @@ Public Class SaleScreenTests
                 pos.fgSaleRow(1, "DiscLock") = 1
                 Ui.ClickCell(pos.fgSaleRow, 1, "Discount")
                 Assert.Equal("50%", pos.fgSaleRow(1, "Discount"))
+
+                ' A line ticked free (a column the screen keeps hidden) gives its whole value
+                ' away; unticked, it is back at its price with no discount.
+                pos.fgSaleRow.Cols("Free").Visible = True
+                Ui.ClickCell(pos.fgSaleRow, 1, "Free")
+                Assert.Equal({"0.00", "Y"}, {pos.LblNetSale.Text, pos.fgSaleRow(1, "FreeFlag")})
+                Ui.ClickCell(pos.fgSaleRow, 1, "Free")
+                Assert.Equal("870.00", pos.LblNetSale.Text)
             End Using
         End Sub)
     End Sub
@@ -291,6 +316,12 @@ Public Class SaleScreenTests
                 Dim pos As FrmPOS = Sale(db)
                 Ui.Key(pos, Keys.Control Or Keys.L)
                 Assert.Equal(1, locks)
+                ' Idle: the timer counts the seconds left down and locks at none. The pointer moves
+                ' that the lock screen's closing brings reset the count, so they come in first.
+                Ui.Wait(500)
+                PublicVar.TimerTick = 1
+                Ui.Wait(2500)
+                Assert.Equal(2, locks)
                 Ui.Key(pos, Keys.Control Or Keys.P)
                 Dim ini As New IniFile
                 ini.Load(Db.ConfigPath, False)
@@ -308,9 +339,13 @@ Public Class SaleScreenTests
                 pos.TxtBillTaxBrch.Text = "00001"
                 pos.TxtShipName.Text = "Somchai Co."
                 pos.TxtOrderNoRef.Text = "ORD-1"
-                Dim png As New IO.MemoryStream
-                Call New Drawing.Bitmap(4, 4).Save(png, Drawing.Imaging.ImageFormat.Png)
-                pos.PictureBox1.Image = Drawing.Image.FromStream(png)
+                Dim image As String = IO.Path.Combine(IO.Path.GetTempPath(), "slip-" & Guid.NewGuid().ToString("N") & ".png")
+                Using bmp As New Drawing.Bitmap(4, 4)
+                    bmp.Save(image, Drawing.Imaging.ImageFormat.Png)
+                End Using
+                pos.TabGoodsDetail.SelectedTab = pos.TabPageShipment
+                Ui.PickFile(image)
+                pos.CmdBrowse.PerformClick()
                 Ui.Key(pos, Keys.F2)
                 Assert.Equal({"Success"}, ui.Messages)
                 Dim bill As DataRow = GetDataTable("SELECT BillTAXID, BillBrchTxt, ContactName, OrderNoRef, PaymentSlip FROM SOInvHD", Conn).Rows(0)
@@ -320,8 +355,9 @@ Public Class SaleScreenTests
                 Assert.Equal("", pos.TxtOrderNoRef.Text)
                 Assert.Null(pos.PictureBox1.Image)
 
-                pos.PictureBox1.Image = Drawing.Image.FromStream(png)
                 pos.TabGoodsDetail.SelectedTab = pos.TabPageShipment
+                Ui.PickFile(image)
+                pos.CmdBrowse.PerformClick()
                 ui.Answer = DialogResult.No
                 pos.CmdClearImg.PerformClick()
                 Assert.NotNull(pos.PictureBox1.Image)
@@ -336,6 +372,7 @@ Public Class SaleScreenTests
                                               End Sub)
                 pos.ToolStripUploadSlip.PerformClick()
                 Assert.Equal(1, uploads)
+                IO.File.Delete(image)
             End Using
         End Sub)
     End Sub

@@ -129,6 +129,19 @@ Public Class Ui
         Raise(c, "OnDoubleClick", EventArgs.Empty)
     End Sub
 
+    ''' <summary>Types path into the next open-file dialog and presses Open, as a user does.</summary>
+    Public Shared Sub PickFile(ByVal path As String)
+        Dim t As New Timer With {.Interval = 30}
+        AddHandler t.Tick, Sub()
+                               Dim dlg As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "DialogForm")
+                               If dlg Is Nothing Then Return
+                               t.Stop()
+                               dlg.Controls.OfType(Of ComboBox)().ElementAt(1).Text = path
+                               dlg.BeginInvoke(New MethodInvoker(Sub() dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()))
+                           End Sub
+        t.Start()
+    End Sub
+
     ''' <summary>Lets the message loop run for a while (timers, queued events).</summary>
     Public Shared Sub Wait(ByVal ms As Integer)
         Dim until As Date = Date.Now.AddMilliseconds(ms)
@@ -160,6 +173,8 @@ Public Class Ui
     Private Shared ReadOnly Kept As New HashSet(Of Form)
 
     Private Sub Look()
+        ' A dialog that was closed and is shown again (a default instance) is answered again.
+        Seen.RemoveWhere(Function(f) Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If f.Visible Then Kept.Add(f)
             If Not f.Visible OrElse Seen.Contains(f) Then Continue For
