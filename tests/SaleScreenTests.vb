@@ -88,6 +88,14 @@ Public Class SaleScreenTests
                 ' A campaign's discount is locked against the cashier's own.
                 Ui.ClickCell(pos.fgSaleRow, 1, "Discount")
                 Assert.Equal("10%", pos.fgSaleRow(1, "Discount"))
+
+                ' Where two set prices apply, the cashier picks one.
+                db.Exec("INSERT INTO EMSetPriceHD (SetPriceID, DocuNo, Remark1, BeginDate, EndDate, DocuFlag, DocuType, AllBrch) VALUES (6, 'SP02', 'Flash', '2024-01-01', '2099-12-31', 'Y', 752, 1)")
+                db.Exec("INSERT INTO EMSetPriceDT (SetPriceID, ListID, GoodDiscFormula, GoodPrice, GoodUnitID, StartGoodQty, EndGoodQty) VALUES (6, 1, '20', 200, 1, 0, 999)")
+                ui.OnDialog(Of FrmSelectSetPrice)(Sub(f) Ui.DoubleClick(f.fgSetPrice, Enumerable.Range(1, f.fgSetPrice.Rows.Count - 1).First(Function(r) CStr(f.fgSetPrice(r, "DocNo")) = "SP02")))
+                Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
+                Assert.Equal(6, CInt(pos.fgSaleRow(2, "SetPriceID")))
+                Assert.Equal("405.00", pos.LblNetSale.Text)
             End Using
         End Sub)
     End Sub
