@@ -24,9 +24,7 @@ Public Class CheckoutTests
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
                 db.Exec("UPDATE POSOption SET OnTopRound=1 WHERE BrchID=2")
-                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
-                Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
-                Ui.Enter(pos.TxtBarcodeScan, "8850000000041")
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db), "8850000000010", "8850000000041")
                 Ui.Enter(pos.TxtMemberSearch, "1000000001")
                 Ui.Key(pos, Keys.F2)
                 Assert.Equal({"Success"}, ui.Messages.ToArray())
@@ -73,9 +71,7 @@ Public Class CheckoutTests
                 db.Exec("UPDATE EMBrch SET BrchBenefit=1 WHERE BrchID=2")
                 db.Exec("UPDATE ICStockDetail SET ShelfID=1 WHERE InveID=2")
                 ui.OnDialog(Of FrmCutBranch)(Sub(f) Ui.DoubleClick(f.fgCutBrch, Enumerable.Range(1, f.fgCutBrch.Rows.Count - 1).First(Function(r) CInt(f.fgCutBrch(r, "BrchID")) = 1)))
-                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
-                Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
-                Ui.Enter(pos.TxtBarcodeScan, "8850000000027")
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db), "8850000000010", "8850000000027")
                 Ui.ClickCell(pos.fgSaleRow, 2, "CutBrchName")
                 Ui.Key(pos, Keys.F2)
                 Assert.Equal({"Success"}, ui.Messages.ToArray())
@@ -96,8 +92,7 @@ Public Class CheckoutTests
                 db.Exec("INSERT INTO SOInvHD (SOInvID, BrchID, DocuDate, DocuNo) VALUES (10, 2, '" & Format(Date.Today, "yyyy-MM-dd") & "', 'BL-" & Format(Date.Today, "yyMM") & "0007')")
                 db.Exec("INSERT INTO SOInvHD (SOInvID, BrchID, DocuDate, DocuNo) VALUES (11, 1, '" & Format(Date.Today, "yyyy-MM-dd") & "', 'BL-" & Format(Date.Today, "yyMM") & "0050')")
                 db.Exec("INSERT INTO SOInvHD (SOInvID, BrchID, DocuDate, DocuNo) VALUES (12, 2, '" & Format(lastMonth, "yyyy-MM-dd") & "', 'BL-" & Format(lastMonth, "yyMM") & "0099')")
-                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
-                Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db), "8850000000010")
                 pos.ToolStripSave.PerformClick()
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
                 pos.DTSaleDate.Value = lastMonth
@@ -113,9 +108,7 @@ Public Class CheckoutTests
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
                 db.Exec("UPDATE POSOption SET MinusCanSale=0 WHERE BrchID=2")
-                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
-                Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
-                Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db), "8850000000010", "8850000000010")
                 Ui.EditCell(pos.fgSaleRow, 1, "Qty", "10")
                 Ui.Key(pos, Keys.F2)
                 Assert.Equal({"จำนวนสินค้ามีไม่พอขาย" & vbCrLf & "TS-001-BLK-M"}, ui.Messages.ToArray())
@@ -135,8 +128,7 @@ Public Class CheckoutTests
                 db.Exec("INSERT INTO POSCoupon (CouponCode) VALUES ('C-001')")
                 Dim log As List(Of String) = CrystalDecisions.CrystalReports.Engine.ReportDocument.Log
                 log.Clear()
-                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
-                Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db), "8850000000010")
                 ui.OnDialog(Of FrmShowReport)(Sub(f) f.Close())
                 Ui.Key(pos, Keys.F2)
                 Assert.Empty(ui.Messages)
@@ -158,8 +150,7 @@ Public Class CheckoutTests
     Public Sub LegacyPayDialogGivesTheChange()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
-                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
-                Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db), "8850000000010")
                 Ui.Enter(pos.TxtMemberSearch, "1000000001")
                 Dim due As String = "", change As New List(Of String), result As DialogResult
                 ui.OnDialog(Of FrmPOSPaid)(Sub(f)
@@ -207,8 +198,7 @@ Public Class CheckoutTests
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
                 db.Exec("UPDATE POSOption SET SelfCashier=1 WHERE BrchID=2")
-                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
-                Ui.Enter(pos.TxtBarcodeScan, "8850000000034")
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db), "8850000000034")
                 Dim change As String = ""
                 ui.OnDialog(Of FrmPOSPaidNew)(Sub(f)
                         AddPayment(f, 2)
@@ -239,8 +229,7 @@ Public Class CheckoutTests
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
                 db.Exec("UPDATE POSOption SET SelfCashier=1 WHERE BrchID=2")
-                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
-                Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db), "8850000000010")
                 Dim finish As New List(Of Boolean)
                 ui.OnDialog(Of FrmPOSPaidNew)(Sub(f)
                         AddPayment(f, 1)
@@ -270,9 +259,7 @@ Public Class CheckoutTests
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
                 db.Exec("UPDATE POSOption SET SelfCashier=1 WHERE BrchID=2")
-                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
-                Ui.Enter(pos.TxtBarcodeScan, "8850000000034")
-                Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db), "8850000000034", "8850000000010")
                 ui.OnDialog(Of FrmSelectMember)(Sub(f) Ui.DoubleClick(f.fgSearchMember, 1))
                 ui.OnDialog(Of FrmMemberRedeemBaht)(Sub(f)
                         Ui.Enter(f.TxtSearch, "0812345678")

@@ -11,8 +11,7 @@ Public Class EdcTests
     Private Shared Function Bill(ByVal db As Db, Optional ByVal discount As String = "", Optional ByVal selfCashier As Integer = 1) As FrmPOS
         db.Exec("UPDATE POSOption SET SelfCashier=" & selfCashier & ", Print_Slip=1 WHERE BrchID=2")
         Dim main As Main = Ui.StartMain(db)
-        Dim pos As FrmPOS = Ui.OpenSaleScreen(main)
-        Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
+        Dim pos As FrmPOS = Ui.OpenSaleScreen(main, "8850000000010")
         If discount <> "" Then Ui.EditCell(pos.fgSaleRow, 1, "Discount", discount)
         Return pos
     End Function

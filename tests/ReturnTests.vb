@@ -7,9 +7,7 @@ Public Class ReturnTests
     ''' <summary>Sells TS-001-BLK-M (290) and BG-003-NAT-F (150 less 30%) on bill 1 and leaves the sale screen open.</summary>
     Private Shared Function SaleScreenAfterABill(ByVal db As Db) As FrmPOS
         Dim main As Main = Ui.StartMain(db)
-        Dim pos As FrmPOS = Ui.OpenSaleScreen(main)
-        Ui.Enter(pos.TxtBarcodeScan, "8850000000010")
-        Ui.Enter(pos.TxtBarcodeScan, "8850000000041")
+        Dim pos As FrmPOS = Ui.OpenSaleScreen(main, "8850000000010", "8850000000041")
         Ui.Key(pos, Keys.F2)
         Return pos
     End Function

@@ -4,11 +4,7 @@ Imports POS
 <Collection("Database")>
 Public Class SaleScreenTests
     Private Shared Function Sale(ByVal db As Db, ParamArray barcodes As String()) As FrmPOS
-        Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db))
-        For Each b As String In barcodes
-            Ui.Enter(pos.TxtBarcodeScan, b)
-        Next
-        Return pos
+        Return Ui.OpenSaleScreen(Ui.StartMain(db), barcodes)
     End Function
 
     Private Shared Sub CalUpdate(ByVal pos As FrmPOS)

@@ -73,10 +73,14 @@ Public Class Ui
         Return main.MdiChildren.OfType(Of T)().Single()
     End Function
 
-    ''' <summary>Opens the sale screen from Main's menu, POS ▸ Point of sale.</summary>
-    Public Shared Function OpenSaleScreen(ByVal main As Main) As FrmPOS
+    ''' <summary>Opens the sale screen from Main's menu, POS ▸ Point of sale, and scans each barcode.</summary>
+    Public Shared Function OpenSaleScreen(ByVal main As Main, ParamArray barcodes As String()) As FrmPOS
         main.PointOfSaleToolStripMenuItem.PerformClick()
-        Return Child(Of FrmPOS)(main)
+        Dim pos As FrmPOS = Child(Of FrmPOS)(main)
+        For Each b As String In barcodes
+            Enter(pos.TxtBarcodeScan, b)
+        Next
+        Return pos
     End Function
 
     ''' <summary>Each dialog of type T that opens is handed to handle, which fills and closes it.</summary>
