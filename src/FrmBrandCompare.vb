@@ -6,7 +6,7 @@ Namespace POS
 Public Class FrmBrandCompare
 
     Private Sub LoadBrandSale()
-        Dim dt As New DataTable
+        Dim dt As DataTable
         Dim strSQL As String
 
         strSQL = "SELECT AMBrandCompare.BrandID, AMBrandCompare.BrandName, AMBrandCompareSale.SaleAmnt"
@@ -19,9 +19,7 @@ Public Class FrmBrandCompare
         Using cmd As New SqlClient.SqlCommand(strSQL, Conn)
             cmd.Parameters.AddWithValue("@BrchID", CurBranch)
             cmd.Parameters.Add("@SaleDate", SqlDbType.DateTime).Value = DTSaleDate.Value.Date
-            Using reader As SqlClient.SqlDataReader = cmd.ExecuteReader()
-                dt.Load(reader)
-            End Using
+            dt = GetDataTable(cmd)
         End Using
 
         fgBrand.Rows.Count = 1

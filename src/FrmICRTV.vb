@@ -8,14 +8,10 @@ Public Class FrmICRTV
     Dim DocuID As Long = 0
 
     Private Function GetTable(ByVal Sql As String) As DataTable
-        Dim dt As New DataTable
         Using cmd As New SqlClient.SqlCommand(Sql, Conn)
             cmd.Parameters.AddWithValue("@DocuID", DocuID)
-            Using reader As SqlClient.SqlDataReader = cmd.ExecuteReader()
-                dt.Load(reader)
-            End Using
+            Return GetDataTable(cmd)
         End Using
-        Return dt
     End Function
 
     Private Sub ShowRTVDoc()

@@ -17,7 +17,7 @@ Public Class FrmMemberRedeemBaht
     End Sub
 
     Private Sub ShowMember()
-        Dim dt As New DataTable
+        Dim dt As DataTable
         Dim strSQL As String
 
         strSQL = "Select EMMember.FirstName, EMMember.LastName"
@@ -25,9 +25,7 @@ Public Class FrmMemberRedeemBaht
         strSQL &= " From EMMember Where EMMember.MemberID=@MemberID"
         Using cmd As New SqlClient.SqlCommand(strSQL, Conn)
             cmd.Parameters.AddWithValue("@MemberID", member_id)
-            Using reader As SqlClient.SqlDataReader = cmd.ExecuteReader()
-                dt.Load(reader)
-            End Using
+            dt = GetDataTable(cmd)
         End Using
         If dt.Rows.Count = 0 Then
             member_id = 0

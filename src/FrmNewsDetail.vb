@@ -8,7 +8,7 @@ Public Class FrmNewsDetail
     Public NewsID As Long
 
     Private Sub FrmNewsDetail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim dt As New DataTable
+        Dim dt As DataTable
         Dim strSQL As String
 
         strSQL = "Select AMNewsHD.NewsDate, AMNewsHD.Subject, AMNewsHD.StartDate, AMNewsHD.ToDate, AMNewsType.TypeCode"
@@ -17,9 +17,7 @@ Public Class FrmNewsDetail
         strSQL &= " Where AMNewsHD.NewsID=@NewsID"
         Using cmd As New SqlClient.SqlCommand(strSQL, Conn)
             cmd.Parameters.AddWithValue("@NewsID", NewsID)
-            Using reader As SqlClient.SqlDataReader = cmd.ExecuteReader()
-                dt.Load(reader)
-            End Using
+            dt = GetDataTable(cmd)
         End Using
 
         If dt.Rows.Count = 0 Then

@@ -10,14 +10,10 @@ Public Class FrmSelectBranchFromID
     Dim BrchID As Long = 0
 
     Private Function GetTable(ByVal Sql As String, ByVal BrchID As Long) As DataTable
-        Dim dt As New DataTable
         Using cmd As New SqlClient.SqlCommand(Sql, Conn)
             cmd.Parameters.AddWithValue("@BrchID", BrchID)
-            Using reader As SqlClient.SqlDataReader = cmd.ExecuteReader()
-                dt.Load(reader)
-            End Using
+            Return GetDataTable(cmd)
         End Using
-        Return dt
     End Function
 
     Private Sub FrmSelectBranchFromID_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

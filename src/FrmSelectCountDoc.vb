@@ -12,7 +12,7 @@ Public Class FrmSelectCountDoc
     ''' </summary>
     Private Sub LoadCountDoc(ByVal ShowCond As Integer)
         Dim strSQL As String
-        Dim dt As New DataTable
+        Dim dt As DataTable
 
         strSQL = "SELECT AMStockCountHD.DocuID, AMStockCountHD.DocuNo, AMStockCountHD.DocuDate, AMStockCountHD.CountDate"
         strSQL &= ", AMStockCountHD.Remark, AMStockCountHD.AdjFlag, EMInve.InveNameEng"
@@ -25,9 +25,7 @@ Public Class FrmSelectCountDoc
 
         Using cmd As New SqlClient.SqlCommand(strSQL, Conn)
             If ShowCond <> 0 Then cmd.Parameters.AddWithValue("@AdjFlag", ShowCond = 1)
-            Using reader As SqlClient.SqlDataReader = cmd.ExecuteReader()
-                dt.Load(reader)
-            End Using
+            dt = GetDataTable(cmd)
         End Using
 
         fgCountDoc.Rows.Count = 1

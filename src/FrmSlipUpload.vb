@@ -9,12 +9,10 @@ Public Class FrmSlipUpload
     Dim ImgBytes As Byte() = Nothing
 
     Private Sub ShowSlip()
-        Dim dt As New DataTable
+        Dim dt As DataTable
         Using cmd As New SqlClient.SqlCommand("Select DocuNo,PaymentSlip From SOInvHD Where SOInvID=@SOInvID", Conn)
             cmd.Parameters.AddWithValue("@SOInvID", SOInvID)
-            Using reader As SqlClient.SqlDataReader = cmd.ExecuteReader()
-                dt.Load(reader)
-            End Using
+            dt = GetDataTable(cmd)
         End Using
         ImgBytes = Nothing
         PictureBox1.Image = Nothing

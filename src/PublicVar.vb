@@ -92,6 +92,18 @@ Public Module PublicVar
     End Function
 
     ''' <summary>
+    ''' The rows a command returns, its parameters set by the caller. Unlike the form above, a
+    ''' result with no rows keeps its columns.
+    ''' </summary>
+    Public Function GetDataTable(ByVal Cmd As SqlClient.SqlCommand) As DataTable
+        Dim dt As New DataTable
+        Using reader As SqlClient.SqlDataReader = Cmd.ExecuteReader()
+            dt.Load(reader)
+        End Using
+        Return dt
+    End Function
+
+    ''' <summary>
     ''' Opens its own connection from the db* settings. EMBrch must hold at least one row, or
     ''' Rows(0) throws.
     ''' </summary>
