@@ -15,14 +15,7 @@ Public Class Api
     Private ReadOnly Server As Process
 
     Public Sub New(ByVal db As Db)
-        Dim dll As String = IO.Path.Combine(Db.Root, "tests", "bin", "Api", "Api.dll")
-        Dim psi As New ProcessStartInfo("dotnet", String.Format("""{0}"" 0 {1} ""{2}""", dll, db.Port, VersionFile))
-        psi.UseShellExecute = False
-        psi.RedirectStandardOutput = True
-        psi.RedirectStandardError = True
-        Server = Process.Start(psi)
-        AddHandler Server.ErrorDataReceived, Sub(s, e) Return
-        Server.BeginErrorReadLine()
+        Server = Db.StartStandIn("Api", String.Format("0 {0} ""{1}""", db.Port, VersionFile))
         Dim line As String = Server.StandardOutput.ReadLine()
         Url = "http://127.0.0.1:" & line.Substring(line.IndexOf("="c) + 1) & "/"
     End Sub

@@ -15,14 +15,7 @@ Public Class Db
 
     Public Sub New()
         IO.Directory.CreateDirectory(DataDir)
-        Dim dll As String = IO.Path.Combine(Root, "tests", "bin", "SqlServer", "SqlServer.dll")
-        Dim psi As New ProcessStartInfo("dotnet", String.Format("""{0}"" 0 ""{1}"" ""{2}""", dll, DataDir, IO.Path.Combine(Root, "src", "db")))
-        psi.UseShellExecute = False
-        psi.RedirectStandardOutput = True
-        psi.RedirectStandardError = True
-        Server = Process.Start(psi)
-        AddHandler Server.ErrorDataReceived, Sub(s, e) Return
-        Server.BeginErrorReadLine()
+        Server = StartStandIn("SqlServer", String.Format("0 ""{0}"" ""{1}""", DataDir, IO.Path.Combine(Root, "src", "db")))
         Dim line As String = Server.StandardOutput.ReadLine()
         Port = CInt(line.Substring(line.IndexOf("="c) + 1))
         dbServer = "127.0.0.1," & Port
@@ -31,6 +24,22 @@ Public Class Db
         dbPass = "pos"
         Conn = ConnectDB.ConnectSqlServer(dbServer, dbName, dbUser, dbPass)
     End Sub
+
+    ''' <summary>
+    ''' Starts the stand-in built into tests/bin/name with args; it prints its first line (its port)
+    ''' on standard output, and its standard error is read and dropped.
+    ''' </summary>
+    Public Shared Function StartStandIn(ByVal name As String, ByVal args As String) As Process
+        Dim psi As New ProcessStartInfo("dotnet", """" & IO.Path.Combine(Root, "tests", "bin", name, name & ".dll") & """ " & args)
+        psi.UseShellExecute = False
+        psi.RedirectStandardInput = True
+        psi.RedirectStandardOutput = True
+        psi.RedirectStandardError = True
+        Dim p As Process = Process.Start(psi)
+        AddHandler p.ErrorDataReceived, Sub(s, e) Return
+        p.BeginErrorReadLine()
+        Return p
+    End Function
 
     ''' <summary>
     ''' Writes the config.ini that Main_Load reads beside the running program, pointing at the

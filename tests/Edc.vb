@@ -31,15 +31,7 @@ Public Class Edc
 
     Public Sub New()
         Port = "/dev/ttyUSB" & Process.GetCurrentProcess().Id & "_" & Interlocked.Increment(Count)
-        Dim dll As String = IO.Path.Combine(Db.Root, "tests", "bin", "Edc", "Edc.dll")
-        Dim psi As New ProcessStartInfo("dotnet", """" & dll & """ " & Port)
-        psi.UseShellExecute = False
-        psi.RedirectStandardInput = True
-        psi.RedirectStandardOutput = True
-        psi.RedirectStandardError = True
-        Terminal = Process.Start(psi)
-        AddHandler Terminal.ErrorDataReceived, Sub(s, e) Return
-        Terminal.BeginErrorReadLine()
+        Terminal = Db.StartStandIn("Edc", Port)
         Terminal.StandardOutput.ReadLine()
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
     End Sub
