@@ -91,8 +91,9 @@ Partial Public Class FrmPOS
 
 #Region "LockScreen"
     Private Sub Lockscreen()
-        ' ShowDialog blocks this form until the lock screen is closed.
-        FrmScreenSaver.ShowDialog()
+        ' ShowDialog blocks this form until the lock screen is closed. A lock screen already up
+        ' is not shown again.
+        If Not FrmScreenSaver.Visible Then FrmScreenSaver.ShowDialog()
     End Sub
 #End Region
 

@@ -42,7 +42,8 @@ Partial Public Class FrmPOS
             End If
         Else
             SO.PaymentID(0) = 1
-            SO.PaymentAmnt(0) = SO.NetBill
+            ' The cash line is the amount due, after the rounding, as the bill's NetAmnt.
+            SO.PaymentAmnt(0) = SO.NetBill - SO.RoundingAmnt
             SO.PaymentRefNo(0) = ""
             ' The one payment line has no terminal result: its EDC columns are written empty.
             SO.PaymentEDCParam = New HypercomResult() {New HypercomResult}

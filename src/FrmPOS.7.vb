@@ -331,7 +331,8 @@ Partial Public Class FrmPOS
                 Exit Select
         End Select
 
-        Timer1.Enabled = True
+        ' F10 has closed the screen: its timer stays stopped.
+        Timer1.Enabled = Not IsDisposed
 
 
     End Sub

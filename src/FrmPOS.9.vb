@@ -212,6 +212,7 @@ Partial Public Class FrmPOS
             SO.LimitUse = CBool(LimitUse)
 
             LblOnTopDesc.Text = OntTopDesc
+            LblBillDiscFormula.Text = SO.BillDiscFormula
             ' Focus moves to the code box so the cashier can type the on-top code next.
             TxtOnTopCode.Focus()
             CalUpdate()

@@ -45,6 +45,7 @@ Public Class FrmPOSPaidNew
         Dim totalAmnt As Single = 0
         Dim CashAmnt As Single = 0
         CouponRecv = 0
+        CardRecv = 0
         For rowIdx = 1 To fgPayment.Rows.Count - 1
             ' Each amount is written back as formatted text and then parsed again before it is
             ' summed.
@@ -55,6 +56,8 @@ Public Class FrmPOSPaidNew
             ElseIf fgPayment(rowIdx, "PointRedeemFlag") Then
                 ' Points redeemed as baht are kept as the bill's coupon amount.
                 CouponRecv += CDbl(fgPayment(rowIdx, "PaidAmount"))
+            Else
+                CardRecv += CDbl(fgPayment(rowIdx, "PaidAmount"))
             End If
         Next
         LblTotalPaid.Text = Format(totalAmnt, "#,##0.00")

@@ -218,8 +218,8 @@ Public Class CheckoutTests
                 Dim pay As DataTable = Rows("SELECT PaymentID, PaidAmnt, PaymentRefNo FROM SOInvPaymentChannel ORDER BY PaymentID")
                 Assert.Equal({1D, 490D, 2D, 500D}, {CDec(pay.Rows(0)(0)), CDec(pay.Rows(0)(1)), CDec(pay.Rows(1)(0)), CDec(pay.Rows(1)(1))})
                 Assert.Equal("1234", pay.Rows(1)("PaymentRefNo"))
-                Dim hd As DataRow = Rows("SELECT CashAmnt, ChangeAmnt FROM SOInvHD").Rows(0)
-                Assert.Equal({600D, 110D}, {CDec(hd(0)), CDec(hd(1))})
+                Dim hd As DataRow = Rows("SELECT CashAmnt, ChangeAmnt, CreditCardAmnt FROM SOInvHD").Rows(0)
+                Assert.Equal({600D, 110D, 500D}, {CDec(hd(0)), CDec(hd(1)), CDec(hd(2))})
             End Using
         End Sub)
     End Sub

@@ -142,10 +142,13 @@ Public Class EdcTests
     Public Sub SaveCreditWithoutSelfCashierSavesTheBillAsOnePayment()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
-                Dim pos As FrmPOS = Bill(db, selfCashier:=0)
+                ' 290.00 less 10.07 is 279.93, rounded down to the baht: the one line pays 279.00.
+                db.Exec("UPDATE POSOption SET OnTopRound=1 WHERE BrchID=2")
+                Dim pos As FrmPOS = Bill(db, "10.07", 0)
                 pos.ToolStripSaveCredit.PerformClick()
                 Assert.Equal({"Success"}, ui.Messages)
-                Assert.Equal({"1", "290", "", "Success"}, Payment("PaymentID", "PaidAmnt", "ApprovalCode", "Status"))
+                Assert.Equal({"1", "279", "", "Success"}, Payment("PaymentID", "PaidAmnt", "ApprovalCode", "Status"))
+                Assert.Equal(279D, CDec(db.Scalar("SELECT NetAmnt FROM SOInvHD")))
             End Using
         End Sub)
     End Sub

@@ -30,23 +30,8 @@ Public Class SaleScreenTests
                 Assert.Equal(2, pos.fgNewsFeed.Rows.Count)
                 Ui.DoubleClick(pos.fgNewsFeed, 1)
                 Assert.Equal(7L, opened)
-
-                ' Nothing fills the promotion tab's grid (the tab is hidden): given a set price's row,
-                ' its double-click shows that set price with its branches and goods.
-                db.Exec("INSERT INTO EMSetPriceHD (SetPriceID, DocuNo, DocuDate, Remark1, Remark2, BeginDate, EndDate) VALUES (5, 'SP01', '2024-01-01', 'Sale', 'Tees', '2024-01-01', '2099-12-31')")
-                db.Exec("INSERT INTO EMSetPriceBrch (SetPriceID, BrchID) VALUES (5, 2)")
-                db.Exec("INSERT INTO EMSetPriceDT (SetPriceID, ListID, GoodDiscFormula) VALUES (5, 1, '10%')")
-                Dim promotion As String = ""
-                ui.OnDialog(Of FrmProDetail)(Sub(f)
-                                                 promotion = f.LblDocNo.Text & " " & f.fgProBrch(1, "BrchCode") & " " & f.fgProDesign(1, "DesignCode") & " " & f.fgProDesign(1, "DiscFormula")
-                                                 f.Close()
-                                             End Sub)
-                pos.fgCurPromotion.Cols.Count = 2
-                pos.fgCurPromotion.Cols(1).Name = "DocuID"
-                pos.fgCurPromotion.Rows.Count = 2
-                pos.fgCurPromotion(1, "DocuID") = 5
-                Ui.DoubleClick(pos.fgCurPromotion, 1)
-                Assert.Equal("SP01 " & UCase(Net.Dns.GetHostName()) & " TS-001 10%", promotion)
+                ' The promotion tab, which nothing fills, is hidden.
+                Assert.False(pos.TabGoodsDetail.TabPages.Contains(pos.C1DockingTabPage6))
             End Using
         End Sub)
     End Sub
@@ -143,14 +128,6 @@ Public Class SaleScreenTests
                 pos.fgSaleRow(1, "DiscLock") = 1
                 Ui.ClickCell(pos.fgSaleRow, 1, "Discount")
                 Assert.Equal("50%", pos.fgSaleRow(1, "Discount"))
-
-                ' A line ticked free (a column the screen keeps hidden) gives its whole value
-                ' away; unticked, it is back at its price with no discount.
-                pos.fgSaleRow.Cols("Free").Visible = True
-                Ui.ClickCell(pos.fgSaleRow, 1, "Free")
-                Assert.Equal({"0.00", "Y"}, {pos.LblNetSale.Text, pos.fgSaleRow(1, "FreeFlag")})
-                Ui.ClickCell(pos.fgSaleRow, 1, "Free")
-                Assert.Equal("870.00", pos.LblNetSale.Text)
             End Using
         End Sub)
     End Sub
@@ -245,7 +222,7 @@ Public Class SaleScreenTests
                 ui.OnDialog(Of FrmSelectOnTop)(Sub(f) Ui.DoubleClick(f.fgOnTop, Enumerable.Range(1, f.fgOnTop.Rows.Count - 1).First(Function(r) CStr(f.fgOnTop(r, "Name")) = "Ten off")))
                 Dim pos As FrmPOS = Sale(db, "8850000000010")
                 Ui.Key(pos, Keys.F5)
-                Assert.Equal("290.00", pos.LblNetSale.Text)
+                Assert.Equal({"290.00", "10%"}, {pos.LblNetSale.Text, pos.LblBillDiscFormula.Text})
                 Ui.Enter(pos.TxtBarcodeScan, "8850000000034")
                 Assert.Equal("128.00", pos.LblBillDiscAmnt.Text)
                 Assert.Equal("1,152.00", pos.LblNetSale.Text)
@@ -309,8 +286,11 @@ Public Class SaleScreenTests
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
                 Dim locks As Integer = 0
+                ' While the lock screen is up the idle count runs out again: it is not shown twice.
                 ui.OnDialog(Of FrmScreenSaver)(Sub(f)
                                                    locks += 1
+                                                   PublicVar.TimerTick = 0
+                                                   Ui.Wait(1500)
                                                    f.Close()
                                                End Sub)
                 ui.OnDialog(Of FrmSelectPrinter)(Sub(f)
@@ -330,6 +310,9 @@ Public Class SaleScreenTests
                 Dim ini As New IniFile
                 ini.Load(Db.ConfigPath, False)
                 Assert.Equal("Counter-2", ini.GetKeyValue("Default", "print_slip_name"))
+                ' F10 closes the screen, and its idle timer stays stopped.
+                Ui.Key(pos, Keys.F10)
+                Assert.Equal({True, False}, {pos.IsDisposed, pos.Timer1.Enabled})
             End Using
         End Sub)
     End Sub

@@ -76,6 +76,17 @@ Namespace C1.Win.C1Command
     ''' <summary>One page of a C1DockingTab; its Text is the tab caption.</summary>
     Public Class C1DockingTabPage
         Inherits TabPage
+
+        ''' <summary>A page set not visible shows no tab: it leaves its tab control.</summary>
+        Public Shadows Property Visible As Boolean
+            Get
+                Return MyBase.Visible
+            End Get
+            Set(value As Boolean)
+                MyBase.Visible = value
+                If Not value AndAlso Parent IsNot Nothing Then Parent.Controls.Remove(Me)
+            End Set
+        End Property
     End Class
 
 End Namespace
