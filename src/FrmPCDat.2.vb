@@ -356,7 +356,7 @@ Partial Public Class FrmPCDat
         SQL += " AND AMEmpTimeTable.WorkDate>=@StartDate AND AMEmpTimeTable.WorkDate<@StopDate"
         SQL += " Order By AMEmpTimeTable.WorkDate"
         Dim da As New SqlClient.SqlDataAdapter(SQL, Conn)
-        da.SelectCommand.Parameters.AddWithValue("@EmpID", CurEmpID)
+        da.SelectCommand.Parameters.AddWithValue("@EmpID", SelEmpID())
         da.SelectCommand.Parameters.AddWithValue("@StartDate", StartDate)
         da.SelectCommand.Parameters.AddWithValue("@StopDate", StopDate)
         da.Fill(DT)
@@ -366,7 +366,7 @@ Partial Public Class FrmPCDat
         SQL += " Where BrchID IN (Select BrchID From AMEmpTimeTable"
         SQL += " Where EmpID=@EmpID AND WorkDate>=@StartDate AND WorkDate<@StopDate)"
         da = New SqlClient.SqlDataAdapter(SQL, Conn)
-        da.SelectCommand.Parameters.AddWithValue("@EmpID", CurEmpID)
+        da.SelectCommand.Parameters.AddWithValue("@EmpID", SelEmpID())
         da.SelectCommand.Parameters.AddWithValue("@StartDate", StartDate)
         da.SelectCommand.Parameters.AddWithValue("@StopDate", StopDate)
         da.Fill(DTBrchTime)

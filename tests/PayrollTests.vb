@@ -276,7 +276,8 @@ Public Class PayrollTests
             Using db As New Db, ui As New Ui
                 Plan(db, March1.AddDays(9), 0)
                 Plan(db, March1.AddDays(10), 0, dayOff:=1)
-                Dim pc As FrmPCDat = OpenPCDat(ui, Ui.StartMain(db), "1002")
+                Dim pc As FrmPCDat = OpenPCDat(ui, Ui.StartMain(db), "1001")
+                Commit(pc.CmbEmployee, 0)
                 pc.TabControl1.SelectedTab = pc.TabPageTimeTable
                 pc.CmbTimeTableYear.SelectedIndex = 1
                 pc.CmbTimeTableMonth.SelectedIndex = 2
