@@ -631,6 +631,7 @@ Partial Public Class FrmPCDat
         Cmd.Parameters.AddWithValue("@FingerFlag", FingerFlag)
         Cmd.Parameters.AddWithValue("@ComName", Strings.Left(GetComputerName, 50))
         Cmd.ExecuteNonQuery()
+        DTChkDate.Value = ChkNow.Date
         LoadChkTime(ChkNow, CurEmpID)
     End Sub
 

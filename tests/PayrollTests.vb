@@ -111,9 +111,12 @@ Public Class PayrollTests
                 Dim pc As FrmPCDat = OpenPCDat(ui, Ui.StartMain(db), "1002")
                 pc.TabControl1.SelectedTab = pc.TabPageChkTime
                 Assert.False(pc.CmdFingerChkTime.Visible)
+                ' The form was opened before midnight: the date box shows the day before the check.
+                pc.DTChkDate.Value = Date.Today.AddDays(-1)
                 pc.CmbChooseDayType.SelectedIndex = 1
                 pc.CmdChkTime.PerformClick()
                 Assert.Equal(1, CInt(db.Scalar("SELECT COUNT(*) FROM AMEmpChkTime WHERE EmpID=2 AND BrchID=2 AND ShiftID=1 AND FingerFlag=0")))
+                Assert.Equal(CDate(db.Scalar("SELECT ChkDate FROM AMEmpChkTime")).Date, pc.DTChkDate.Value.Date)
                 Assert.Equal(2, pc.fgShowChkTime.Rows.Count)
                 Assert.Equal(Host, pc.fgShowChkTime(1, 2))
                 Assert.Equal("กะเช้า", pc.fgShowChkTime(1, 3))
