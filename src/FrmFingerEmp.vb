@@ -127,9 +127,10 @@ Public Class FrmFingerEmp
             End If
 
             LblFullName.Text = "***New***"
-            ' Until Payroll has the employee, the fingers are kept under the number typed.
+            ' Until Payroll has the employee, the fingers are kept under the number typed, made
+            ' negative so that it is no employee's EmpID.
             mEmpNo = EmpNo
-            mEmpID = CLng(EmpNo)
+            mEmpID = -Math.Abs(CLng(EmpNo))
         Else
             LblFullName.Text = dt_emp_data.Rows(0).Item("FirstName") & " " & dt_emp_data.Rows(0).Item("LastName")
             mEmpNo = CStr(dt_emp_data.Rows(0).Item("EmpNo"))

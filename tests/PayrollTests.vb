@@ -338,16 +338,23 @@ Public Class PayrollTests
     Public Sub NewEmployeesFingerIsKeptUnderTheNumberTypedNotThePreviousEmployee()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
+                db.Exec("INSERT INTO AMEmpFinger (EmpID,FingerNo,FingerTxt) VALUES (2,1,'TPL-2-1')")
                 Dim frm As FrmFingerEmp = OpenFingerEmp(db)
                 Ui.Enter(frm.TxtEmpSearch, "1002")
-                Ui.Enter(frm.TxtEmpSearch, "9999")
+                ' 2 is no EmpNo, but it is 1002's EmpID.
+                Ui.Enter(frm.TxtEmpSearch, "2")
                 Assert.Equal("***New***", frm.LblFullName.Text)
+                Assert.Equal(Color.Red, frm.CmdFinger1.BackColor)
                 PutFinger("TPL-NEW")
                 PressOnDialog(ui, 3)
-                frm.CmdFinger1.PerformClick()
-                Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM AMEmpFinger WHERE EmpID=2")))
-                Assert.Equal("TPL-NEW", db.Scalar("SELECT FingerTxt FROM AMEmpFinger WHERE EmpID=9999 AND FingerNo=1"))
-                Assert.Equal(Color.Green, frm.CmdFinger1.BackColor)
+                frm.CmdFinger2.PerformClick()
+                Assert.Equal("TPL-2-1", db.Scalar("SELECT FingerTxt FROM AMEmpFinger WHERE EmpID=2 AND FingerNo=1"))
+                Assert.Equal(1, CInt(db.Scalar("SELECT COUNT(*) FROM AMEmpFinger WHERE EmpID=2")))
+                Assert.Equal(Color.Green, frm.CmdFinger2.BackColor)
+                Ui.Enter(frm.TxtEmpSearch, "1002")
+                Assert.Equal(Color.Red, frm.CmdFinger2.BackColor)
+                Ui.Enter(frm.TxtEmpSearch, "2")
+                Assert.Equal({Color.Red, Color.Green}, {frm.CmdFinger1.BackColor, frm.CmdFinger2.BackColor})
             End Using
         End Sub)
     End Sub
