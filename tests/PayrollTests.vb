@@ -111,9 +111,12 @@ Public Class PayrollTests
                 Dim pc As FrmPCDat = OpenPCDat(ui, Ui.StartMain(db), "1002")
                 pc.TabControl1.SelectedTab = pc.TabPageChkTime
                 Assert.False(pc.CmdFingerChkTime.Visible)
+                ' The form was opened before midnight: the date box shows the day before the check.
+                pc.DTChkDate.Value = Date.Today.AddDays(-1)
                 pc.CmbChooseDayType.SelectedIndex = 1
                 pc.CmdChkTime.PerformClick()
                 Assert.Equal(1, CInt(db.Scalar("SELECT COUNT(*) FROM AMEmpChkTime WHERE EmpID=2 AND BrchID=2 AND ShiftID=1 AND FingerFlag=0")))
+                Assert.Equal(CDate(db.Scalar("SELECT ChkDate FROM AMEmpChkTime")).Date, pc.DTChkDate.Value.Date)
                 Assert.Equal(2, pc.fgShowChkTime.Rows.Count)
                 Assert.Equal(Host, pc.fgShowChkTime(1, 2))
                 Assert.Equal("กะเช้า", pc.fgShowChkTime(1, 3))
@@ -276,7 +279,8 @@ Public Class PayrollTests
             Using db As New Db, ui As New Ui
                 Plan(db, March1.AddDays(9), 0)
                 Plan(db, March1.AddDays(10), 0, dayOff:=1)
-                Dim pc As FrmPCDat = OpenPCDat(ui, Ui.StartMain(db), "1002")
+                Dim pc As FrmPCDat = OpenPCDat(ui, Ui.StartMain(db), "1001")
+                Commit(pc.CmbEmployee, 0)
                 pc.TabControl1.SelectedTab = pc.TabPageTimeTable
                 pc.CmbTimeTableYear.SelectedIndex = 1
                 pc.CmbTimeTableMonth.SelectedIndex = 2
@@ -334,16 +338,23 @@ Public Class PayrollTests
     Public Sub NewEmployeesFingerIsKeptUnderTheNumberTypedNotThePreviousEmployee()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
+                db.Exec("INSERT INTO AMEmpFinger (EmpID,FingerNo,FingerTxt) VALUES (2,1,'TPL-2-1')")
                 Dim frm As FrmFingerEmp = OpenFingerEmp(db)
                 Ui.Enter(frm.TxtEmpSearch, "1002")
-                Ui.Enter(frm.TxtEmpSearch, "9999")
+                ' 2 is no EmpNo, but it is 1002's EmpID.
+                Ui.Enter(frm.TxtEmpSearch, "2")
                 Assert.Equal("***New***", frm.LblFullName.Text)
+                Assert.Equal(Color.Red, frm.CmdFinger1.BackColor)
                 PutFinger("TPL-NEW")
                 PressOnDialog(ui, 3)
-                frm.CmdFinger1.PerformClick()
-                Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM AMEmpFinger WHERE EmpID=2")))
-                Assert.Equal("TPL-NEW", db.Scalar("SELECT FingerTxt FROM AMEmpFinger WHERE EmpID=9999 AND FingerNo=1"))
-                Assert.Equal(Color.Green, frm.CmdFinger1.BackColor)
+                frm.CmdFinger2.PerformClick()
+                Assert.Equal("TPL-2-1", db.Scalar("SELECT FingerTxt FROM AMEmpFinger WHERE EmpID=2 AND FingerNo=1"))
+                Assert.Equal(1, CInt(db.Scalar("SELECT COUNT(*) FROM AMEmpFinger WHERE EmpID=2")))
+                Assert.Equal(Color.Green, frm.CmdFinger2.BackColor)
+                Ui.Enter(frm.TxtEmpSearch, "1002")
+                Assert.Equal(Color.Red, frm.CmdFinger2.BackColor)
+                Ui.Enter(frm.TxtEmpSearch, "2")
+                Assert.Equal({Color.Red, Color.Green}, {frm.CmdFinger1.BackColor, frm.CmdFinger2.BackColor})
             End Using
         End Sub)
     End Sub
