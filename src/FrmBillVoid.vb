@@ -106,14 +106,15 @@ Public Class FrmBillVoid
         Dim BillDiscAmnt As Single
         Dim BillDiscPercent As Single
         ' A formula with % is a rate on the line amount ("5%" on 200.00 gives 10.00). Otherwise
-        ' its value is subtracted from the line amount. Null or empty leaves both at 0.
+        ' the line takes the bill's discount amount by its part of SumGoodAmnt (100.00 off a
+        ' 580.00 bill gives a 290.00 line 50.00). Null or empty leaves both at 0.
         If IsDBNull(newhd("BillDiscFormula")) = False And newhd("BillDiscFormula") & "" <> "" Then
             If InStr(newhd("BillDiscFormula"), "%") Then
                 BillDiscPercent = Val(newhd("BillDiscFormula")) / 100
                 BillDiscAmnt = Math.Round(newdt("GoodAmnt") * BillDiscPercent, 2)
             Else
                 BillDiscPercent = Val(newhd("BillDiscFormula"))
-                BillDiscAmnt = newdt("GoodAmnt") - BillDiscPercent
+                BillDiscAmnt = Math.Round(newhd("BillDiscAmnt") * newdt("GoodAmnt") / newhd("SumGoodAmnt"), 2)
             End If
         End If
         Dim NewSOInvID As Long = GetNewSOInvID()

@@ -4,10 +4,16 @@ Imports POS
 ''' <summary>Undoing a sale: returns on a credit note and exchanges, through FrmBillVoid.</summary>
 <Collection("Database")>
 Public Class ReturnTests
-    ''' <summary>Sells TS-001-BLK-M (290) and BG-003-NAT-F (150 less 30%) on bill 1 and leaves the sale screen open.</summary>
-    Private Shared Function SaleScreenAfterABill(ByVal db As Db) As FrmPOS
+    ''' <summary>
+    ''' Sells TS-001-BLK-M (290) and BG-003-NAT-F (150 less 30%) on bill 1, pressing the given keys
+    ''' before F2, and leaves the sale screen open.
+    ''' </summary>
+    Private Shared Function SaleScreenAfterABill(ByVal db As Db, ParamArray presses As Keys()) As FrmPOS
         Dim main As Main = Ui.StartMain(db)
         Dim pos As FrmPOS = Ui.OpenSaleScreen(main, "8850000000010", "8850000000041")
+        For Each k As Keys In presses
+            Ui.Key(pos, k)
+        Next
         Ui.Key(pos, Keys.F2)
         Return pos
     End Function
@@ -16,7 +22,9 @@ Public Class ReturnTests
     Public Sub F7ReturnsALineOnACreditNote()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
-                Dim pos As FrmPOS = SaleScreenAfterABill(db)
+                db.Exec("INSERT INTO EMOnTop (OnTopID, OnTopCode, OnTopName, DateStart, DateEnd, DiscFormula, MinNetSale, KB1, GradeS, GradeSPC, ACC, FullPrice, LimitUse, Active, ForMember, AllBrch, MemberTypeID) VALUES (2, 'OT100', 'Hundred off', '2024-01-01', '2099-12-31', '100', 0, 0, 0, 0, 0, 0, 0, 1, 0, 1, 0)")
+                ui.OnDialog(Of FrmSelectOnTop)(Sub(f) Ui.DoubleClick(f.fgOnTop, Enumerable.Range(1, f.fgOnTop.Rows.Count - 1).First(Function(r) CStr(f.fgOnTop(r, "Name")) = "Hundred off")))
+                Dim pos As FrmPOS = SaleScreenAfterABill(db, Keys.F5)
                 Dim status As String = ""
                 ui.OnDialog(Of FrmBillVoid)(Sub(f)
                         f.CmdRun.PerformClick()
@@ -33,9 +41,10 @@ Public Class ReturnTests
                 Assert.Equal({"Success", "ยังไม่ได้เลือกรายการ", "ไม่พบเลขที่บิล", "Success", "รายการนี้คืนสินค้าไปแล้ว"}, ui.Messages.ToArray())
                 Assert.Equal("คืนสินค้า", status)
                 Dim cn As String = "CN-" & Format(Date.Today, "yyMM") & "00001"
-                Dim hd As DataRow = CheckoutTests.Rows("SELECT DocuNo, DocuType, Sign, RefNo, NetAmnt FROM SOInvHD WHERE SOInvID=2").Rows(0)
+                Dim hd As DataRow = CheckoutTests.Rows("SELECT DocuNo, DocuType, Sign, RefNo, BillDiscAmnt, NetAmnt FROM SOInvHD WHERE SOInvID=2").Rows(0)
                 Assert.Equal({cn, "BL-" & Format(Date.Today, "yyMM") & "0001"}, {hd("DocuNo"), hd("RefNo")})
-                Assert.Equal({109D, -1D, 105D}, {CDec(hd("DocuType")), CDec(hd("Sign")), CDec(hd("NetAmnt"))})
+                ' The line's share of the bill's 100.00 off: 100 * 105 / 395 = 26.58.
+                Assert.Equal({109D, -1D, 26.58D, 78.42D}, {CDec(hd("DocuType")), CDec(hd("Sign")), CDec(hd("BillDiscAmnt")), CDec(hd("NetAmnt"))})
                 Assert.Equal(cn, db.Scalar("SELECT CNNo FROM SOInvDT WHERE SOInvID=1 AND ListNo=2"))
                 Assert.Equal(4, CInt(db.Scalar("SELECT GoodID FROM SOInvDT WHERE SOInvID=2")))
                 Assert.Equal(1D, CDec(db.Scalar("SELECT RemaQty FROM ICStockDetail WHERE DocuType=109 AND DocuID=2 AND GoodID=4 AND InveID=2")))
