@@ -318,37 +318,89 @@ Public Class FrmBillVoid
     ''' taking that good out. Returns the new SOInvID.
     ''' </summary>
     Public Function InsertChangeDoc(ByVal CNID As Long, ByVal NewGoodID As Long, ByVal Retail As Single, ByVal DiscPercent As Single) As Long
+        Dim sql As String
+        Dim ds As New DataSet
+        Dim i As Integer
         Dim NewID As Long = GetNewSOInvID()
         Dim NewDocNo As String = GetNewDocNo("CH")
         Dim Good As New Goods(NewGoodID)
         Dim Amnt As Double = Math.Round(Retail * (100 - DiscPercent) / 100, 2)
         Dim Base As Double = Math.Round(Amnt * 100 / 107, 2)
-        Dim Sqls() As String = {"SELECT * FROM SOInvHD WHERE SOInvID=", "SELECT * FROM SOInvDT WHERE SOInvID=", "SELECT * FROM ICStockDetail WHERE DocuType=109 AND DocuID="}
-        Dim Adapters(2) As SqlClient.SqlDataAdapter, Builders(2) As SqlClient.SqlCommandBuilder, Copies(2) As DataRow
-        For i As Integer = 0 To 2
-            Adapters(i) = New SqlClient.SqlDataAdapter(Sqls(i) & CNID, PublicVar.Conn)
-            Builders(i) = New SqlClient.SqlCommandBuilder(Adapters(i))
-            Dim dt As New DataTable
-            Adapters(i).Fill(dt)
-            Copies(i) = dt.NewRow
-            Copies(i).ItemArray = dt.Rows(0).ItemArray
-            dt.Rows.Add(Copies(i))
+        sql = "SELECT * FROM SOInvHD WHERE SOInvID=" & CNID
+        Dim daHD As New SqlClient.SqlDataAdapter(sql, PublicVar.Conn)
+        Dim cbHD As New SqlClient.SqlCommandBuilder(daHD)
+        daHD.Fill(ds, "HD")
+        Dim newhd As DataRow = ds.Tables("HD").NewRow
+        For i = 0 To ds.Tables("HD").Columns.Count - 1
+            newhd(i) = ds.Tables("HD").Rows(0)(i)
         Next
-        Dim hd As DataRow = Copies(0), line As DataRow = Copies(1), ic As DataRow = Copies(2)
-        hd("SOInvID") = NewID : hd("DocuNo") = NewDocNo : hd("InvNo") = NewDocNo : hd("DocuType") = 115 : hd("Sign") = 1
-        hd("SumIncludeAmnt") = Amnt : hd("SumGoodAmnt") = Amnt : hd("NetAmnt") = Amnt : hd("RemaAmnt") = Amnt
-        hd("BillAftrDiscAmnt") = Base : hd("AftrAdvnAmnt") = Base : hd("TotaBaseAmnt") = Base : hd("VATAmnt") = Amnt - Base
-        hd("BillDiscFormula") = DBNull.Value : hd("BaseDiscAmnt") = 0 : hd("BillDiscAmnt") = 0
-        For Each r As DataRow In {line, ic}
-            r("GoodID") = NewGoodID : r("GoodName") = Good.GetGoodData("GoodName1") : r("GoodGradeID") = Good.GetGoodData("GoodGradeID")
-            r("GoodPrice2") = Retail : r("GoodAmnt") = Amnt : r("GoodDiscAmnt") = Retail - Amnt : r("DocuType") = 115
+        sql = "SELECT * FROM SOInvDT WHERE SOInvID=" & CNID
+        Dim daDT As New SqlClient.SqlDataAdapter(sql, PublicVar.Conn)
+        Dim cbDT As New SqlClient.SqlCommandBuilder(daDT)
+        daDT.Fill(ds, "DT")
+        Dim newdt As DataRow = ds.Tables("DT").NewRow
+        For i = 0 To ds.Tables("DT").Columns.Count - 1
+            newdt(i) = ds.Tables("DT").Rows(0)(i)
         Next
-        line("SOInvID") = NewID : line("GoodDiscFomula") = DiscPercent & "%" : line("TotaExcludeAmnt") = Base
-        ic("DocuID") = NewID : ic("DocuNo") = NewDocNo : ic("GoodDiscFormula") = DiscPercent & "%" : ic("RemaQty") = -ic("RemaQty")
-        ic("SaveTime") = Date.Now
-        For i As Integer = 0 To 2
-            Adapters(i).Update(Copies(i).Table)
+        sql = "SELECT * FROM ICStockDetail WHERE DocuType=109 AND DocuID=" & CNID
+        Dim daIC As New SqlClient.SqlDataAdapter(sql, PublicVar.Conn)
+        Dim cbIC As New SqlClient.SqlCommandBuilder(daIC)
+        daIC.Fill(ds, "IC")
+        Dim newic As DataRow = ds.Tables("IC").NewRow
+        For i = 0 To ds.Tables("IC").Columns.Count - 1
+            newic(i) = ds.Tables("IC").Rows(0)(i)
         Next
+        newhd("SOInvID") = NewID
+        newhd("DocuNo") = NewDocNo
+        newhd("InvNo") = NewDocNo
+        newhd("DocuType") = 115
+        newhd("Sign") = 1
+        newhd("SumIncludeAmnt") = Amnt
+        newhd("SumGoodAmnt") = Amnt
+        newhd("NetAmnt") = Amnt
+        newhd("RemaAmnt") = Amnt
+        newhd("BillAftrDiscAmnt") = Base
+        newhd("AftrAdvnAmnt") = Base
+        newhd("TotaBaseAmnt") = Base
+        newhd("VATAmnt") = Amnt - Base
+        newhd("BillDiscFormula") = DBNull.Value
+        newhd("BaseDiscAmnt") = 0
+        newhd("BillDiscAmnt") = 0
+        ' Nothing is paid or rounded on the exchange, and the bill's coupon stays with the bill.
+        newhd("RoundingAmnt") = 0
+        newhd("CashAmnt") = 0
+        newhd("ChangeAmnt") = 0
+        newhd("CouponAmnt") = 0
+        newhd("CouponCode") = DBNull.Value
+        ds.Tables("HD").Rows.Add(newhd)
+        newdt("SOInvID") = NewID
+        newdt("GoodID") = NewGoodID
+        newdt("GoodName") = Good.GetGoodData("GoodName1")
+        newdt("GoodGradeID") = Good.GetGoodData("GoodGradeID")
+        newdt("GoodPrice2") = Retail
+        newdt("GoodAmnt") = Amnt
+        newdt("GoodDiscAmnt") = Retail - Amnt
+        newdt("GoodDiscFomula") = DiscPercent & "%"
+        newdt("TotaExcludeAmnt") = Base
+        newdt("DocuType") = 115
+        ds.Tables("DT").Rows.Add(newdt)
+        newic("DocuID") = NewID
+        newic("DocuNo") = NewDocNo
+        newic("GoodID") = NewGoodID
+        newic("GoodName") = Good.GetGoodData("GoodName1")
+        newic("GoodGradeID") = Good.GetGoodData("GoodGradeID")
+        newic("GoodPrice2") = Retail
+        newic("GoodAmnt") = Amnt
+        newic("GoodDiscAmnt") = Retail - Amnt
+        newic("GoodDiscFormula") = DiscPercent & "%"
+        newic("VatAmnt") = Amnt - Base
+        newic("DocuType") = 115
+        newic("RemaQty") = newic("RemaQty") * -1
+        newic("SaveTime") = Date.Now
+        ds.Tables("IC").Rows.Add(newic)
+        daHD.Update(ds, "HD")
+        daDT.Update(ds, "DT")
+        daIC.Update(ds, "IC")
         Return NewID
     End Function
 

@@ -56,6 +56,15 @@ Public Class ReturnTests
     Public Sub F9ExchangesALineForAnotherGood()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
+                ' The bill is rounded by 5.00, paid 500.00 in cash with 110.00 change, and given coupon C-001.
+                db.Exec("UPDATE POSOption SET SelfCashier=1, OnTopRound=10, CouponCode=1 WHERE BrchID=2")
+                db.Exec("INSERT INTO POSCoupon (CouponCode) VALUES ('C-001')")
+                ui.OnDialog(Of FrmPOSPaidNew)(Sub(f)
+                        f.CmbPaymentType.SelectedValue = 1
+                        f.CmdAddPayment.PerformClick()
+                        Ui.EditCell(f.fgPayment, 1, "PaidAmount", "500")
+                        Ui.Key(f, Keys.F10)
+                    End Sub)
                 Dim pos As FrmPOS = SaleScreenAfterABill(db)
                 ui.OnDialog(Of FrmBillVoid)(Sub(f)
                         Ui.Enter(f.TxtBarcodeScan, "1")
@@ -70,12 +79,15 @@ Public Class ReturnTests
                 Ui.Key(pos, Keys.F9)
                 Assert.Equal({"Success", "เปลี่ยนสินค้าได้ครั้งละหนึ่งรายการ และต้องเลือกสินค้าที่เปลี่ยน", "Success"}, ui.Messages.ToArray())
                 Assert.Equal(290D, CDec(db.Scalar("SELECT NetAmnt FROM SOInvHD WHERE DocuType=109")))
-                Dim hd As DataRow = CheckoutTests.Rows("SELECT SOInvID, DocuNo, Sign, NetAmnt FROM SOInvHD WHERE DocuType=115").Rows(0)
+                Dim hd As DataRow = CheckoutTests.Rows("SELECT SOInvID, DocuNo, Sign, NetAmnt, RoundingAmnt, CashAmnt, ChangeAmnt, CouponAmnt, CouponCode FROM SOInvHD WHERE DocuType=115").Rows(0)
                 Assert.Equal("CH-" & Format(Date.Today, "yyMM") & "00001", hd("DocuNo"))
-                Assert.Equal({1D, 261D}, {CDec(hd("Sign")), CDec(hd("NetAmnt"))})
+                Assert.Equal({1D, 261D, 0D, 0D, 0D, 0D}, {CDec(hd("Sign")), CDec(hd("NetAmnt")), CDec(hd("RoundingAmnt")), CDec(hd("CashAmnt")), CDec(hd("ChangeAmnt")), CDec(hd("CouponAmnt"))})
+                Assert.Equal(DBNull.Value, hd("CouponCode"))
                 Dim line As DataRow = CheckoutTests.Rows("SELECT GoodID, GoodPrice2, GoodAmnt FROM SOInvDT WHERE SOInvID=" & hd("SOInvID")).Rows(0)
                 Assert.Equal({2D, 290D, 261D}, {CDec(line(0)), CDec(line(1)), CDec(line(2))})
-                Assert.Equal(-1D, CDec(db.Scalar("SELECT RemaQty FROM ICStockDetail WHERE DocuType=115 AND GoodID=2 AND InveID=2")))
+                Dim ic As DataRow = CheckoutTests.Rows("SELECT RemaQty, VatAmnt FROM ICStockDetail WHERE DocuType=115 AND GoodID=2 AND InveID=2").Rows(0)
+                ' 261.00 holds 261 * 7 / 107 = 17.07 VAT.
+                Assert.Equal({-1D, 17.07D}, {CDec(ic(0)), CDec(ic(1))})
             End Using
         End Sub)
     End Sub
