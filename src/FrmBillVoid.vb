@@ -305,11 +305,39 @@ Public Class FrmBillVoid
         Else
             For Each r As Integer In Lines
                 Dim CNID As Long = InsertReturnDoc(VoidedBillID, fgBill(r, "No"))
-                If ChkChange.Checked Then InsertChangeDoc(CNID, CLng(LblNewGoodID.Text), CSng(LblNewGoodRetail.Text), Val(TxtNewGoodDisc.Text))
+                PrintSlip(CNID)
+                If ChkChange.Checked Then PrintSlip(InsertChangeDoc(CNID, CLng(LblNewGoodID.Text), CSng(LblNewGoodRetail.Text), Val(TxtNewGoodDisc.Text)))
             Next
             LoadBill(VoidedBillID, fgBill)
             MsgBox("Success", MsgBoxStyle.Information)
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Prints document SOInvID on the slip printer the sale screen handed in, as the sale screen
+    ''' prints a bill's slip; with no printer handed in nothing is printed.
+    ''' </summary>
+    Private Sub PrintSlip(ByVal SOInvID As Long)
+        If Printer_Slip_Name = "" Then Exit Sub
+        Dim POSOpt As New POSOption
+        Dim cryRpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+        cryRpt.Load(Application.StartupPath & "\Report\POS_Slip" & POSOpt.Print_Slip_Brand.Trim() & ".rpt")
+        Dim crConnectionInfo As New CrystalDecisions.Shared.ConnectionInfo
+        crConnectionInfo.ServerName = PublicVar.dbServer
+        crConnectionInfo.DatabaseName = PublicVar.dbName
+        crConnectionInfo.UserID = PublicVar.dbUser
+        crConnectionInfo.Password = PublicVar.dbPass
+        ' Every table gets the program's connection, so the slip reads from the configured server.
+        For Each CrTable As CrystalDecisions.CrystalReports.Engine.Table In cryRpt.Database.Tables
+            Dim crtableLogoninfo As CrystalDecisions.Shared.TableLogOnInfo = CrTable.LogOnInfo
+            crtableLogoninfo.ConnectionInfo = crConnectionInfo
+            CrTable.ApplyLogOnInfo(crtableLogoninfo)
+        Next
+        cryRpt.PrintOptions.PrinterName = Printer_Slip_Name
+        cryRpt.SetParameterValue("SOInvID", SOInvID)
+        cryRpt.SetParameterValue("CopyDoc", 0)
+        cryRpt.SetParameterValue("ExceptGrade", 0)
+        cryRpt.PrintToPrinter(1, False, 0, 0)
     End Sub
 
     ''' <summary>

@@ -22,9 +22,12 @@ Public Class ReturnTests
     Public Sub F7ReturnsALineOnACreditNote()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
+                db.Exec("UPDATE POSOption SET Print_Slip=1 WHERE BrchID=2")
                 db.Exec("INSERT INTO EMOnTop (OnTopID, OnTopCode, OnTopName, DateStart, DateEnd, DiscFormula, MinNetSale, KB1, GradeS, GradeSPC, ACC, FullPrice, LimitUse, Active, ForMember, AllBrch, MemberTypeID) VALUES (2, 'OT100', 'Hundred off', '2024-01-01', '2099-12-31', '100', 0, 0, 0, 0, 0, 0, 0, 1, 0, 1, 0)")
                 ui.OnDialog(Of FrmSelectOnTop)(Sub(f) Ui.DoubleClick(f.fgOnTop, Enumerable.Range(1, f.fgOnTop.Rows.Count - 1).First(Function(r) CStr(f.fgOnTop(r, "Name")) = "Hundred off")))
                 Dim pos As FrmPOS = SaleScreenAfterABill(db, Keys.F5)
+                Dim log As List(Of String) = CrystalDecisions.CrystalReports.Engine.ReportDocument.Log
+                Dim mark As Integer = log.Count
                 Dim status As String = ""
                 ui.OnDialog(Of FrmBillVoid)(Sub(f)
                         f.CmdRun.PerformClick()
@@ -45,6 +48,10 @@ Public Class ReturnTests
                 Assert.Equal({cn, "BL-" & Format(Date.Today, "yyMM") & "0001"}, {hd("DocuNo"), hd("RefNo")})
                 ' The line's share of the bill's 100.00 off: 100 * 105 / 395 = 26.58.
                 Assert.Equal({109D, -1D, 26.58D, 78.42D}, {CDec(hd("DocuType")), CDec(hd("Sign")), CDec(hd("BillDiscAmnt")), CDec(hd("NetAmnt"))})
+                Dim prints As String() = log.Skip(mark).Where(Function(l) l.StartsWith("[Crystal] PrintToPrinter")).ToArray()
+                Assert.Single(prints)
+                Assert.StartsWith("[Crystal] PrintToPrinter printer=Slip ", prints(0))
+                Assert.EndsWith("POS_Slip.rpt params=SOInvID=2; CopyDoc=0; ExceptGrade=0", prints(0))
                 Assert.Equal(cn, db.Scalar("SELECT CNNo FROM SOInvDT WHERE SOInvID=1 AND ListNo=2"))
                 Assert.Equal(4, CInt(db.Scalar("SELECT GoodID FROM SOInvDT WHERE SOInvID=2")))
                 Assert.Equal(1D, CDec(db.Scalar("SELECT RemaQty FROM ICStockDetail WHERE DocuType=109 AND DocuID=2 AND GoodID=4 AND InveID=2")))
