@@ -21,14 +21,12 @@ Public Class Api
     End Sub
 
     ''' <summary>
-    ''' Starts Main as Ui.StartMain does, with config.ini's api_url, jwt_url and update_url at this
-    ''' stand-in.
+    ''' Starts Main as Ui.StartMain does, with config.ini's api_url and update_url at this stand-in.
     ''' </summary>
     Public Function StartMain(ByVal db As Db) As Main
         db.Exec("UPDATE EMBrch SET BrchCode='" & UCase(Net.Dns.GetHostName()) & "' WHERE BrchID=2")
         db.WriteConfig()
-        IO.File.WriteAllText(Db.ConfigPath, IO.File.ReadAllText(Db.ConfigPath).Replace("http://127.0.0.1:9/", Url) &
-                             "jwt_url=" & Url & "jwt/index.php" & vbLf)
+        IO.File.WriteAllText(Db.ConfigPath, IO.File.ReadAllText(Db.ConfigPath).Replace("http://127.0.0.1:9/", Url))
         Dim frm As New Main
         frm.Show()
         Return frm
