@@ -290,7 +290,11 @@ Public Class SaleScreenTests
                 ui.OnDialog(Of FrmScreenSaver)(Sub(f)
                                                    locks += 1
                                                    PublicVar.TimerTick = 0
-                                                   Ui.Wait(1500)
+                                                   Try
+                                                       Ui.Wait(1500)
+                                                   Catch ex As InvalidOperationException
+                                                       ui.Messages.Add(ex.Message)
+                                                   End Try
                                                    f.Close()
                                                End Sub)
                 ui.OnDialog(Of FrmSelectPrinter)(Sub(f)
@@ -313,6 +317,7 @@ Public Class SaleScreenTests
                 ' F10 closes the screen, and its idle timer stays stopped.
                 Ui.Key(pos, Keys.F10)
                 Assert.Equal({True, False}, {pos.IsDisposed, pos.Timer1.Enabled})
+                Assert.Empty(ui.Messages)
             End Using
         End Sub)
     End Sub
