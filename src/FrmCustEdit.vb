@@ -164,6 +164,9 @@ Public Class FrmCustEdit
         ' The combo indexes are zero-based, so index 0 means day 1 or January. The year combo
         ' holds the year values themselves, so its Text is used directly.
         dob = DateSerial(CmbBirthYear.Text, CmbBirthMonth.SelectedIndex + 1, CmbBirthDay.SelectedIndex + 1)
+        If dob.Day <> CmbBirthDay.SelectedIndex + 1 Then
+            Return "วันเกิดไม่ถูกต้อง"
+        End If
 
         If NewContact Then
             sql = "INSERT INTO EMMember(FirstName,LastName,Gender,CitizenID,BirthDate,Mobile,Email,Addr1,SubDistrict,District,Province,ZipCode,RegBrchID,RegDate,LastUpdate)"
@@ -316,6 +319,10 @@ Public Class FrmCustEdit
             ' Concatenating with "" turns a DBNull column into an empty string.
             TxtEmail.Text = dt.Rows(0)("Email") & ""
             TxtAddress.Text = dt.Rows(0)("Addr1") & ""
+            TxtZipCode.Clear()
+            CmbProvince.DataSource = Nothing
+            CmbSubDistrict.DataSource = Nothing
+            CmbDistrict.DataSource = Nothing
             ' The province, district and sub-district lists are loaded only when a postcode is
             ' stored.
             If Not IsDBNull(dt.Rows(0)("ZipCode")) Then

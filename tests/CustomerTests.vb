@@ -93,7 +93,12 @@ Public Class CustomerTests
                         f.TxtZipCode.Text = ""
                         f.TxtEmail.Text = "not-an-email"
                     End Sub,
-                    Sub() f.TxtEmail.Text = ""}
+                    Sub() f.TxtEmail.Text = "",
+                    Sub()
+                        f.TxtMobile.Text = "0899999999"
+                        f.CmbBirthMonth.SelectedIndex = 1
+                        f.CmbBirthDay.SelectedIndex = 29
+                    End Sub}
                 f.TxtZipCode.Text = "10500"
                 f.ToolStripSave.PerformClick()
                 For Each s As Action In steps
@@ -104,7 +109,7 @@ Public Class CustomerTests
 
                 Assert.Equal({"ยังไม่ได้ใส่ชื่อ", "ยังไม่ได้ใส่นามสกุล", "ยังไม่ได้ใส่เบอร์มือถือ", "เบอร์มือถือต้องเป็นตัวเลขเท่านั้น",
                               "ยังไม่ได้ระบุเพศ", "ยังไม่ได้ระบุวันเกิด", "ที่อยู่ไม่สมบูรณ์", "อีเมล์ไม่ถูกต้อง",
-                              "ต้องการบันทึก?", "เบอร์มือถือซ้ำ", "รหัสไปรษณีย์ไม่ถูกต้อง"}, ui.Messages)
+                              "ต้องการบันทึก?", "เบอร์มือถือซ้ำ", "ต้องการบันทึก?", "วันเกิดไม่ถูกต้อง", "รหัสไปรษณีย์ไม่ถูกต้อง"}, ui.Messages)
                 Assert.Equal(1, CInt(db.Scalar("SELECT COUNT(*) FROM EMMember")))
             End Using
         End Sub)
