@@ -73,6 +73,7 @@ Public Class FrmCutBranch
     End Sub
 
     Private Sub fgCutBrch_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles fgCutBrch.DoubleClick
+        If fgCutBrch.Row < fgCutBrch.Rows.Fixed Then Exit Sub
         ' Int truncates, so a quantity of 0.5 counts as zero and is refused.
         If Int(fgCutBrch(fgCutBrch.Row, "Qty")) <= 0 Then Exit Sub
 
