@@ -250,6 +250,9 @@ Namespace POS
                 ' CInt throws on non-numeric text. The Catch below shows the error, and no client
                 ' is opened.
                 Dim baud As Integer = CInt(txtBaud.Text.Trim())
+                If _edc IsNot Nothing Then
+                    _edc.Close()
+                End If
                 _edc = New KbankHypercomClient(txtCom.Text.Trim(), baud)
                 ' Timeouts are in milliseconds: sale 3 minutes, QR 5 minutes, inquiry 30 seconds,
                 ' settlement 2 minutes.
