@@ -234,6 +234,7 @@ Partial Public Class FrmPOS
             ReDim PaymentAmnt(0)
             ReDim PaymentRefNo(0)
             ReDim PaymentisPoint(0)
+            ReDim PaymentEDCParam(0)
             PointBalanceYesterday = 0
             NetBill = 0
             NetBillTxt = ""
