@@ -713,7 +713,7 @@ Partial Class FrmPOS
         Me.TxtShipEmail.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
         Me.TxtShipEmail.Location = New System.Drawing.Point(134, 284)
         Me.TxtShipEmail.Margin = New System.Windows.Forms.Padding(4, 5, 4, 5)
-        Me.TxtShipEmail.MaxLength = 20
+        Me.TxtShipEmail.MaxLength = 100
         Me.TxtShipEmail.Name = "TxtShipEmail"
         Me.TxtShipEmail.Size = New System.Drawing.Size(178, 22)
         Me.TxtShipEmail.TabIndex = 96
