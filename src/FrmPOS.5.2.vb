@@ -282,7 +282,7 @@ Partial Public Class FrmPOS
             If PictureBox1.Image IsNot Nothing Then
                 Dim stream As New MemoryStream
                 PictureBox1.Image.Save(stream, PictureBox1.Image.RawFormat)
-                Dim arrImage() As Byte = stream.GetBuffer()
+                Dim arrImage() As Byte = stream.ToArray()
                 Cmd.Parameters.AddWithValue("@Picture", arrImage)
                 SQL = SQL & ",@Picture"
             Else
@@ -690,6 +690,7 @@ Partial Public Class FrmPOS
             frm.DocuID = SOInvID
             frm.StartPosition = FormStartPosition.CenterScreen
             frm.ShowDialog(Me)
+            frm.Dispose()
         End If
 
         If POSOpt.Print_Shipping Then
@@ -697,6 +698,8 @@ Partial Public Class FrmPOS
             F2.RptName = "Shipping"
             F2.DocuID = SOInvID
             F2.StartPosition = FormStartPosition.CenterScreen
+            F2.ShowDialog(Me)
+            F2.Dispose()
         End If
 
 

@@ -254,7 +254,7 @@ Partial Public Class FrmPOS
             If Not (Me.PictureBox1.Image Is Nothing) Then
                 mstream = New IO.MemoryStream
                 Me.PictureBox1.Image.Save(mstream, PictureBox1.Image.RawFormat)
-                img = mstream.GetBuffer
+                img = mstream.ToArray
                 Cmd.Parameters.AddWithValue("@Picture", img)
                 sSQL += ",@Picture"
             Else
@@ -554,6 +554,7 @@ Partial Public Class FrmPOS
             frmRpt.DocuID = SOInvID
             frmRpt.StartPosition = FormStartPosition.CenterScreen
             frmRpt.ShowDialog(Me)
+            frmRpt.Dispose()
         End If
 
         Cmd.Dispose()

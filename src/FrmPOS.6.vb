@@ -562,14 +562,16 @@ Partial Public Class FrmPOS
             frmShP.DocuID = tSOInvID
             frmShP.StartPosition = FormStartPosition.CenterScreen
             frmShP.ShowDialog(Me)
+            frmShP.Dispose()
         End If
 
-        ' The shipping report is made ready but not shown.
         If POSOpt.Print_Shipping Then
             Dim F2 As New FrmShowReport
             F2.RptName = "Shipping"
             F2.DocuID = tSOInvID
             F2.StartPosition = FormStartPosition.CenterScreen
+            F2.ShowDialog(Me)
+            F2.Dispose()
         End If
 
         If POSOpt.Send_SMS Then

@@ -143,9 +143,13 @@ Public Class EdcTests
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
                 ' 290.00 less 10.07 is 279.93, rounded down to the baht: the one line pays 279.00.
-                db.Exec("UPDATE POSOption SET OnTopRound=1 WHERE BrchID=2")
+                db.Exec("UPDATE POSOption SET OnTopRound=1, Print_Shipping=1 WHERE BrchID=2")
+                Dim log As List(Of String) = CrystalDecisions.CrystalReports.Engine.ReportDocument.Log
+                log.Clear()
                 Dim pos As FrmPOS = Bill(db, "10.07", 0)
+                ui.OnDialog(Of FrmShowReport)(Sub(f) f.Close())
                 pos.ToolStripSaveCredit.PerformClick()
+                Assert.Contains(log, Function(l) l.StartsWith("[Crystal] Load ") AndAlso l.EndsWith("PickupForm.rpt"))
                 Assert.Equal({"Success"}, ui.Messages)
                 Assert.Equal({"1", "279", "", "Success"}, Payment("PaymentID", "PaidAmnt", "ApprovalCode", "Status"))
                 Assert.Equal(279D, CDec(db.Scalar("SELECT NetAmnt FROM SOInvHD")))
