@@ -28,7 +28,8 @@ Partial Public Class FrmPOS
         Dim drf() As DataRow
         Dim dtb_SO As DataTable
         Dim arr() As String
-        Dim amtQty, amt, i2 As Integer
+        Dim amtQty, amt As Decimal
+        Dim i2 As Integer
         If POSOpt.SelfCashier Then
             If saleType = "cash" Then
                 POSSlipPrint = New FrmPOSPaidNew()
@@ -269,6 +270,8 @@ Partial Public Class FrmPOS
         End With
 
         Cmd.Connection = PublicVar.Conn
+        Cmd.Transaction = PublicVar.Conn.BeginTransaction()
+        Try
         Cmd.CommandText = sSQL
         Cmd.ExecuteNonQuery()
 
@@ -471,6 +474,12 @@ Partial Public Class FrmPOS
                 Cmd.ExecuteNonQuery()
             End If
         Next
+        Cmd.Transaction.Commit()
+        Catch
+        Cmd.Transaction.Rollback()
+        Throw
+        End Try
+        Cmd.Transaction = Nothing
         'Move stock
         If PublicVar.CurBranchBenefit Then
             shelf = New Shelf

@@ -233,6 +233,8 @@ Partial Public Class FrmPOS
         End With
 
         tCmd.Connection = PublicVar.Conn
+        tCmd.Transaction = PublicVar.Conn.BeginTransaction()
+        Try
         tCmd.CommandText = tSQL
         tCmd.ExecuteNonQuery()
 
@@ -472,6 +474,12 @@ Partial Public Class FrmPOS
                 tCmd.ExecuteNonQuery()
             End If
         Next
+        tCmd.Transaction.Commit()
+        Catch
+        tCmd.Transaction.Rollback()
+        Throw
+        End Try
+        tCmd.Transaction = Nothing
 
         If PublicVar.CurBranchBenefit Then
             Dim cShelf As New Shelf
@@ -491,7 +499,7 @@ Partial Public Class FrmPOS
                 tCmd.CommandText = "UPDATE ICStockDetail SET ShelfID=0 WHERE DocuID=" & tSOInvID & " AND DocuType=107"
                 tCmd.ExecuteNonQuery()
 
-                Dim NewQty As Integer, UsedQty As Integer, tbFindShel As DataTable, gDr() As DataRow
+                Dim NewQty As Decimal, UsedQty As Decimal, tbFindShel As DataTable, gDr() As DataRow
                 For Each dr As DataRow In tbStockInvColSaveID.Rows
                     tbFindShel = New DataTable
                     tbFindShel = cShelf.FindGoods(New String() {dr("GoodID").ToString}, PublicVar.CurBranch, False)
