@@ -92,6 +92,7 @@ Partial Public Class FrmPOS
         fg.Cols(6).Visible = False
         fg.Cols(7).Visible = False
         fg.Cols(1).TextAlign = TextAlignEnum.CenterCenter
+        fg.Styles.Clear()
         For i = 1 To dt.Rows.Count
             'Get TargetMonth
             Acc1 = dt.Rows(i - 1)!IncenStep1 / Date.DaysInMonth(SaleDate.Year, SaleDate.Month)
@@ -115,13 +116,13 @@ Partial Public Class FrmPOS
                 fg(i, 6) = 0
             End If
             fg(i, 7) = NS_Dividen
-            fg.Styles.Clear()
-            NewStyle = fg.Styles.Add("ForeColor")
+            NewStyle = fg.Styles.Add("ForeColor" & i)
             If NS_Dividen > dt.Rows(i - 1)!SumNetSale Then
                 NewStyle.ForeColor = System.Drawing.Color.Red
             Else
                 NewStyle.ForeColor = System.Drawing.Color.Black
             End If
+            fg.Rows(i).Style = NewStyle
             NetSale += dt.Rows(i - 1)!NetSale
             SumNetSale += dt.Rows(i - 1)!SumNetSale
         Next

@@ -95,6 +95,7 @@ Partial Public Class FrmPOS
         fg.Cols(6).Visible = False
         fg.Cols(7).Visible = False
         fg.Cols(1).TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
+        fg.Styles.Clear()
 
         For i = 1 To dt.Rows.Count
             ' Turn the monthly target into a daily target. For example, 300,000 in a 30-day month
@@ -121,8 +122,7 @@ Partial Public Class FrmPOS
                 fg(i, 6) = 0
             End If
             fg(i, 7) = ProgressPC
-            fg.Styles.Clear()
-            cs1 = fg.Styles.Add("ForeColor")
+            cs1 = fg.Styles.Add("ForeColor" & i)
 
             ' A branch shows red when its month-to-date sales are below the pro-rated target.
             ' Equal or above shows black.
@@ -131,6 +131,7 @@ Partial Public Class FrmPOS
             Else
                 cs1.ForeColor = Color.Black
             End If
+            fg.Rows(i).Style = cs1
             ToTalNetSale = ToTalNetSale + CSng(dt.Rows(i - 1)("NetSale"))
             TotalSumNetsale = TotalSumNetsale + CSng(dt.Rows(i - 1)("SumNetSale"))
         Next

@@ -24,6 +24,7 @@ Public Class CheckoutTests
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
                 db.Exec("UPDATE POSOption SET OnTopRound=1 WHERE BrchID=2")
+                db.Exec("INSERT INTO EMBrchTarget (BrchID, TargetYear, TargetMonth, IncenStep1_PC) VALUES (2, " & Date.Today.Year & ", " & Date.Today.Month & ", 1000000)")
                 Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db), "8850000000010", "8850000000041")
                 Ui.Enter(pos.TxtMemberSearch, "1000000001")
                 Ui.Key(pos, Keys.F2)
@@ -41,6 +42,8 @@ Public Class CheckoutTests
                 Assert.Equal(1, pos.fgSaleRow.Rows.Count)
                 Assert.Equal("POSTEST", pos.fgBranchSale(1, 0))
                 Assert.Equal(395D, CDec(pos.fgBranchSale(1, 2)))
+                ' Behind the month's target so far, so the branch shows red.
+                Assert.Equal(System.Drawing.Color.Red, pos.fgBranchSale.Rows(1).Style.ForeColor)
             End Using
         End Sub)
     End Sub
