@@ -33,6 +33,7 @@ Partial Public Class FrmPOS
         If POSOpt.SelfCashier Then
             If saleType = "cash" Then
                 POSSlipPrint = New FrmPOSPaidNew()
+                Using POSSlipPrint
                 POSSlipPrint.NetAmnt = SO.NetBill
                 POSSlipPrint.OnTopRound = POSOpt.OnTopRound
                 POSSlipPrint.RoundAmnt = SO.RoundingAmnt
@@ -54,8 +55,10 @@ Partial Public Class FrmPOS
                 Else
                     Return -1
                 End If
+                End Using
             Else
                 POSSlipPrintEDC = New FrmPOSPaidEDC()
+                Using POSSlipPrintEDC
                 POSSlipPrintEDC.NetAmnt = SO.NetBill
                 POSSlipPrintEDC.OnTopRound = 0
                 POSSlipPrintEDC.RoundAmnt = 0
@@ -77,6 +80,7 @@ Partial Public Class FrmPOS
                 Else
                     Return -1
                 End If
+                End Using
             End If
         Else
             SO.PaymentID(0) = 1

@@ -16,7 +16,7 @@ Partial Public Class FrmPOS
 
 
         If POSOpt.SelfCashier Then
-            Dim tfrm As New FrmPOSPaidEDC
+            Using tfrm As New FrmPOSPaidEDC
             tfrm.NetAmnt = CDec(SO.NetBill)
             ' The terminal charges the bill less its rounding, the NetAmnt written below.
             tfrm.OnTopRound = CDec(POSOpt.OnTopRound)
@@ -40,6 +40,7 @@ Partial Public Class FrmPOS
             Else
                 Return -1
             End If
+            End Using
         Else
             SO.PaymentID(0) = 1
             ' The cash line is the amount due, after the rounding, as the bill's NetAmnt.
@@ -218,7 +219,7 @@ Partial Public Class FrmPOS
             If Not PictureBox1.Image Is Nothing Then
                 Dim ims As New System.IO.MemoryStream
                 PictureBox1.Image.Save(ims, PictureBox1.Image.RawFormat) 'save image to stream
-                Dim data As Byte() = ims.GetBuffer() 'convert stream to byte
+                Dim data As Byte() = ims.ToArray() 'convert stream to byte
                 tCmd.Parameters.AddWithValue("@Picture", data)
                 tSQL &= ",@Picture"
             Else
