@@ -44,7 +44,7 @@ Partial Public Class FrmPOS
 
                     'คำนวณส่วนลด
                     sender(e.Row, "Discount") = 0
-                    sender(e.Row, "DiscAmnt") = Round(sender(e.Row, "Price") - sender(e.Row, "NetPrice"), 2)
+                    sender(e.Row, "DiscAmnt") = Round(sender(e.Row, "Price") * sender(e.Row, "Qty") - sender(e.Row, "NetPrice"), 2)
 
                     'VAT Calculation
                     sender(e.Row, "AmntExVAT") = Round(sender(e.Row, "NetPrice") * 100 / (100 + SO.VatRate), 2)
@@ -131,8 +131,8 @@ Partial Public Class FrmPOS
                         If sender(e.Row, "Discount") = "" Then
                             PercDisc = 0
                         Else
-                            sender(e.Row, "Discount") = CStr(sender(e.Row, "Discount") * sender(e.Row, "Qty"))
-                            sender(e.Row, "DiscAmnt") = sender(e.Row, "Discount") * sender(e.Row, "Qty")
+                            FixDisc = CSng(sender(e.Row, "Discount"))
+                            sender(e.Row, "DiscAmnt") = FixDisc * sender(e.Row, "Qty")
                         End If
                     End If
 
