@@ -43,7 +43,7 @@ Partial Public Class FrmPOS
                 End If
             Next
         End If
-        SaveSale()
+        If SaveSale() <> 0 Then Exit Sub
         ClearScreen()
         ShowBrchSale(ServerTime, fgBranchSale)
         MsgBox("Success", vbInformation)
@@ -205,7 +205,7 @@ Partial Public Class FrmPOS
         ' The number entered is the grid row index. Val turns blank or non-numeric input into 0,
         ' which cancels, so header row 0 cannot be removed here.
         item = Val(InputBox("Enter item no.", , "0"))
-        If item = 0 Then Exit Sub
+        If item <= 0 Or item >= fgSaleRow.Rows.Count Then Exit Sub
         fgSaleRow.RemoveItem(item)
         CalUpdate()
     End Sub
@@ -421,6 +421,8 @@ Partial Public Class FrmPOS
             ' promotion.
             .OnTopID = 0
             .OnTopCode = ""
+            .BillDiscFormula = ""
+            .ForGradeSPC = False
             .MinNetSale = 0
             .ForACC = False
             .ForKB1 = False
@@ -446,6 +448,7 @@ Partial Public Class FrmPOS
         CmbShipDistrict.DataSource = Nothing
         CmbOnlineChannel.SelectedIndex = -1
         TxtShipTel.Clear()
+        TxtShipEmail.Clear()
         TxtShipRemark.Clear()
     End Sub
 End Class

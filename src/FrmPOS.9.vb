@@ -342,6 +342,7 @@ Partial Public Class FrmPOS
         CmbShipDistrict.DataSource = Nothing
         CmbOnlineChannel.SelectedIndex = -1
         TxtShipTel.Clear()
+        TxtShipEmail.Clear()
         TxtShipRemark.Clear()
     End Sub
 
