@@ -254,7 +254,9 @@ Partial Public Class FrmPOS
         open.RestoreDirectory = False
         If open.ShowDialog() = DialogResult.OK Then
             ' Image.FromFile keeps the file open for as long as the image is in use.
+            Dim oldImg As Image = PictureBox1.Image
             PictureBox1.Image = Image.FromFile(open.FileName)
+            If oldImg IsNot Nothing Then oldImg.Dispose()
         End If
     End Sub
 
@@ -262,7 +264,9 @@ Partial Public Class FrmPOS
         ' With no image there is nothing to confirm.
         If PictureBox1.Image Is Nothing Then Return
         If MsgBox("ต้องการเคลียร์รูปภาพ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
+        Dim oldImg As Image = PictureBox1.Image
         PictureBox1.Image = Nothing
+        oldImg.Dispose()
     End Sub
 #End Region
 
@@ -277,7 +281,20 @@ Partial Public Class FrmPOS
             With SO
                 .MemberID = i.MemID
                 .BillDiscFormula = ""
+                .OnTopID = 0
+                .OnTopCode = ""
+                .MinNetSale = 0
+                .ForACC = False
+                .ForKB1 = False
+                .ForGradeS = False
+                .ForGradeSPC = False
+                .FullPrice = False
+                .LimitUse = False
+                .TokenID = 0
             End With
+            LblOnTopDesc.Text = "[]"
+            LblBillDiscFormula.Text = "-"
+            CalUpdate()
         End If
     End Sub
 
@@ -358,9 +375,8 @@ Partial Public Class FrmPOS
             End If
 
             Dim mem_id As Long = dtToken.Rows(0)("MemberID")
-            ' MemberCardNo is converted to Long, so a card number with non-digits throws
-            ' InvalidCastException.
-            Dim memcard_no As Long = dtToken.Rows(0)("MemberCardNo")
+            ' MemberCardNo is read as text, so a card number may hold any characters.
+            Dim memcard_no As String = dtToken.Rows(0)("MemberCardNo").ToString()
             Dim token_id As Long = dtToken.Rows(0)("TokenID")
 
             'Get Member Privillege By Token
@@ -451,12 +467,15 @@ Partial Public Class FrmPOS
         LblMemberType.Text = ""
 
         With SO
+            .BillDiscFormula = ""
+            .TokenID = 0
             .OnTopID = 0
             .OnTopCode = ""
             .MinNetSale = 0
             .ForACC = False
             .ForKB1 = False
             .ForGradeS = False
+            .ForGradeSPC = False
             .FullPrice = False
             .LimitUse = False
         End With

@@ -398,7 +398,9 @@ Partial Public Class FrmPOS
         obj.RestoreDirectory = False
         If obj.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' Image.FromFile keeps the file open while the image is in use.
+            Dim oldImg As Image = PictureBox1.Image
             PictureBox1.Image = Image.FromFile(obj.FileName)
+            If oldImg IsNot Nothing Then oldImg.Dispose()
         End If
     End Sub
     Private Sub CmdClearImg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdClearImg.Click
@@ -406,7 +408,9 @@ Partial Public Class FrmPOS
             Exit Sub
         End If
         If MsgBox("ต้องการเคลียร์รูปภาพ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub
+        Dim oldImg As Image = PictureBox1.Image
         PictureBox1.Image = Nothing
+        oldImg.Dispose()
     End Sub
     Private Sub CmdMemberSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdMemberSearch.Click
         Dim FrmSelMem As New FrmSelectMember
