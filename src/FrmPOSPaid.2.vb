@@ -16,7 +16,7 @@ Public Class FrmPOSPaid
     Public OnTopRound As Single = 0
     Public RoundAmnt As Single = 0
     Private Sub CalPaid()
-        ' CSng throws if a box is empty or not a number, so every caller fails there.
+        ' CSng throws if a box is empty or not a number, so callers check PaidInputValid first.
         CashRecv = CSng(TxtPayCash.Text)
         CardRecv = CSng(TxtPayCreditCard.Text)
         ' Worked example: net 100.25, rounding 0.25 and card 50.00 leave 50.00 owed in cash; cash
@@ -26,6 +26,16 @@ Public Class FrmPOSPaid
         LblChangeAmnt.Text = Format(CashChange, "#,##0.00")
     End Sub
 
+    Private Function PaidInputValid() As Boolean
+        Try
+            Dim Check As Single = CSng(TxtPayCash.Text) + CSng(TxtPayCreditCard.Text)
+            Return True
+        Catch ex As InvalidCastException
+            MsgBox("Please enter a numeric amount.", MsgBoxStyle.Exclamation)
+            Return False
+        End Try
+    End Function
+
     ''' <summary>
     ''' KeyPreview lets these keys work while a text box has focus.
     ''' </summary>
@@ -34,6 +44,7 @@ Public Class FrmPOSPaid
             Case Keys.Escape
                 Me.Hide()
             Case Keys.F10
+                If Not PaidInputValid() Then Return
                 Call CalPaid()
                 Me.DialogResult = DialogResult.OK
         End Select
@@ -53,6 +64,7 @@ Public Class FrmPOSPaid
     End Sub
 
     Private Sub ToolStripFinish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripFinish.Click
+        If Not PaidInputValid() Then Return
         Call CalPaid()
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
@@ -64,6 +76,7 @@ Public Class FrmPOSPaid
     Private Sub TxtPayCash_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtPayCash.KeyPress
         Select Case e.KeyChar
             Case ChrW(13)
+                If Not PaidInputValid() Then Return
                 Call CalPaid()
                 ' CalPaid must run before this line, so it reads the text before it is
                 ' reformatted.
@@ -79,6 +92,7 @@ Public Class FrmPOSPaid
     Private Sub TxtPayCreditCard_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtPayCreditCard.KeyPress
         Select Case e.KeyChar
             Case ChrW(13)
+                If Not PaidInputValid() Then Return
                 Call CalPaid()
                 TxtPayCreditCard.Text = Format(CSng(TxtPayCreditCard.Text), "#,##0.00")
                 TxtPayCreditCard.SelectAll()
@@ -94,6 +108,7 @@ Public Class FrmPOSPaid
     End Sub
 
     Private Sub CmdFinish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdFinish.Click
+        If Not PaidInputValid() Then Return
         Call CalPaid()
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
