@@ -17,9 +17,9 @@ Public Class FrmPOSPaid
 
     Private Sub CalPaid()
 
-        ' Text is converted to Single implicitly, so text that is not a number throws here.
-        CashRecv = TxtPayCash.Text
-        CardRecv = TxtPayCreditCard.Text
+        ' Text that is empty or not a number counts as zero.
+        If Not Single.TryParse(TxtPayCash.Text, CashRecv) Then CashRecv = 0
+        If Not Single.TryParse(TxtPayCreditCard.Text, CardRecv) Then CardRecv = 0
         ' Cash owed is the net due minus the card part. With NetAmnt 101.25, RoundAmnt 0.25 and
         ' card 50, cash owed is 51, so 100 cash gives 49 change. Short cash gives negative change.
         CashChange = NetAmnt - RoundAmnt - CardRecv
@@ -68,7 +68,7 @@ Public Class FrmPOSPaid
         If e.KeyChar = vbCr Then
             CalPaid()
             ' CalPaid runs before the reformat, so it reads the raw typed text.
-            TxtPayCash.Text = Format(CType(TxtPayCash.Text, Single), "#,##0.00")
+            TxtPayCash.Text = Format(CashRecv, "#,##0.00")
             ' Enter acts like Tab and moves focus to the next control in tab order.
             SendKeys.Send("{TAB}")
         Else
@@ -83,7 +83,7 @@ Public Class FrmPOSPaid
     Private Sub TxtPayCreditCard_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtPayCreditCard.KeyPress
         If e.KeyChar = vbCr Then
             CalPaid()
-            TxtPayCreditCard.Text = Format(CType(TxtPayCreditCard.Text, Single), "#,##0.00")
+            TxtPayCreditCard.Text = Format(CardRecv, "#,##0.00")
             TxtPayCreditCard.SelectAll()
             SendKeys.Send("{TAB}")
         Else

@@ -206,8 +206,11 @@ Public Class FrmPOSPaidNew
         Select Case e.KeyChar
             Case Chr(13)
                 CalPaid()
-                ' The raw text is parsed first and only then reformatted for display.
-                TxtPayCash.Text = Format(CSng(TxtPayCash.Text), "#,##0.00")
+                ' The raw text is parsed first and only then reformatted for display. Text that
+                ' is empty or not a number shows as zero.
+                Dim cash As Single
+                Single.TryParse(TxtPayCash.Text, cash)
+                TxtPayCash.Text = Format(cash, "#,##0.00")
                 CmdFinish.Focus()
         End Select
     End Sub
