@@ -6,6 +6,7 @@ Imports System.Drawing.Printing
 Imports System.Runtime.InteropServices
 Imports System.Security.Permissions
 Imports C1.Win.C1FlexGrid
+Imports System.Threading.Tasks
 Namespace POS
 Public Class FrmPOSPaidEDC
     Public NetAmnt As Single, CashRecv As Single = 0, CardRecv As Single = 0, CouponRecv As Single = 0
@@ -123,7 +124,7 @@ Public Class FrmPOSPaidEDC
         LblNetAmnt.Text = Format(NetAmnt - RoundAmnt, "#,##0.00")
         ' Ref1 is built once per load. Every retry in this dialog sends the same reference, and it
         ' is saved as PaymentRefNo.
-        Ref1 = "Bill" & CurBranch.ToString() & Today.ToString("yMDHMs")
+        Ref1 = "Bill" & CurBranch.ToString() & Now.ToString("yyMMddHHmmss")
     End Sub
     Private Sub CmdSaleCR_Click(sender As Object, e As EventArgs) Handles CmdSaleCR.Click
         Dim edc As New KbankHypercomClient(CmbPort.Text, CmbBaudRate.Text)
@@ -131,7 +132,7 @@ Public Class FrmPOSPaidEDC
         Dim timeout_miliseconds As Long = edc.SaleTimeoutMs
         edc.Open()
 
-        result = edc.SaleCr(NetAmnt, Ref1, CurBranch.ToString())
+        result = edc.SaleCr(NetAmnt - RoundAmnt, Ref1, CurBranch.ToString())
         ' The port is closed before any message box is shown, so a retry can reopen it.
         edc.Close()
         ' Only "00" counts as approval. Any other code leaves the payment arrays and DialogResult
@@ -141,10 +142,10 @@ Public Class FrmPOSPaidEDC
         Else
             ' The channel ID is stored as PaymentID(0), so the caller's mapping must match the 2,
             ' 4, 6 and 7 used by these buttons.
-            FinishSales(2, NetAmnt, 0, 0, result)
+            FinishSales(2, NetAmnt - RoundAmnt, 0, 0, result)
         End If
     End Sub
-    Private Sub CmdThaiQR_Click(sender As Object, e As EventArgs) Handles CmdThaiQR.Click
+    Private Async Sub CmdThaiQR_Click(sender As Object, e As EventArgs) Handles CmdThaiQR.Click
         Dim edc As New KbankHypercomClient(CmbPort.Text, CmbBaudRate.Text)
         Dim result As HypercomResult
         ' The countdown runs in whole seconds, one per timer tick. For example, a SaleTimeoutMs of
@@ -158,7 +159,9 @@ Public Class FrmPOSPaidEDC
         Timer1.Enabled = True
         edc.Open()
 
-        result = edc.SaleWallet(NetAmnt, "05", Ref1, CurBranch.ToString())
+        GrpBoxKbank.Enabled = False
+        result = Await Task.Run(Function() edc.SaleWallet(NetAmnt - RoundAmnt, "05", Ref1, CurBranch.ToString()))
+        GrpBoxKbank.Enabled = True
         edc.Close()
         Timer1.Enabled = False
         ProgressBar1.Visible = False
@@ -175,7 +178,7 @@ Public Class FrmPOSPaidEDC
                 MsgBox("Error : " & result.ErrorMessage, MsgBoxStyle.Critical)
             End If
         Else
-            FinishSales(4, NetAmnt, 0, 0, result)
+            FinishSales(4, NetAmnt - RoundAmnt, 0, 0, result)
         End If
     End Sub
     Private Sub CmdAliPay_Click(sender As Object, e As EventArgs) Handles CmdAliPay.Click
@@ -184,12 +187,12 @@ Public Class FrmPOSPaidEDC
         Dim timeout_miliseconds As Long = edc.SaleTimeoutMs
         edc.Open()
 
-        result = edc.SaleWallet(NetAmnt, "01", Ref1, CurBranch.ToString())
+        result = edc.SaleWallet(NetAmnt - RoundAmnt, "01", Ref1, CurBranch.ToString())
         edc.Close()
         If result.ResponseCode <> "00" Then
             MsgBox("Error : " & result.ErrorMessage, MsgBoxStyle.OkOnly)
         Else
-            FinishSales(6, NetAmnt, 0, 0, result)
+            FinishSales(6, NetAmnt - RoundAmnt, 0, 0, result)
         End If
     End Sub
     Private Sub CmdWeChatPay_Click(sender As Object, e As EventArgs) Handles CmdWeChatPay.Click
@@ -198,12 +201,12 @@ Public Class FrmPOSPaidEDC
         Dim timeout_miliseconds As Long = edc.SaleTimeoutMs
         edc.Open()
 
-        result = edc.SaleWallet(NetAmnt, "02", Ref1, CurBranch.ToString())
+        result = edc.SaleWallet(NetAmnt - RoundAmnt, "02", Ref1, CurBranch.ToString())
         edc.Close()
         If result.ResponseCode <> "00" Then
             MsgBox("Error : " & result.ErrorMessage, MsgBoxStyle.OkOnly)
         Else
-            FinishSales(7, NetAmnt, 0, 0, result)
+            FinishSales(7, NetAmnt - RoundAmnt, 0, 0, result)
         End If
     End Sub
     Private Sub FinishSales(ByVal ChannelID As Integer, FiatAmnt As Double, PointAmnt As Double, CashRecv As Double, r As HypercomResult)
