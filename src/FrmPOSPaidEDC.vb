@@ -653,6 +653,7 @@ Public Class FrmPOSPaidEDC
     End Sub
     Private Sub InquiryByRef(ByVal port As String, ByVal baudrate As Long, ByVal reference1 As String)
         reference1 = reference1.Trim
+        If reference1 <> "" Then Ref1 = reference1
         StartWork(WorkAction.InquiryRef1, 0)
     End Sub
     Private Sub InquiryLastQR(ByVal port As String, ByVal baudrate As Long)
@@ -667,9 +668,11 @@ Public Class FrmPOSPaidEDC
         Try
             ' Lists devices whose name contains "(COM". The first device whose name contains one
             ' of the listed strings is chosen.
-            Dim searcher As New ManagementObjectSearcher( _
+            Using searcher As New ManagementObjectSearcher( _
                 "SELECT * FROM Win32_PnPEntity WHERE Name LIKE '%(COM%'")
-            For Each obj As ManagementObject In searcher.Get
+            Using results As ManagementObjectCollection = searcher.Get
+            For Each item As ManagementObject In results
+            Using obj As ManagementObject = item
                 Dim nm As String = ""
                 If Not obj("Name") Is Nothing Then
                     nm = obj("Name").ToString
@@ -694,7 +697,10 @@ Public Class FrmPOSPaidEDC
                         End If
                     End If
                 End If
+            End Using
             Next
+            End Using
+            End Using
         Catch ex As Exception
             Debug.Print("DetectEDCPort Error: " & ex.Message)
         End Try
