@@ -18,13 +18,15 @@ Public Class FrmProDetail
         dt = PublicVar.GetDataTable(strSql, PublicVar.Conn)
 
         ' Header fields repeat on every joined branch row, so only the first row is read. A
-        ' promotion with no branch rows returns no rows, and this line then throws.
-        LblDocDate.Text = dt.Rows(0)("DocuDate")
-        LblDocNo.Text = dt.Rows(0)("DocuNo")
-        LblProTopic.Text = dt.Rows(0)("Remark1")
-        TxtProDetail.Text = dt.Rows(0)("Remark2")
-        LblStartdate.Text = dt.Rows(0)("BeginDate")
-        LblStopdate.Text = dt.Rows(0)("EndDate")
+        ' promotion with no branch rows returns no rows, and the header is then left unset.
+        If dt.Rows.Count > 0 Then
+            LblDocDate.Text = dt.Rows(0)("DocuDate")
+            LblDocNo.Text = dt.Rows(0)("DocuNo")
+            LblProTopic.Text = dt.Rows(0)("Remark1")
+            TxtProDetail.Text = dt.Rows(0)("Remark2")
+            LblStartdate.Text = dt.Rows(0)("BeginDate")
+            LblStopdate.Text = dt.Rows(0)("EndDate")
+        End If
 
         ' Setting the count to 1 first clears earlier data rows and keeps the fixed header row.
         ' The next line then adds one row per result.
