@@ -11,21 +11,21 @@ Partial Public Class FrmRptSale
         Dim i As Integer
         Dim SQL As String
         Dim SumQty As Integer = 0
-        Dim SumSale As Single = 0
-        Dim SumOntop As Single = 0
-        Dim SumNetSale As Single = 0
-        Dim SaleQty As Single = 0
-        Dim SaleSale As Single = 0
-        Dim SaleOntop As Single = 0
-        Dim SaleNetSale As Single = 0
-        Dim RtnQty As Single = 0
-        Dim RtnSale As Single = 0
-        Dim RtnOntop As Single = 0
-        Dim RtnNetSale As Single = 0
-        Dim ChgQty As Single = 0
-        Dim ChgSale As Single = 0
-        Dim ChgOntop As Single = 0
-        Dim ChgNetSale As Single = 0
+        Dim SumSale As Decimal = 0
+        Dim SumOntop As Decimal = 0
+        Dim SumNetSale As Decimal = 0
+        Dim SaleQty As Decimal = 0
+        Dim SaleSale As Decimal = 0
+        Dim SaleOntop As Decimal = 0
+        Dim SaleNetSale As Decimal = 0
+        Dim RtnQty As Decimal = 0
+        Dim RtnSale As Decimal = 0
+        Dim RtnOntop As Decimal = 0
+        Dim RtnNetSale As Decimal = 0
+        Dim ChgQty As Decimal = 0
+        Dim ChgSale As Decimal = 0
+        Dim ChgOntop As Decimal = 0
+        Dim ChgNetSale As Decimal = 0
 
         SQL = "Select SOInvHD.*,ICDocuTypeHD.DocuTypeName From SOInvHD"
         SQL += " INNER JOIN ICDocuTypeHD ON SOInvHD.DocuType=ICDocuTypeHD.DocuType"
@@ -143,13 +143,14 @@ Partial Public Class FrmRptSale
 
         DT.Dispose()
 
-        ' Row 1 is the first bill when any exist. Otherwise the line-item grid is cut back to its
-        ' header.
+        ' Row 1 is the first bill when any exist. Otherwise the line-item and payment grids are
+        ' cut back to their headers.
         If fg.Rows.Count > 1 Then
             ' CLng is needed because the grid cell is returned as Object.
             ShowBillDT(CLng(fg.Item(1, "InvID")), Me.fgShowBillDT)
         Else
             Me.fgShowBillDT.Rows.Count = 1
+            Me.fgPayment.Rows.Count = 1
         End If
 
     End Sub

@@ -28,17 +28,17 @@ Public Class FrmRptSale_S
     ''' </summary>
     Sub ShowBillHD(ByVal SaleDate As Date, ByVal BrchID As Long, ByVal fg As C1.Win.C1FlexGrid.C1FlexGrid)
         Dim SumQty As Integer = 0
-        Dim SumRetail As Single = 0 'ยอดขายปลีก
-        Dim SumNetSale As Single = 0
+        Dim SumRetail As Decimal = 0 'ยอดขายปลีก
+        Dim SumNetSale As Decimal = 0
         Dim SaleQty As Single = 0
-        Dim SaleRetail As Single = 0
-        Dim SaleNetSale As Single = 0
+        Dim SaleRetail As Decimal = 0
+        Dim SaleNetSale As Decimal = 0
         Dim ReturnQty As Single = 0
-        Dim ReturnRetail As Single = 0
-        Dim ReturnNetSale As Single = 0
+        Dim ReturnRetail As Decimal = 0
+        Dim ReturnNetSale As Decimal = 0
         Dim ChgQty As Single = 0
-        Dim ChgRetail As Single = 0
-        Dim ChgNetSale As Single = 0
+        Dim ChgRetail As Decimal = 0
+        Dim ChgNetSale As Decimal = 0
         Dim Sql As String
         Sql = "Select SOInvHD.*,ICDocuTypeHD.DocuTypeName From SOInvHD"
         Sql &= " INNER JOIN ICDocuTypeHD ON SOInvHD.DocuType=ICDocuTypeHD.DocuType"
@@ -248,8 +248,8 @@ Public Class FrmRptSale_S
         LblSumRetail.Text = ""
         LblSumNetSale.Text = ""
         Dim SumQty As Integer = 0
-        Dim SumRetail As Single = 0
-        Dim SumNetSale As Single = 0
+        Dim SumRetail As Decimal = 0
+        Dim SumNetSale As Decimal = 0
         For Each Row As DataRow In Dt.Rows
             Select Case Row("DocuType")
                 Case 107
