@@ -10,7 +10,7 @@ Partial Public Class FrmRptSale
     ''' BillDisc, Rounding and NetSale, and a style named "Return".
     ''' </summary>
     Public Sub ShowSaleMonth(ByVal Year As Integer, ByVal Month As Integer, ByVal BrchID As Integer, ByVal fg As C1FlexGrid)
-        Dim nSumQty As Integer, nSaleAmnt As Single = 0, nChgAmnt As Single = 0, nSumOnTop As Single = 0
+        Dim nSumQty As Single = 0, nSaleAmnt As Decimal = 0, nChgAmnt As Decimal = 0, nSumOnTop As Decimal = 0
         Dim dt As DataTable, SQL As String
 
         'Sale------------------------------------------------------------------------------------------------
@@ -32,7 +32,7 @@ Partial Public Class FrmRptSale
         SQL += " INNER JOIN SOInvDT ON SOInvHD.SOInvID=SOInvDT.SOInvID"
         SQL += " INNER JOIN ICDocuTypeHD ON SOInvHD.DocuType=ICDocuTypeHD.DocuType"
         SQL += " INNER JOIN EMBrch ON SOInvHD.BrchID=EMBrch.BrchID"
-        SQL += " INNER JOIN EMInve ON EMBrch.BrchID=EMInve.BrchID"
+        SQL += " INNER JOIN (SELECT DISTINCT BrchID FROM EMInve) AS EMInve ON EMBrch.BrchID=EMInve.BrchID"
         SQL += " Where YEAR(SOInvHD.DocuDate)=" & Year.ToString
         SQL += " AND MONTH(SOInvHD.DocuDate)=" & Month.ToString
         SQL += " AND EMBrch.BrchID=" & BrchID.ToString
