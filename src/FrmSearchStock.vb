@@ -340,7 +340,7 @@ Public Class FrmSearchStock
         Sql &= " EMGoodColor ON EMGood.GoodColorID = EMGoodColor.GoodColorID INNER JOIN"
         Sql &= " EMGoodDesign ON EMGood.GoodDesignID=EMGoodDesign.GoodDesignID"
         Sql &= SqlWhere
-        Sql &= " GROUP BY EMInve.InveNameEng"
+        Sql &= " GROUP BY EMGoodClass.GoodClassCode,EMGoodDesign.GoodDesignCode, EMGoodGrade.GoodGradeCode,EMGood.GoodCode, EMInve.InveNameEng"
         Sql &= NotZero
         Sql &= " ORDER BY InveNameEng"
         ds.Tables.Add(GetDataTable(Sql, Conn))
