@@ -40,6 +40,10 @@ Public Class FrmSelectBranch
         sql &= " INNER JOIN EMBrchGroup ON EMBrch.BrchGroupID=EMBrchGroup.BrchGroupID"
         sql &= " Where EMBrch.BrchID = " & CurBranch
         dt = GetDataTable(sql, Conn)
+        If dt.Rows.Count = 0 Then
+            MsgBox("ไม่สามารถเลือกสาขานี้ได้", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         ' Load filled dt_branch with every branch; it holds the current branch's row again, as
         ' after Main_Load.
         dt_branch = dt.Copy
@@ -57,6 +61,10 @@ Public Class FrmSelectBranch
         sql &= " INNER JOIN EMCust ON POSOption.CustID=EMCust.CustID"
         sql &= " Where POSOption.BrchID = " & CurBranch.ToString
         dt = GetDataTable(sql, Conn)
+        If dt.Rows.Count = 0 Then
+            MsgBox("ไม่สามารถเลือกสาขานี้ได้", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         CurCustID = CLng(dt.Rows(0)("CustID"))
         CurCustCode = CStr(dt.Rows(0)("CustCode"))
         CurCustName = CStr(dt.Rows(0)("CustName"))

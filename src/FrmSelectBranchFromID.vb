@@ -54,6 +54,10 @@ Public Class FrmSelectBranchFromID
 
         '----- Branch, as Main_Load does for a branch found by the computer's name
         dt = GetTable("Select EMBrch.*, EMBrchGroup.InvIssue From EMBrch INNER JOIN EMBrchGroup ON EMBrch.BrchGroupID=EMBrchGroup.BrchGroupID Where EMBrch.BrchID=@BrchID", BrchID)
+        If dt.Rows.Count = 0 Then
+            MsgBox("ไม่สามารถเลือกสาขานี้ได้", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         dt_branch = dt.Copy
         Main.Text = "Main (Branch: " & dt.Rows(0)("BrchCode") & ")"
         CurBranchName = CStr(dt.Rows(0)("BrchCode"))
@@ -68,6 +72,10 @@ Public Class FrmSelectBranchFromID
 
         '----- Customer
         dt = GetTable("Select EMCust.CustID,EMCust.CustCode,EMCust.CustName From POSOption INNER JOIN EMCust ON POSOption.CustID=EMCust.CustID Where POSOption.BrchID=@BrchID", BrchID)
+        If dt.Rows.Count = 0 Then
+            MsgBox("ไม่สามารถเลือกสาขานี้ได้", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         CurCustID = CLng(dt.Rows(0)("CustID"))
         CurCustCode = CStr(dt.Rows(0)("CustCode"))
         CurCustName = CStr(dt.Rows(0)("CustName"))
