@@ -44,9 +44,9 @@ Public Class FrmSelectMember
         sql = sql & ", ISNULL(SUM(AMMemberPointTrans.PointNormal * AMMemberPointTrans.Sign), 0) + ISNULL(SUM(AMMemberPointTrans.PointExtra * AMMemberPointTrans.Sign), 0) AS NetPoint"
         sql = sql & " FROM EMMember"
         sql = sql & " INNER JOIN EMMemberType ON EMMember.MemberTypeID=EMMemberType.MemberTypeID"
-        ' The inner join drops members who have no point transactions, so they never appear in the
-        ' list, however well they match.
-        sql = sql & " INNER JOIN AMMemberPointTrans ON EMMember.MemberID = AMMemberPointTrans.MemberID"
+        ' The left join keeps members who have no point transactions, so they still appear in the
+        ' list with a balance of 0.
+        sql = sql & " LEFT JOIN AMMemberPointTrans ON EMMember.MemberID = AMMemberPointTrans.MemberID"
         sql = sql & " WHERE EMMember.Activate=1"
         sql = sql & " AND (EMMember.Mobile ='" & SafeKeyword & "'"
         sql = sql & " OR EMMember.CitizenID ='" & SafeKeyword & "'"

@@ -58,10 +58,13 @@ Public Class CustomerTests
     Public Sub MemberFoundIsShownAndEdited()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
+                ' A member with no point transactions is found too.
+                db.Exec("DELETE FROM AMMemberPointTrans")
                 Dim f As FrmCustEdit = OpenCustEdit(Ui.StartMain(db))
                 ui.OnDialog(Of FrmSelectMember)(Sub(s)
                                                     Ui.Enter(s.TxtSearch, "มานี")
-                                                    Ui.DoubleClick(s.fgSearchMember, 1)
+                                                    ' An empty list closes the picker, and the checks below fail.
+                                                    If s.fgSearchMember.Rows.Count > 1 Then Ui.DoubleClick(s.fgSearchMember, 1) Else s.Close()
                                                 End Sub)
                 f.ToolStripFind.PerformClick()
                 Assert.Equal("0812345678", f.TxtMobile.Text)
