@@ -23,7 +23,7 @@ Public Class FrmStockByDesign
 
         Dim Sql As String = "SELECT DISTINCT tbl.InveNameEng"
         Sql &= " FROM (SELECT GoodCode, EMInve.InveNameEng, SUM(ICStockDetail.RemaQty) AS SumQty FROM EMGood"
-        Sql &= " INNER JOIN EMGoodMultiUnit ON EMGood.GoodID = EMGoodMultiUnit.GoodID"
+        Sql &= " INNER JOIN (SELECT DISTINCT GoodID FROM EMGoodMultiUnit) AS EMGoodMultiUnit ON EMGood.GoodID = EMGoodMultiUnit.GoodID"
         Sql &= " INNER JOIN EMGoodDesign ON EMGood.GoodDesignID = EMGoodDesign.GoodDesignID"
         Sql &= " INNER JOIN ICStockDetail ON EMGood.GoodID = ICStockDetail.GoodID"
         Sql &= " INNER JOIN EMInve ON ICStockDetail.InveID = EMInve.InveID"
@@ -40,7 +40,7 @@ Public Class FrmStockByDesign
         SetFG(dt, fgSearchResult)
 
         Sql = "SELECT GoodCode, EMInve.InveNameEng, SUM(ICStockDetail.RemaQty) AS SumQty FROM EMGood"
-        Sql &= " INNER JOIN EMGoodMultiUnit ON EMGood.GoodID = EMGoodMultiUnit.GoodID"
+        Sql &= " INNER JOIN (SELECT DISTINCT GoodID FROM EMGoodMultiUnit) AS EMGoodMultiUnit ON EMGood.GoodID = EMGoodMultiUnit.GoodID"
         Sql &= " INNER JOIN EMGoodDesign ON EMGood.GoodDesignID = EMGoodDesign.GoodDesignID"
         Sql &= " INNER JOIN ICStockDetail ON EMGood.GoodID = ICStockDetail.GoodID"
         Sql &= " INNER JOIN EMInve ON ICStockDetail.InveID = EMInve.InveID"

@@ -27,7 +27,7 @@ Public Class FrmStockCard
         SQL &= ", SUM(ICStockDetail.RemaQty) AS RemaQty"
         SQL &= " From ICStockDetail"
         SQL &= " INNER JOIN EMGood ON ICStockDetail.GoodID=EMGood.GoodID"
-        SQL &= " INNER JOIN EMGoodMultiUnit ON EMGood.GoodID=EMGoodMultiUnit.GoodID"
+        SQL &= " INNER JOIN (SELECT DISTINCT GoodID FROM EMGoodMultiUnit) AS EMGoodMultiUnit ON EMGood.GoodID=EMGoodMultiUnit.GoodID"
         SQL &= " INNER JOIN EMGoodDesign ON EMGood.GoodDesignID=EMGoodDesign.GoodDesignID"
         SQL &= " INNER JOIN ICDocuTypeDT ON ICStockDetail.DocuType=ICDocuTypeDT.DocuType AND ICStockDetail.DocuTypeCode=ICDocuTypeDT.DocuTypeCode"
         SQL &= " INNER JOIN ICDocuTypeHD ON ICDocuTypeDT.DocuType=ICDocuTypeHD.DocuType"

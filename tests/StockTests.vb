@@ -174,6 +174,8 @@ Public Class StockTests
                 db.Exec("INSERT INTO ICStockHD (DocuID, BrchID, DocuType, DocuTypeCode, DocuNo, RefDocuID) VALUES (101, 2, 710, 1, 'D101', 100)")
                 Move(db, 1, 2, 710, 1, 5, "2024-02-01", 101)
                 Move(db, 1, 1, 107, 0, -3, "2024-02-01")
+                ' A second barcode of the same good does not count its stock twice.
+                db.Exec("INSERT INTO EMGoodMultiUnit (GoodID, GoodUnitID, Barcode) VALUES (1, 2, '8850000000011')")
                 Dim rows As List(Of String) = Nothing
                 ui.OnDialog(Of FrmStockCard)(Sub(f)
                                                  Ui.Enter(f.TxtSearch, "ts-001")
