@@ -154,7 +154,7 @@ Public Class FrmStockTrans
             Exit Sub
         End If
 
-        LblStockQty.Text = Format(WH.QtyByInve(CmbBrch.SelectedValue, TxtStartDate.Value), "#,##0")
+        LblStockQty.Text = Format(WH.QtyByInve(CmbBrch.SelectedValue, TxtStartDate.Value), "#,##0") & " ตัว"
         ' The start date is passed as both start and stop, so one day is shown.
         ShowDataCard(CmbBrch.SelectedValue, TxtStartDate.Value, TxtStartDate.Value, fgDataCard)
 
