@@ -13,9 +13,11 @@ Class GetSecondaryDB
             Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(data)
             Sw.Write(byteArray, 0, byteArray.Count())
         End Using
-        Dim WebResponse = WebRequest.GetResponse()
-        Dim responseStream As IO.StreamReader = New IO.StreamReader(WebResponse.GetResponseStream())
-        Dim json As String = responseStream.ReadToEnd()
+        Using WebResponse = WebRequest.GetResponse()
+            Using responseStream As IO.StreamReader = New IO.StreamReader(WebResponse.GetResponseStream())
+                Dim json As String = responseStream.ReadToEnd()
+            End Using
+        End Using
     End Sub
 End Class
 
