@@ -114,7 +114,7 @@ Public Module IndentifyDevice
         strSql += " END;"
 
         Try
-            Using command As New SqlClient.SqlCommand(strSql, Conn)
+            Using command As New SqlClient.SqlCommand(strSql, connection)
                 ' Parameters
                 command.Parameters.Add("@DeviceID", SqlDbType.VarChar, 64).Value = deviceId.Trim
                 ' Only Nothing is replaced by a default. Empty strings are stored as given.
