@@ -71,6 +71,7 @@ Public Class KbankHypercomClient
         Dim fields As New List(Of HypercomField)()
         fields.Add(New HypercomField("40", FormatAmount(amount)))
         fields.Add(New HypercomField("A1", "05"))
+        If SafeRef(billNo) <> "" Then fields.Add(New HypercomField("R1", SafeRef(billNo)))
         Return SendTransaction("70", fields, QrTimeoutMs)
     End Function
     Public Function SaleWallet(amount As Decimal, walletType As String, billNo As String, cashierCode As String) As HypercomResult
@@ -519,7 +520,7 @@ Public Class KbankHypercomClient
         ' ค่าต้องเป็น 2 หลัก เช่น "04"
         fields.Add(New HypercomField("J6", bankId.Trim().PadLeft(2, "0"c)))
 
-        Return SendTransaction("74", fields, 180000)
+        Return SendTransaction("74", fields, InquiryTimeoutMs)
     End Function
 
     Public Function InquiryQRPayment() As HypercomResult
