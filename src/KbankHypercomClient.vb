@@ -251,7 +251,7 @@ Public Class KbankHypercomClient
             ' Do not treat declined inquiry as original payment fail unless Hypercom confirms original is not approved.
             ' For QR timeout cases this is the safest course: keep UNKNOWN.
             original.FinalStatus = HypercomFinalStatus.Unknown
-            original.RecoveryStatus = HypercomRecoveryStatus.ConfirmedDeclined
+            original.RecoveryStatus = HypercomRecoveryStatus.Inconclusive
             original.RecoveryMessage = "Inquiry did not confirm an approved payment. Inquiry code=" & inquiry.ResponseCode & "."
             RaiseStatus(HypercomTransactionStatus.Unknown, originalTxnCode, expectedAmount, original.RecoveryMessage, original)
             Return original
@@ -398,6 +398,12 @@ Public Class KbankHypercomClient
             ' longer than timeoutMs in total. If this times out, no ACK is sent.
             Dim respFrame As Byte() = ReadFrame(timeoutMs)
             out.ResponseHex = HypercomUtility.BytesToHex(respFrame)
+
+            Dim lrcInput As New List(Of Byte)(respFrame)
+            lrcInput.RemoveAt(lrcInput.Count - 1)
+            If respFrame(respFrame.Length - 2) <> ETX OrElse respFrame(respFrame.Length - 1) <> HypercomUtility.CalcLrcExcludeStxIncludeEtx(lrcInput) Then
+                Throw New Exception("Invalid EDC response frame (ETX/LRC).")
+            End If
 
             ' IMPORTANT:
             ' ACK must be sent only after the POS has received EDC response successfully.

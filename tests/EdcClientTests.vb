@@ -45,7 +45,7 @@ Public Class EdcClientTests
 
     <Theory>
     <InlineData("100.93", HypercomFinalStatus.Approved, HypercomRecoveryStatus.ConfirmedApproved)>
-    <InlineData("100.94", HypercomFinalStatus.Unknown, HypercomRecoveryStatus.ConfirmedDeclined)>
+    <InlineData("100.94", HypercomFinalStatus.Unknown, HypercomRecoveryStatus.Inconclusive)>
     <InlineData("100.95", HypercomFinalStatus.Unknown, HypercomRecoveryStatus.Inconclusive)>
     Public Sub TimeoutIsSettledByTheInquiryByR1(ByVal amount As String, ByVal status As HypercomFinalStatus, ByVal recovery As HypercomRecoveryStatus)
         Using edc As New Edc, c As KbankHypercomClient = Client(edc)
