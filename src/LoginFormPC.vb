@@ -44,7 +44,7 @@ Public Class LoginFormPC
                     SqlS += " And Terminated=0 And Resigned=0"
                     SqlS += " Order By AMEmpData.EmpNo"
                 Else
-                    SqlS = "Select CONVERT(Varchar(7),EmpNo) + ' ' + [FirstName]+' ('+[NickName]+')' AS FirstName,[LastName] AS LastName,EmpNo AS EmpRun,AMEmpData.EmpID"
+                    SqlS = "Select CONVERT(Varchar(7),EmpNo) + ' ' + [FirstName]+' ('+ISNULL([NickName],'')+')' AS FirstName,[LastName] AS LastName,EmpNo AS EmpRun,AMEmpData.EmpID"
                     SqlS += " From AMEmpData"
                     SqlS += " Where EmpUplineID=" & CurEmpID
                     SqlS += " And Terminated=0 And Resigned=0"
@@ -79,6 +79,7 @@ Public Class LoginFormPC
                 ConnERP = ConnectSqlServer(erp_server, "WebSP", "sa", "<password>")
             Catch ex As Exception
                 MsgBox("ไม่สามารถติดต่อฐานข้อมูลได้", MsgBoxStyle.Critical)
+                Exit Sub
             End Try
 
             Dim SqlS As String
@@ -91,6 +92,7 @@ Public Class LoginFormPC
             If dt.Rows.Count = 0 Then
                 MsgBox("username หรือ password ไม่ถูกต้อง", MsgBoxStyle.Critical)
                 dt.Clear()
+                ConnERP.Close()
             Else
                 CurEmpNo = dt.Rows(0).Item("EmployeeRun")
                 CurEmpName = dt.Rows(0).Item("First Name")
@@ -105,7 +107,7 @@ Public Class LoginFormPC
                     SqlS += " AND Terminated=0 AND Resigned=0"
                     SqlS += " Order By EmployeeRun"
                 Else
-                    SqlS = "Select CONVERT(Varchar(7),Run) + ' ' + [First Name]+' ('+[Nick Name]+')' AS FirstName,[Last Name] AS LastName,Run AS EmpRun From Employee"
+                    SqlS = "Select CONVERT(Varchar(7),Run) + ' ' + [First Name]+' ('+ISNULL([Nick Name],'')+')' AS FirstName,[Last Name] AS LastName,Run AS EmpRun From Employee"
                     SqlS += " Where EmpUplineRun=" & CurEmpNo.ToString
                     SqlS += " AND Terminated=0 AND Resigned=0"
                     SqlS += " Order By Run"
