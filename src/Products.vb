@@ -37,6 +37,7 @@ Public Class Products
         jsondata = New Dictionary(Of String, Object)
         Try
             returnValue = Newtonsoft.Json.JsonConvert.DeserializeObject(Of Dictionary(Of String, Object))(strResult)
+            If returnValue Is Nothing OrElse Not returnValue.ContainsKey("success") Then Return dt
             If returnValue("success") Then
                 ' "data" comes back as a JSON object; its text is parsed again into a flat
                 ' dictionary, so nested values stay JSON objects.
@@ -47,8 +48,8 @@ Public Class Products
                     If jsondata(k) Is Nothing Then
                         dt.Columns.Add(k, GetType(Object))
                     Else
-                        If jsondata(k).GetType Is GetType(Int32) Then
-                            dt.Columns.Add(k, GetType(Int32))
+                        If jsondata(k).GetType Is GetType(Int64) Then
+                            dt.Columns.Add(k, GetType(Int64))
                         Else
                             dt.Columns.Add(k, GetType(String))
                         End If
