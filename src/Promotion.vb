@@ -122,7 +122,7 @@ Public Class Promotion
                 discountAmount = normalAmount - promoAmount
 
             ElseIf applyType = "DISCOUNT_AMOUNT" Then
-                discountAmount = ToDecimalSafe(rowApply("DiscountAmount"))
+                discountAmount = Math.Min(ToDecimalSafe(rowApply("DiscountAmount")), normalAmount)
                 promoAmount = normalAmount - discountAmount
 
             ElseIf applyType = "DISCOUNT_PERCENT" Then
