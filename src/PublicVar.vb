@@ -113,11 +113,14 @@ Public Module PublicVar
         Dim Connection = ConnectDB.ConnectSqlServer(dbServer, dbName, dbUser, dbPass)
 
         strSql = "Select TOP 1 Getdate() AS CurDate From EMBrch"
-        dt = GetDataTable(strSql, Connection)
+        Try
+            dt = GetDataTable(strSql, Connection)
 
-        GetServerTime = dt.Rows(0)("CurDate")
-        dt.Clear()
-        Connection.Close()
+            GetServerTime = dt.Rows(0)("CurDate")
+            dt.Clear()
+        Finally
+            Connection.Close()
+        End Try
     End Function
 
     ''' <summary>
@@ -129,11 +132,14 @@ Public Module PublicVar
         Dim Connection = ConnectDB.ConnectSqlServer(erp_server, "WebSP", "sa", "YOUR_DB_PASSWORD")
 
         strSql = "Select TOP 1 Getdate() AS CurDate From Employee"
-        dt = GetDataTable(strSql, Connection)
+        Try
+            dt = GetDataTable(strSql, Connection)
 
-        GetServerTimeERP = dt.Rows(0)("CurDate")
-        dt.Clear()
-        Connection.Close()
+            GetServerTimeERP = dt.Rows(0)("CurDate")
+            dt.Clear()
+        Finally
+            Connection.Close()
+        End Try
     End Function
 
     Public Function GetComputerName() As String
