@@ -476,7 +476,7 @@ Public Class FrmICRecvGoods
         Try
             response = client.UploadString(Endpoint, "POST", JSONPayload)
         Catch ex As Exception
-            response = "{""status"":""Failed"",""description"":""" & ex.Message & """}"
+            response = "{""status"":""Failed"",""description"":" & Newtonsoft.Json.JsonConvert.ToString(ex.Message) & "}"
         End Try
 
         Return response

@@ -29,7 +29,7 @@ Public Class RESTAPI
         Try
             sResponse = Client.UploadString(Endpoint, "POST", JSONPayload)
         Catch ex As Exception
-            sResponse = "{""status"":""Failed"",""description"":""" & ex.Message & """}"
+            sResponse = "{""status"":""Failed"",""description"":" & Newtonsoft.Json.JsonConvert.ToString(ex.Message) & "}"
         End Try
 
         Return sResponse
