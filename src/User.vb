@@ -51,7 +51,7 @@ Public Class User
             GetUserData = False
         Else
             ' not allow to see cust password on screen
-            If Fldname = "pwd" Then
+            If String.Equals(Fldname, "pwd", StringComparison.OrdinalIgnoreCase) Then
                 GetUserData = "Data not allow to display"
                 Exit Function
             End If
