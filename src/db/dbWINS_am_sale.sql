@@ -1010,7 +1010,7 @@ INSERT INTO AMEmpBrchTime (BrchID, ShiftID, WeekdayCode, Weekday, Start1, Stop1,
 INSERT INTO AMEmpBrchTime (BrchID, ShiftID, WeekdayCode, Weekday, Start1, Stop1, Start2, Stop2, Start3, Stop3, InLateAllow, OutEarlyAllow, InLateCutOTBegin, InLateCutOTInterval, OutEarlyCutOTBegin, OutEarlyCutOTInterval) VALUES (2, 0, 4, 'Thursday', '10:00:00', '14:00:00', '14:00:00', '18:00:00', '18:00:00', '22:00:00', 5, 0, 15, 30, 1, 30);
 INSERT INTO AMEmpBrchTime (BrchID, ShiftID, WeekdayCode, Weekday, Start1, Stop1, Start2, Stop2, Start3, Stop3, InLateAllow, OutEarlyAllow, InLateCutOTBegin, InLateCutOTInterval, OutEarlyCutOTBegin, OutEarlyCutOTInterval) VALUES (2, 0, 5, 'Friday', '10:00:00', '14:00:00', '14:00:00', '18:00:00', '18:00:00', '22:00:00', 5, 0, 15, 30, 1, 30);
 INSERT INTO AMEmpBrchTime (BrchID, ShiftID, WeekdayCode, Weekday, Start1, Stop1, Start2, Stop2, Start3, Stop3, InLateAllow, OutEarlyAllow, InLateCutOTBegin, InLateCutOTInterval, OutEarlyCutOTBegin, OutEarlyCutOTInterval) VALUES (2, 0, 6, 'Saturday', '10:00:00', '14:00:00', '14:00:00', '18:00:00', '18:00:00', '22:00:00', 5, 0, 15, 30, 1, 30);
--- Transfers (issue 10). 1001: a box sent from HQ to POSTEST, waiting to be received (FrmICRecvGoods,
+-- Transfers. 1001: a box sent from HQ to POSTEST, waiting to be received (FrmICRecvGoods,
 -- FrmICRecvGoods_By_One). 1002 and 1003: two boxes of one RTV returned from POSTEST to HQ, dated the
 -- day the database is made so FrmSelectRTVDoc's default month lists them (FrmICRTV).
 INSERT INTO AMICTrfDoc (TrfDocuID, TrfDocuNo, ShipDate, BrchID, DestBrchID, DestInveID, DestLocaID) VALUES (1, 'TRF-24020001', '2024-02-02', 1, 2, 2, 2);
