@@ -72,7 +72,7 @@ Public Class KbankHypercomClient
         If billNo.Trim() <> "" Then fields.Add(New HypercomField("R1", HypercomUtility.SafeRef(billNo, 20)))
         If cashierOrRef2.Trim() <> "" Then fields.Add(New HypercomField("R2", HypercomUtility.SafeRef(cashierOrRef2, 20)))
 
-        Return SendTransaction("20", fields, Config.SaleTimeoutMs)
+        Return SendTransaction(HypercomTxnCode.SaleCard, fields, Config.SaleTimeoutMs)
     End Function
 
     Public Function SaleQRPayment(amount As Decimal, Optional billNo As String = "", Optional cashierOrRef2 As String = "") As HypercomResult
@@ -96,28 +96,28 @@ Public Class KbankHypercomClient
         If billNo.Trim() <> "" Then fields.Add(New HypercomField("R1", HypercomUtility.SafeRef(billNo, 20)))
         If cashierOrRef2.Trim() <> "" Then fields.Add(New HypercomField("R2", HypercomUtility.SafeRef(cashierOrRef2, 20)))
 
-        Return SendTransaction("70", fields, Config.QRTimeoutMs)
+        Return SendTransaction(HypercomTxnCode.WalletSale, fields, Config.QRTimeoutMs)
     End Function
 
     Public Function VoidSale(traceOrInvoiceNo As String) As HypercomResult
         Dim fields As New List(Of HypercomField)
         ' The number is padded to six digits, e.g. "123" becomes "000123". Nothing sends "000000".
         fields.Add(New HypercomField("65", (If(traceOrInvoiceNo, "")).Trim().PadLeft(6, "0"c)))
-        Return SendTransaction("26", fields, Config.VoidTimeoutMs)
+        Return SendTransaction(HypercomTxnCode.VoidSale, fields, Config.VoidTimeoutMs)
     End Function
 
     Public Function Refund(amount As Decimal, Optional billNo As String = "") As HypercomResult
         Dim fields As New List(Of HypercomField)
         fields.Add(New HypercomField("40", HypercomUtility.FormatAmount(amount)))
         If billNo.Trim() <> "" Then fields.Add(New HypercomField("R1", HypercomUtility.SafeRef(billNo, 20)))
-        Return SendTransaction("27", fields, Config.RefundTimeoutMs)
+        Return SendTransaction(HypercomTxnCode.Refund, fields, Config.RefundTimeoutMs)
     End Function
 
     Public Function Settlement(nii As String) As HypercomResult
         Dim fields As New List(Of HypercomField)
         ' NII is padded to three digits, e.g. "12" becomes "012".
         fields.Add(New HypercomField("HN", (If(nii, "")).Trim().PadLeft(3, "0"c)))
-        Return SendTransaction("50", fields, Config.SettlementTimeoutMs)
+        Return SendTransaction(HypercomTxnCode.Settlement, fields, Config.SettlementTimeoutMs)
     End Function
 
     Public Function SettlementAllHost() As HypercomResult
@@ -136,17 +136,17 @@ Public Class KbankHypercomClient
         Dim fields As New List(Of HypercomField)
         fields.Add(New HypercomField("R1", HypercomUtility.SafeRef(ref1, 20)))
         fields.Add(New HypercomField("J6", (If(bankId, "")).Trim().PadLeft(2, "0"c)))
-        Return SendTransaction("74", fields, Config.InquiryTimeoutMs)
+        Return SendTransaction(HypercomTxnCode.InquiryByRef1, fields, Config.InquiryTimeoutMs)
     End Function
 
     Public Function InquiryQRPayment() As HypercomResult
         Dim fields As New List(Of HypercomField)
-        Return SendTransaction("IQ", fields, Config.InquiryTimeoutMs)
+        Return SendTransaction(HypercomTxnCode.InquiryQR, fields, Config.InquiryTimeoutMs)
     End Function
 
     Public Function CancelQRPayment() As HypercomResult
         Dim fields As New List(Of HypercomField)
-        Return SendTransaction("CQ", fields, Config.InquiryTimeoutMs)
+        Return SendTransaction(HypercomTxnCode.CancelQR, fields, Config.InquiryTimeoutMs)
     End Function
 
 #End Region
@@ -161,22 +161,22 @@ Public Class KbankHypercomClient
     ''' </summary>
     Public Function SaleWithAutoRecovery(amount As Decimal, billNo As String, Optional cashierOrRef2 As String = "") As HypercomResult
         Dim original = Sale(amount, billNo, cashierOrRef2)
-        Return RecoverByReference1IfNeeded(original, amount, billNo, Config.InquiryBankId, "20")
+        Return RecoverByReference1IfNeeded(original, amount, billNo, Config.InquiryBankId, HypercomTxnCode.SaleCard)
     End Function
 
     Public Function QRWithAutoRecovery(amount As Decimal, billNo As String, Optional cashierOrRef2 As String = "") As HypercomResult
         Dim original = SaleQRPayment(amount, billNo, cashierOrRef2)
-        Return RecoverByReference1IfNeeded(original, amount, billNo, Config.InquiryBankId, "70")
+        Return RecoverByReference1IfNeeded(original, amount, billNo, Config.InquiryBankId, HypercomTxnCode.WalletSale)
     End Function
 
     Public Function AliPayWithAutoRecovery(amount As Decimal, billNo As String, Optional cashierOrRef2 As String = "") As HypercomResult
         Dim original = SaleAliPay(amount, billNo, cashierOrRef2)
-        Return RecoverByReference1IfNeeded(original, amount, billNo, Config.InquiryBankId, "70")
+        Return RecoverByReference1IfNeeded(original, amount, billNo, Config.InquiryBankId, HypercomTxnCode.WalletSale)
     End Function
 
     Public Function WeChatPayWithAutoRecovery(amount As Decimal, billNo As String, Optional cashierOrRef2 As String = "") As HypercomResult
         Dim original = SaleWeChatPay(amount, billNo, cashierOrRef2)
-        Return RecoverByReference1IfNeeded(original, amount, billNo, Config.InquiryBankId, "70")
+        Return RecoverByReference1IfNeeded(original, amount, billNo, Config.InquiryBankId, HypercomTxnCode.WalletSale)
     End Function
 
     ''' <summary>
@@ -225,7 +225,7 @@ Public Class KbankHypercomClient
         original.RecoveryStatus = HypercomRecoveryStatus.InquiryStarted
         ' This event carries inquiry code 74. The closing events use the original code so
         ' listeners can tie them to the sale.
-        RaiseStatus(HypercomTransactionStatus.Information, "74", expectedAmount, "Timeout: checking transaction by R1. Sale will NOT be retried.", original)
+        RaiseStatus(HypercomTransactionStatus.Information, HypercomTxnCode.InquiryByRef1, expectedAmount, "Timeout: checking transaction by R1. Sale will NOT be retried.", original)
 
         Dim inquiry = InquiryByReference1(expectedRef, bankId)
         original.RecoveryResult = inquiry
