@@ -471,7 +471,7 @@ Partial Public Class FrmPOS
         Dim mem As New Member(member_id)
         LblBuyer.Text = mem("FirstName") & " " & mem("LastName")
         LblMemberType.Text = mem("MemberTypeName")
-        SO.MemberID = CInt(CLng(mem("MemberID")))
+        SO.MemberID = CInt(mem("MemberID"))
         SO.BillContactName = mem("FirstName") & " " & mem("LastName")
         SO.TokenID = token_id
         'find benefit detail

@@ -53,7 +53,7 @@ Public Class LoginFormPC
                 dt_EmpChild = GetDataTable(SqlS, Conn)
                 SqlS = "Select * From AMEmpData"
                 SqlS += " INNER JOIN AMEmpFinger ON AMEmpData.EmpID=AMEmpFinger.EmpID"
-                SqlS += " WHERE AMEmpData.EmpNo=" & UsernameTextBox.Text.Trim.Trim
+                SqlS += " WHERE AMEmpData.EmpNo=" & UsernameTextBox.Text.Trim
                 SqlS += " AND AMEmpFinger.ActiveFlag=1"
                 dt = GetDataTable(SqlS, Conn)
                 If dt.Rows.Count = 0 Then
@@ -85,7 +85,7 @@ Public Class LoginFormPC
             Dim SqlS As String
             SqlS = "Select * From EmpPer"
             SqlS += " INNER JOIN Employee ON EmpPer.EmployeeRun=Employee.Run"
-            SqlS += " Where EmployeeRun = " & UsernameTextBox.Text.Trim.Trim
+            SqlS += " Where EmployeeRun = " & UsernameTextBox.Text.Trim
             SqlS += " AND EmpPer.Password='" & PasswordTextBox.Text.Trim.Replace("'", "''") & "'"
             SqlS += " AND PC=1"
             Dim dt As DataTable = GetDataTable(SqlS, ConnERP)
@@ -116,7 +116,7 @@ Public Class LoginFormPC
 
                 SqlS = "Select * From Employee"
                 SqlS += " INNER JOIN EmployeeFinger ON Employee.Run=EmployeeFinger.EmployeeRun"
-                SqlS += " Where Employee.Run=" & UsernameTextBox.Text.Trim.Trim
+                SqlS += " Where Employee.Run=" & UsernameTextBox.Text.Trim
                 dt = GetDataTable(SqlS, ConnERP)
                 If dt.Rows.Count = 0 Then
                     HasFinger = False
