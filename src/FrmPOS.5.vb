@@ -28,10 +28,12 @@ Partial Public Class FrmPOS
         Dim drf() As DataRow
         Dim dtb_SO As DataTable
         Dim arr() As String
-        Dim amtQty, amt, i2 As Integer
+        Dim amtQty, amt As Decimal
+        Dim i2 As Integer
         If POSOpt.SelfCashier Then
             If saleType = "cash" Then
                 POSSlipPrint = New FrmPOSPaidNew()
+                Using POSSlipPrint
                 POSSlipPrint.NetAmnt = SO.NetBill
                 POSSlipPrint.OnTopRound = POSOpt.OnTopRound
                 POSSlipPrint.RoundAmnt = SO.RoundingAmnt
@@ -53,8 +55,10 @@ Partial Public Class FrmPOS
                 Else
                     Return -1
                 End If
+                End Using
             Else
                 POSSlipPrintEDC = New FrmPOSPaidEDC()
+                Using POSSlipPrintEDC
                 POSSlipPrintEDC.NetAmnt = SO.NetBill
                 POSSlipPrintEDC.OnTopRound = 0
                 POSSlipPrintEDC.RoundAmnt = 0
@@ -76,6 +80,7 @@ Partial Public Class FrmPOS
                 Else
                     Return -1
                 End If
+                End Using
             End If
         Else
             SO.PaymentID(0) = 1
@@ -254,7 +259,7 @@ Partial Public Class FrmPOS
             If Not (Me.PictureBox1.Image Is Nothing) Then
                 mstream = New IO.MemoryStream
                 Me.PictureBox1.Image.Save(mstream, PictureBox1.Image.RawFormat)
-                img = mstream.GetBuffer
+                img = mstream.ToArray
                 Cmd.Parameters.AddWithValue("@Picture", img)
                 sSQL += ",@Picture"
             Else
@@ -269,6 +274,8 @@ Partial Public Class FrmPOS
         End With
 
         Cmd.Connection = PublicVar.Conn
+        Cmd.Transaction = PublicVar.Conn.BeginTransaction()
+        Try
         Cmd.CommandText = sSQL
         Cmd.ExecuteNonQuery()
 
@@ -471,6 +478,12 @@ Partial Public Class FrmPOS
                 Cmd.ExecuteNonQuery()
             End If
         Next
+        Cmd.Transaction.Commit()
+        Catch
+        Cmd.Transaction.Rollback()
+        Throw
+        End Try
+        Cmd.Transaction = Nothing
         'Move stock
         If PublicVar.CurBranchBenefit Then
             shelf = New Shelf
@@ -554,6 +567,7 @@ Partial Public Class FrmPOS
             frmRpt.DocuID = SOInvID
             frmRpt.StartPosition = FormStartPosition.CenterScreen
             frmRpt.ShowDialog(Me)
+            frmRpt.Dispose()
         End If
 
         Cmd.Dispose()

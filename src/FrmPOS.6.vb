@@ -16,7 +16,7 @@ Partial Public Class FrmPOS
 
 
         If POSOpt.SelfCashier Then
-            Dim tfrm As New FrmPOSPaidEDC
+            Using tfrm As New FrmPOSPaidEDC
             tfrm.NetAmnt = CDec(SO.NetBill)
             ' The terminal charges the bill less its rounding, the NetAmnt written below.
             tfrm.OnTopRound = CDec(POSOpt.OnTopRound)
@@ -40,6 +40,7 @@ Partial Public Class FrmPOS
             Else
                 Return -1
             End If
+            End Using
         Else
             SO.PaymentID(0) = 1
             ' The cash line is the amount due, after the rounding, as the bill's NetAmnt.
@@ -218,7 +219,7 @@ Partial Public Class FrmPOS
             If Not PictureBox1.Image Is Nothing Then
                 Dim ims As New System.IO.MemoryStream
                 PictureBox1.Image.Save(ims, PictureBox1.Image.RawFormat) 'save image to stream
-                Dim data As Byte() = ims.GetBuffer() 'convert stream to byte
+                Dim data As Byte() = ims.ToArray() 'convert stream to byte
                 tCmd.Parameters.AddWithValue("@Picture", data)
                 tSQL &= ",@Picture"
             Else
@@ -233,6 +234,8 @@ Partial Public Class FrmPOS
         End With
 
         tCmd.Connection = PublicVar.Conn
+        tCmd.Transaction = PublicVar.Conn.BeginTransaction()
+        Try
         tCmd.CommandText = tSQL
         tCmd.ExecuteNonQuery()
 
@@ -472,6 +475,12 @@ Partial Public Class FrmPOS
                 tCmd.ExecuteNonQuery()
             End If
         Next
+        tCmd.Transaction.Commit()
+        Catch
+        tCmd.Transaction.Rollback()
+        Throw
+        End Try
+        tCmd.Transaction = Nothing
 
         If PublicVar.CurBranchBenefit Then
             Dim cShelf As New Shelf
@@ -491,7 +500,7 @@ Partial Public Class FrmPOS
                 tCmd.CommandText = "UPDATE ICStockDetail SET ShelfID=0 WHERE DocuID=" & tSOInvID & " AND DocuType=107"
                 tCmd.ExecuteNonQuery()
 
-                Dim NewQty As Integer, UsedQty As Integer, tbFindShel As DataTable, gDr() As DataRow
+                Dim NewQty As Decimal, UsedQty As Decimal, tbFindShel As DataTable, gDr() As DataRow
                 For Each dr As DataRow In tbStockInvColSaveID.Rows
                     tbFindShel = New DataTable
                     tbFindShel = cShelf.FindGoods(New String() {dr("GoodID").ToString}, PublicVar.CurBranch, False)
@@ -562,14 +571,16 @@ Partial Public Class FrmPOS
             frmShP.DocuID = tSOInvID
             frmShP.StartPosition = FormStartPosition.CenterScreen
             frmShP.ShowDialog(Me)
+            frmShP.Dispose()
         End If
 
-        ' The shipping report is made ready but not shown.
         If POSOpt.Print_Shipping Then
             Dim F2 As New FrmShowReport
             F2.RptName = "Shipping"
             F2.DocuID = tSOInvID
             F2.StartPosition = FormStartPosition.CenterScreen
+            F2.ShowDialog(Me)
+            F2.Dispose()
         End If
 
         If POSOpt.Send_SMS Then

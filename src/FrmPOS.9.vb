@@ -342,6 +342,7 @@ Partial Public Class FrmPOS
         CmbShipDistrict.DataSource = Nothing
         CmbOnlineChannel.SelectedIndex = -1
         TxtShipTel.Clear()
+        TxtShipEmail.Clear()
         TxtShipRemark.Clear()
     End Sub
 
@@ -397,7 +398,9 @@ Partial Public Class FrmPOS
         obj.RestoreDirectory = False
         If obj.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' Image.FromFile keeps the file open while the image is in use.
+            Dim oldImg As Image = PictureBox1.Image
             PictureBox1.Image = Image.FromFile(obj.FileName)
+            If oldImg IsNot Nothing Then oldImg.Dispose()
         End If
     End Sub
     Private Sub CmdClearImg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdClearImg.Click
@@ -405,7 +408,9 @@ Partial Public Class FrmPOS
             Exit Sub
         End If
         If MsgBox("ต้องการเคลียร์รูปภาพ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub
+        Dim oldImg As Image = PictureBox1.Image
         PictureBox1.Image = Nothing
+        oldImg.Dispose()
     End Sub
     Private Sub CmdMemberSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdMemberSearch.Click
         Dim FrmSelMem As New FrmSelectMember
@@ -466,7 +471,7 @@ Partial Public Class FrmPOS
         Dim mem As New Member(member_id)
         LblBuyer.Text = mem("FirstName") & " " & mem("LastName")
         LblMemberType.Text = mem("MemberTypeName")
-        SO.MemberID = CInt(CLng(mem("MemberID")))
+        SO.MemberID = CInt(mem("MemberID"))
         SO.BillContactName = mem("FirstName") & " " & mem("LastName")
         SO.TokenID = token_id
         'find benefit detail

@@ -44,7 +44,7 @@ Public Class LoginFormPC
                     SqlS += " And Terminated=0 And Resigned=0"
                     SqlS += " Order By AMEmpData.EmpNo"
                 Else
-                    SqlS = "Select CONVERT(Varchar(7),EmpNo) + ' ' + [FirstName]+' ('+[NickName]+')' AS FirstName,[LastName] AS LastName,EmpNo AS EmpRun,AMEmpData.EmpID"
+                    SqlS = "Select CONVERT(Varchar(7),EmpNo) + ' ' + [FirstName]+' ('+ISNULL([NickName],'')+')' AS FirstName,[LastName] AS LastName,EmpNo AS EmpRun,AMEmpData.EmpID"
                     SqlS += " From AMEmpData"
                     SqlS += " Where EmpUplineID=" & CurEmpID
                     SqlS += " And Terminated=0 And Resigned=0"
@@ -53,7 +53,7 @@ Public Class LoginFormPC
                 dt_EmpChild = GetDataTable(SqlS, Conn)
                 SqlS = "Select * From AMEmpData"
                 SqlS += " INNER JOIN AMEmpFinger ON AMEmpData.EmpID=AMEmpFinger.EmpID"
-                SqlS += " WHERE AMEmpData.EmpNo=" & UsernameTextBox.Text.Trim.Trim
+                SqlS += " WHERE AMEmpData.EmpNo=" & UsernameTextBox.Text.Trim
                 SqlS += " AND AMEmpFinger.ActiveFlag=1"
                 dt = GetDataTable(SqlS, Conn)
                 If dt.Rows.Count = 0 Then
@@ -79,18 +79,20 @@ Public Class LoginFormPC
                 ConnERP = ConnectSqlServer(erp_server, "WebSP", "sa", "<password>")
             Catch ex As Exception
                 MsgBox("ไม่สามารถติดต่อฐานข้อมูลได้", MsgBoxStyle.Critical)
+                Exit Sub
             End Try
 
             Dim SqlS As String
             SqlS = "Select * From EmpPer"
             SqlS += " INNER JOIN Employee ON EmpPer.EmployeeRun=Employee.Run"
-            SqlS += " Where EmployeeRun = " & UsernameTextBox.Text.Trim.Trim
+            SqlS += " Where EmployeeRun = " & UsernameTextBox.Text.Trim
             SqlS += " AND EmpPer.Password='" & PasswordTextBox.Text.Trim.Replace("'", "''") & "'"
             SqlS += " AND PC=1"
             Dim dt As DataTable = GetDataTable(SqlS, ConnERP)
             If dt.Rows.Count = 0 Then
                 MsgBox("username หรือ password ไม่ถูกต้อง", MsgBoxStyle.Critical)
                 dt.Clear()
+                ConnERP.Close()
             Else
                 CurEmpNo = dt.Rows(0).Item("EmployeeRun")
                 CurEmpName = dt.Rows(0).Item("First Name")
@@ -105,7 +107,7 @@ Public Class LoginFormPC
                     SqlS += " AND Terminated=0 AND Resigned=0"
                     SqlS += " Order By EmployeeRun"
                 Else
-                    SqlS = "Select CONVERT(Varchar(7),Run) + ' ' + [First Name]+' ('+[Nick Name]+')' AS FirstName,[Last Name] AS LastName,Run AS EmpRun From Employee"
+                    SqlS = "Select CONVERT(Varchar(7),Run) + ' ' + [First Name]+' ('+ISNULL([Nick Name],'')+')' AS FirstName,[Last Name] AS LastName,Run AS EmpRun From Employee"
                     SqlS += " Where EmpUplineRun=" & CurEmpNo.ToString
                     SqlS += " AND Terminated=0 AND Resigned=0"
                     SqlS += " Order By Run"
@@ -114,7 +116,7 @@ Public Class LoginFormPC
 
                 SqlS = "Select * From Employee"
                 SqlS += " INNER JOIN EmployeeFinger ON Employee.Run=EmployeeFinger.EmployeeRun"
-                SqlS += " Where Employee.Run=" & UsernameTextBox.Text.Trim.Trim
+                SqlS += " Where Employee.Run=" & UsernameTextBox.Text.Trim
                 dt = GetDataTable(SqlS, ConnERP)
                 If dt.Rows.Count = 0 Then
                     HasFinger = False

@@ -58,10 +58,13 @@ Public Class CustomerTests
     Public Sub MemberFoundIsShownAndEdited()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
+                ' A member with no point transactions is found too.
+                db.Exec("DELETE FROM AMMemberPointTrans")
                 Dim f As FrmCustEdit = OpenCustEdit(Ui.StartMain(db))
                 ui.OnDialog(Of FrmSelectMember)(Sub(s)
                                                     Ui.Enter(s.TxtSearch, "มานี")
-                                                    Ui.DoubleClick(s.fgSearchMember, 1)
+                                                    ' An empty list closes the picker, and the checks below fail.
+                                                    If s.fgSearchMember.Rows.Count > 1 Then Ui.DoubleClick(s.fgSearchMember, 1) Else s.Close()
                                                 End Sub)
                 f.ToolStripFind.PerformClick()
                 Assert.Equal("0812345678", f.TxtMobile.Text)
@@ -93,7 +96,12 @@ Public Class CustomerTests
                         f.TxtZipCode.Text = ""
                         f.TxtEmail.Text = "not-an-email"
                     End Sub,
-                    Sub() f.TxtEmail.Text = ""}
+                    Sub() f.TxtEmail.Text = "",
+                    Sub()
+                        f.TxtMobile.Text = "0899999999"
+                        f.CmbBirthMonth.SelectedIndex = 1
+                        f.CmbBirthDay.SelectedIndex = 29
+                    End Sub}
                 f.TxtZipCode.Text = "10500"
                 f.ToolStripSave.PerformClick()
                 For Each s As Action In steps
@@ -104,7 +112,7 @@ Public Class CustomerTests
 
                 Assert.Equal({"ยังไม่ได้ใส่ชื่อ", "ยังไม่ได้ใส่นามสกุล", "ยังไม่ได้ใส่เบอร์มือถือ", "เบอร์มือถือต้องเป็นตัวเลขเท่านั้น",
                               "ยังไม่ได้ระบุเพศ", "ยังไม่ได้ระบุวันเกิด", "ที่อยู่ไม่สมบูรณ์", "อีเมล์ไม่ถูกต้อง",
-                              "ต้องการบันทึก?", "เบอร์มือถือซ้ำ", "รหัสไปรษณีย์ไม่ถูกต้อง"}, ui.Messages)
+                              "ต้องการบันทึก?", "เบอร์มือถือซ้ำ", "ต้องการบันทึก?", "วันเกิดไม่ถูกต้อง", "รหัสไปรษณีย์ไม่ถูกต้อง"}, ui.Messages)
                 Assert.Equal(1, CInt(db.Scalar("SELECT COUNT(*) FROM EMMember")))
             End Using
         End Sub)
