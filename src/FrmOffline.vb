@@ -231,6 +231,11 @@ Public Class FrmOffline
                 SOInvID = GetNewSOInvID()
                 NewRow.Item("SOInvID") = SOInvID
                 SrcTb.Rows.Add(NewRow)
+                ' The header, its lines and its stock reach head office together or not at all; the
+                ' builders' commands take the transaction from each adapter's select.
+                Dim Tran As SqlTransaction = Conn.BeginTransaction()
+                Try
+                Da.SelectCommand.Transaction = Tran
                 cmdBuild = New SqlCommandBuilder(Da)
                 Da.Update(SrcTb)
                 '------Send SOInvDT-----
@@ -243,6 +248,7 @@ Public Class FrmOffline
 
                 Sql = "SELECT * FROM SOInvDT WHERE SOInvID=" & SOInvID
                 Da = New SqlDataAdapter(Sql, Conn)
+                Da.SelectCommand.Transaction = Tran
                 DstTb.Clear()
                 Da.Fill(DstTb)
                 For Each DtRow As DataRow In DtTb.Rows
@@ -269,6 +275,7 @@ Public Class FrmOffline
 
                 Sql = "SELECT * FROM ICStockDetail WHERE DocuID=" & SOInvID & " AND DocuType=" & Row("DocuType")
                 Da = New SqlDataAdapter(Sql, Conn)
+                Da.SelectCommand.Transaction = Tran
                 DstTb.Clear()
                 Da.Fill(DstTb)
                 For Each StockRow As DataRow In DtTb.Rows
@@ -284,6 +291,11 @@ Public Class FrmOffline
                     Da.Update(DstTb)
 
                 Next
+                Tran.Commit()
+                Catch
+                Tran.Rollback()
+                Throw
+                End Try
 
                 '------Update Status SOInvHD-----
                 Sql = "UPDATE SOInvHD SET OfflineSentDate=GETDATE()"

@@ -61,6 +61,24 @@ Public Class OfflineTests
                     Using cmd As New SqlClient.SqlCommand("SELECT COUNT(*) FROM SOInvHD WHERE DocuNo='OFF-0001' AND OfflineSentDate IS NULL", off)
                         Assert.Equal(0, CInt(cmd.ExecuteScalar()))
                     End Using
+
+                    ' A sale whose stock rows the master refuses leaves none of its rows there.
+                    Exec(off, "INSERT INTO SOInvHD (SOInvID, BrchID, DocuNo, DocuDate, DocuType, NetAmnt) VALUES (4, 2, 'OFF-0004', '2024-05-02', 107, 290)")
+                    Exec(off, "INSERT INTO SOInvDT (SOInvID, ListNo, GoodID, GoodQty2, GoodPrice2) VALUES (4, 1, 1, 1, 290)")
+                    db.Exec("DROP TABLE ICStockDetail")
+                    Dim failure As Exception = Nothing
+                    ui.OnDialog(Of FrmOffline)(Sub(f)
+                                                   Try
+                                                       f.CmdSendSalesData.PerformClick()
+                                                   Catch ex As Exception
+                                                       failure = ex
+                                                   End Try
+                                                   f.Close()
+                                               End Sub)
+                    main.SetupOfflineToolStripMenuItem.PerformClick()
+                    Assert.NotNull(failure)
+                    Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM SOInvHD WHERE DocuNo='OFF-0004'")))
+                    Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM SOInvDT WHERE SOInvID=702")))
                 End Using
             End Using
         End Sub)
