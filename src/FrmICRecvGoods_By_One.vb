@@ -27,12 +27,12 @@ Public Class FrmICRecvGoods_By_One
         Dim MaxRunNo As Integer
         Dim RunNo As String
 
-        ' Reads the last four characters of every DocuNo dated in the current month and year. The
-        ' counter therefore restarts at 0001 each month, and an empty month yields 0 + 1.
-        sql = "SELECT ISNULL(MAX(RIGHT(DocuNo, 4)), 0) AS MaxRunNo"
+        ' Reads the last four characters of every number issued with this month's prefix, which
+        ' SaveTrfIn keeps in AppvDocuNo. The counter therefore restarts at 0001 each month, and an
+        ' empty month yields 0 + 1.
+        sql = "SELECT ISNULL(MAX(RIGHT(AppvDocuNo, 4)), 0) AS MaxRunNo"
         sql &= " FROM ICStockHD"
-        sql &= " WHERE MONTH(DocuDate) = " & Today.Month.ToString
-        sql &= " AND YEAR(DocuDate) = " & Today.Year.ToString
+        sql &= " WHERE AppvDocuNo LIKE 'BOXI-" & (Today.Year - 2000).ToString & Format(Today, "MM") & "____'"
         dt = GetDataTable(sql, Conn)
         MaxRunNo = Val(dt.Rows(0).Item("MaxRunNo")) + 1
 
@@ -66,23 +66,24 @@ Public Class FrmICRecvGoods_By_One
         sql &= " Where ICStockHD.DocuID = " & FindID
         sql &= " AND ICStockHD.DocuType=710"
         sql &= " AND ICStockHD.DocuTypeCode=2"
-        dt_StockHD = GetDataTable(sql, Conn)
+        Dim found As DataTable = GetDataTable(sql, Conn)
 
-        If dt_StockHD.Rows.Count = 0 Then
+        If found.Rows.Count = 0 Then
             MsgBox("ไม่พบเอกสาร", MsgBoxStyle.Critical)
-            dt_StockHD.Dispose()
+            found.Dispose()
             Exit Sub
         End If
 
         ' The document must be addressed to the branch this screen runs for.
-        If dt_StockHD.Rows(0).Item("DestBrchID") <> CurBranch Then
-            MsgBox("เอกสารนี้ไม่ตรงกับสาขาที่ระบุ <" & dt_StockHD.Rows(0).Item("DestBrch") & ">", MsgBoxStyle.Critical)
-            dt_StockHD.Dispose()
+        If found.Rows(0).Item("DestBrchID") <> CurBranch Then
+            MsgBox("เอกสารนี้ไม่ตรงกับสาขาที่ระบุ <" & found.Rows(0).Item("DestBrch") & ">", MsgBoxStyle.Critical)
+            found.Dispose()
             Exit Sub
         End If
 
-        ' These are set only once the document passes both checks. CmdTrfIn and CmdCancelTrfIn act
-        ' on them.
+        ' These are set only once the document passes both checks, so the document shown stays the
+        ' one CmdTrfIn and CmdCancelTrfIn act on.
+        dt_StockHD = found
         DocuID = dt_StockHD.Rows(0).Item("DocuID")
         DocuDate = dt_StockHD.Rows(0).Item("DocuDate")
 

@@ -153,6 +153,16 @@ Public Class TransferTests
                 Assert.Equal("2", frm.fgTrfItem(1, "Qty"))
                 Assert.Equal(#2/6/2024#, db.Scalar("SELECT PermitDate FROM ICStockHD WHERE RefDocuID=1001 AND DocuTypeCode=1 AND BrchID=2"))
                 Assert.Equal(7, CInt(db.Scalar("SELECT SUM(RemaQty) FROM ICStockDetail WHERE DocuType=710 AND DocuTypeCode=1 AND InveID=2")))
+                ' A second box of the month, received after a search that found nothing, takes the
+                ' next number.
+                db.Exec("INSERT INTO ICStockHD (DocuID, BrchID, DocRefID, BoxNo, DocuType, DocuTypeCode, DocuDate, DocuNo, StockFlag, TransferFlag, DocuStatus) VALUES (1100, 1, 1, 2, 710, 2, '2024-02-01', 'BOXO-24020002', -1, 'N', 'N')")
+                db.Exec("INSERT INTO ICStockTransfer (DocuID, ListNo, GoodID, GoodUnitID2, GoodQty2, GoodRemaQty2, GoodStockRemaQty) VALUES (1100, 1, 2, 1, 3, 3, 3)")
+                Ui.Enter(frm.TxtSearchDocNo, "1100")
+                Ui.Enter(frm.TxtSearchDocNo, "999")
+                frm.CmdTrfIn.PerformClick()
+                Dim yymm As String = Format(Date.Today, "yyMM")
+                Assert.Equal({"BOXI-" & yymm & "0001", "BOXI-" & yymm & "0002"}, {CStr(db.Scalar("SELECT AppvDocuNo FROM ICStockHD WHERE RefDocuID=1001")), CStr(db.Scalar("SELECT AppvDocuNo FROM ICStockHD WHERE RefDocuID=1100"))})
+                Assert.Equal("BOXO-24020002", frm.LblDocNo.Text)
             End Using
         End Sub)
     End Sub
