@@ -49,13 +49,11 @@ Public Class FrmBillVoid
     Private Function GetNewDocNo(ByVal DocPrefix As String) As String
         Dim sql As String
         Dim DocNo As String = ""
-        ' Run number is the last five characters of this month's highest number with the prefix.
-        ' The nine underscores match YYMM plus five digits.
+        ' Run number is the last five characters of the highest number with the prefix and this
+        ' month's YYMM, whatever the document's date. The five underscores match the run.
         sql = "SELECT ISNULL(RIGHT(MAX(DocuNo), 5), 0) AS MaxRunNo"
         sql = sql & " FROM SOInvHD"
-        sql = sql & " WHERE MONTH(DocuDate) = " & Date.Today.Month.ToString
-        sql = sql & " AND YEAR(DocuDate) = " & Date.Today.Year.ToString
-        sql = sql & " AND DocuNo LIKE '" & DocPrefix & "-_________'"
+        sql = sql & " WHERE DocuNo LIKE '" & DocPrefix & "-" & (Date.Today.Year - 2000).ToString & Format(Date.Today, "MM") & "_____'"
         Dim dt As DataTable = PublicVar.GetDataTable(sql, PublicVar.Conn)
         Dim NewRunNo As Integer
         NewRunNo = CInt(Val(dt.Rows(0)("MaxRunNo")) + 1)

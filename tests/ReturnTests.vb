@@ -34,14 +34,20 @@ Public Class ReturnTests
                         Ui.Enter(f.TxtBarcodeScan, "BL")
                         Ui.Enter(f.TxtBarcodeScan, "1")
                         Ui.ClickCell(f.fgBill, 2, "Select")
+                        ' Dated next month, the credit note still takes this month's first number.
+                        f.DTRtnDate.Value = Date.Today.AddMonths(1)
                         f.CmdRun.PerformClick()
                         status = f.fgBill(2, "Status")
                         Ui.ClickCell(f.fgBill, 2, "Select")
                         f.CmdRun.PerformClick()
+                        Ui.ClickCell(f.fgBill, 2, "Select")
+                        Ui.ClickCell(f.fgBill, 1, "Select")
+                        f.DTRtnDate.Value = Date.Today
+                        f.CmdRun.PerformClick()
                         f.Close()
                     End Sub)
                 Ui.Key(pos, Keys.F7)
-                Assert.Equal({"Success", "ยังไม่ได้เลือกรายการ", "ไม่พบเลขที่บิล", "Success", "รายการนี้คืนสินค้าไปแล้ว"}, ui.Messages.ToArray())
+                Assert.Equal({"Success", "ยังไม่ได้เลือกรายการ", "ไม่พบเลขที่บิล", "Success", "รายการนี้คืนสินค้าไปแล้ว", "Success"}, ui.Messages.ToArray())
                 Assert.Equal("คืนสินค้า", status)
                 Dim cn As String = "CN-" & Format(Date.Today, "yyMM") & "00001"
                 Dim hd As DataRow = CheckoutTests.Rows("SELECT DocuNo, DocuType, Sign, RefNo, BillDiscAmnt, NetAmnt FROM SOInvHD WHERE SOInvID=2").Rows(0)
@@ -49,10 +55,11 @@ Public Class ReturnTests
                 ' The line's share of the bill's 100.00 off: 100 * 105 / 395 = 26.58.
                 Assert.Equal({109D, -1D, 26.58D, 78.42D}, {CDec(hd("DocuType")), CDec(hd("Sign")), CDec(hd("BillDiscAmnt")), CDec(hd("NetAmnt"))})
                 Dim prints As String() = log.Skip(mark).Where(Function(l) l.StartsWith("[Crystal] PrintToPrinter")).ToArray()
-                Assert.Single(prints)
+                Assert.Equal(2, prints.Length)
                 Assert.StartsWith("[Crystal] PrintToPrinter printer=Slip ", prints(0))
                 Assert.EndsWith("POS_Slip.rpt params=SOInvID=2; CopyDoc=0; ExceptGrade=0", prints(0))
                 Assert.Equal(cn, db.Scalar("SELECT CNNo FROM SOInvDT WHERE SOInvID=1 AND ListNo=2"))
+                Assert.Equal("CN-" & Format(Date.Today, "yyMM") & "00002", db.Scalar("SELECT CNNo FROM SOInvDT WHERE SOInvID=1 AND ListNo=1"))
                 Assert.Equal(4, CInt(db.Scalar("SELECT GoodID FROM SOInvDT WHERE SOInvID=2")))
                 Assert.Equal(1D, CDec(db.Scalar("SELECT RemaQty FROM ICStockDetail WHERE DocuType=109 AND DocuID=2 AND GoodID=4 AND InveID=2")))
             End Using
