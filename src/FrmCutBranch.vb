@@ -16,7 +16,7 @@ Public Class FrmCutBranch
         SqlStr = SqlStr & " FROM EMBrch "
         SqlStr = SqlStr & " INNER JOIN EMInve ON EMBrch.BrchID=EMInve.BrchID"
         SqlStr = SqlStr & " INNER JOIN EMLoca ON EMInve.InveID=EMLoca.InveID"
-        SqlStr = SqlStr & " INNER JOIN ICStockDetail ON EMInve.InveID=ICStockDetail.InveID"
+        SqlStr = SqlStr & " INNER JOIN ICStockDetail ON EMInve.InveID=ICStockDetail.InveID AND EMLoca.LocaID=ICStockDetail.LocaID"
         SqlStr = SqlStr & " INNER JOIN EMShelf ON ICStockDetail.ShelfID=EMShelf.ShelfID"
         SqlStr = SqlStr & " INNER JOIN EMShelfType ON EMShelf.ShelfTypeID=EMShelfType.ShelfTypeID"
         ' Branch AM sees every branch except stock on ReservedOut shelf types; others see only

@@ -136,9 +136,18 @@ Public Class SaleScreenTests
     Public Sub LineShipsFromAnotherBranchOnlyOnOmniBranches()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui
-                ui.OnDialog(Of FrmCutBranch)(Sub(f) Ui.DoubleClick(f.fgCutBrch, Enumerable.Range(1, f.fgCutBrch.Rows.Count - 1).First(Function(r) CInt(f.fgCutBrch(r, "BrchID")) = 1)))
+                ' A second location of HQ's inventory holds 4 of the good's 54 there.
+                db.Exec("INSERT INTO EMLoca (LocaID, InveID, LocaCode, Inactive) VALUES (3, 1, 'HQ2', 'A')")
+                db.Exec("INSERT INTO ICStockDetail (GoodID, BrchID, InveID, LocaID, RemaQty, ShelfID) VALUES (1, 1, 1, 3, 4, 1)")
+                Dim hq As New List(Of String)
+                ui.OnDialog(Of FrmCutBranch)(Sub(f)
+                                                 Dim rows = Enumerable.Range(1, f.fgCutBrch.Rows.Count - 1).Where(Function(r) CInt(f.fgCutBrch(r, "BrchID")) = 1)
+                                                 hq.AddRange(rows.Select(Function(r) CStr(f.fgCutBrch(r, "LocaID")) & ":" & CDec(f.fgCutBrch(r, "Qty"))).OrderBy(Function(s) s))
+                                                 Ui.DoubleClick(f.fgCutBrch, rows.First())
+                                             End Sub)
                 Dim pos As FrmPOS = Sale(db, "8850000000010")
                 Ui.ClickCell(pos.fgSaleRow, 1, "CutBrchName")
+                Assert.Equal({"1:50", "3:4"}, hq)
                 Assert.Equal(1, CInt(pos.fgSaleRow(1, "CutBrchID")))
                 Assert.Equal(1L, CLng(pos.fgSaleRow(1, "CutInveID")))
                 CurBranchOmni = False
