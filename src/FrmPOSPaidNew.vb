@@ -28,8 +28,8 @@ Public Class FrmPOSPaidNew
         ReDim PaymentRefNo(0)
         ReDim PaymentAmnt(0)
 
-        ' A channel must be selected here, because SelectedIndex is -1 after load.
-        PaymentID(0) = dt_payment.Rows(CmbPaymentType.SelectedIndex)("PaymentID")
+        ' SelectedIndex is -1 until a channel is picked, and then no channel is recorded.
+        If CmbPaymentType.SelectedIndex <> -1 Then PaymentID(0) = dt_payment.Rows(CmbPaymentType.SelectedIndex)("PaymentID")
         If isCash Then
             CashRecv = CSng(TxtPayCash.Text)
             CashChange = CashRecv - (NetAmnt - RoundAmnt)

@@ -234,7 +234,14 @@ Public Class CheckoutTests
                 db.Exec("UPDATE POSOption SET SelfCashier=1 WHERE BrchID=2")
                 Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db), "8850000000010")
                 Dim finish As New List(Of Boolean)
+                Dim cash As String = ""
                 ui.OnDialog(Of FrmPOSPaidNew)(Sub(f)
+                        ' Enter in the cash box before any channel is picked.
+                        Try
+                            Ui.Enter(f.TxtPayCash, "100")
+                            cash = f.TxtPayCash.Text
+                        Catch ex As Exception
+                        End Try
                         AddPayment(f, 1)
                         AddPayment(f, 1)
                         Ui.EditCell(f.fgPayment, 1, "PaidAmount", "abc")
@@ -251,6 +258,7 @@ Public Class CheckoutTests
                 Assert.Equal({"มีช่องทางการชำระนี้อยู่แล้ว", "ค่าที่ใส่ไม่ใช่ตัวเลข", "ยอดรับเงินสดไม่เพียงพอในการทอนเงิน",
                               "ยอดซื้อขั้นต่ำต้องมากกว่าหรือเท่ากับ 1,000"}, ui.Messages.ToArray())
                 Assert.Equal({False, False}, finish.ToArray())
+                Assert.Equal("100.00", cash)
                 Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM SOInvHD")))
                 Assert.Equal(2, pos.fgSaleRow.Rows.Count)
             End Using
