@@ -249,6 +249,7 @@ NotValidQty:
             Next
         End If
 
+        If SaveSale("cash") <> 0 Then Exit Sub
         Call ClearScreen()
         Call ShowBrchSale(ServerTime, fgBranchSale)
         MsgBox("Success", MsgBoxStyle.Information)
