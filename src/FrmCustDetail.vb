@@ -19,14 +19,14 @@ Public Class FrmCustDetail
 
     ''' <summary>
     ''' Matches the bill either as a number (Val, so "00123" finds 123, and non-numeric text gives
-    ''' 0) or as literal text, only within CurBranch. Single quotes are doubled so the text stays
-    ''' one SQL string literal.
+    ''' 0) or as literal text against the ID written out, only within CurBranch. Single quotes
+    ''' are doubled so the text stays one SQL string literal.
     ''' </summary>
     Function SearchBill(ByVal search_key As String) As DataTable
         Dim SQL As String
         SQL = "SELECT * FROM SOInvHD"
         SQL &= " WHERE (SOInvID=" & Val(search_key)
-        SQL &= " OR SOInvID='" & search_key.Trim.Replace("'", "''") & "')"
+        SQL &= " OR CONVERT(nvarchar(20),SOInvID)='" & search_key.Trim.Replace("'", "''") & "')"
         SQL &= " AND BrchID=" & CurBranch
         Return GetDataTable(SQL, Conn)
     End Function
@@ -106,21 +106,20 @@ Public Class FrmCustDetail
             If dtProvince.Rows.Count = 0 Then
                 MsgBox("รหัสไปรษณีย์ไม่ถูกต้อง", MsgBoxStyle.Critical)
                 dtProvince.Dispose()
-                ' Leaving here also skips the goods-grid setup further down.
-                Exit Sub
-            End If
-            CmbProvince.DataSource = dtProvince
-            CmbProvince.ValueMember = "Province_ID"
-            CmbProvince.DisplayMember = "Province_Name"
-            ' Setting DataSource does not raise SelectionChangeCommitted, so the handler is called
-            ' directly. It fills the amphur list before sp(4) is selected.
-            CmbProvince_SelectionChangeCommitted(sender, e)
+            Else
+                CmbProvince.DataSource = dtProvince
+                CmbProvince.ValueMember = "Province_ID"
+                CmbProvince.DisplayMember = "Province_Name"
+                ' Setting DataSource does not raise SelectionChangeCommitted, so the handler is
+                ' called directly. It fills the amphur list before sp(4) is selected.
+                CmbProvince_SelectionChangeCommitted(sender, e)
 
-            ' Amphur and district lists use the name as their value, so the stored names select
-            ' the entries.
-            CmbAmphur.SelectedValue = sp(4)         ' เขต/อำเภอ
-            CmbAmphur_SelectionChangeCommitted(sender, e)
-            CmbDistrict.SelectedValue = sp(3)       ' แขวง/ตำบล
+                ' Amphur and district lists use the name as their value, so the stored names
+                ' select the entries.
+                CmbAmphur.SelectedValue = sp(4)         ' เขต/อำเภอ
+                CmbAmphur_SelectionChangeCommitted(sender, e)
+                CmbDistrict.SelectedValue = sp(3)       ' แขวง/ตำบล
+            End If
 
         End If
 
