@@ -304,6 +304,7 @@ Public Class FrmFingerAuthen
             ZKFPEngX1.EndEngine()
             Me.DialogResult = Windows.Forms.DialogResult.Abort
             Me.Close()
+            Exit Sub
         End If
         ' The engine must be initialised before the cache is created and the image size is read.
         fpcHandle = ZKFPEngX1.CreateFPCacheDB()
