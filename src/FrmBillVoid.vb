@@ -49,11 +49,12 @@ Public Class FrmBillVoid
     Private Function GetNewDocNo(ByVal DocPrefix As String) As String
         Dim sql As String
         Dim DocNo As String = ""
+        Dim NoPrefix As String = DocPrefix & "-" & (Date.Today.Year - 2000).ToString & Format(Date.Today, "MM")
         ' Run number is the last five characters of the highest number with the prefix and this
         ' month's YYMM, whatever the document's date. The five underscores match the run.
         sql = "SELECT ISNULL(RIGHT(MAX(DocuNo), 5), 0) AS MaxRunNo"
         sql = sql & " FROM SOInvHD"
-        sql = sql & " WHERE DocuNo LIKE '" & DocPrefix & "-" & (Date.Today.Year - 2000).ToString & Format(Date.Today, "MM") & "_____'"
+        sql = sql & " WHERE DocuNo LIKE '" & NoPrefix & "_____'"
         Dim dt As DataTable = PublicVar.GetDataTable(sql, PublicVar.Conn)
         Dim NewRunNo As Integer
         NewRunNo = CInt(Val(dt.Rows(0)("MaxRunNo")) + 1)
@@ -61,7 +62,7 @@ Public Class FrmBillVoid
         ' Pads to five digits: 42 gives "00042". A run above 99999 makes the count negative, and
         ' New String throws.
         StrRunNo = New String("0"c, 5 - Len(NewRunNo.ToString)) & NewRunNo.ToString
-        DocNo = DocPrefix & "-" & (Date.Today.Year - 2000).ToString & Format(Date.Today, "MM") & StrRunNo
+        DocNo = NoPrefix & StrRunNo
         Return DocNo
     End Function
 

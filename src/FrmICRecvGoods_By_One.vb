@@ -26,13 +26,14 @@ Public Class FrmICRecvGoods_By_One
         Dim sql As String
         Dim MaxRunNo As Integer
         Dim RunNo As String
+        Dim NoPrefix As String = "BOXI-" & (Today.Year - 2000).ToString & Format(Today, "MM")
 
         ' Reads the last four characters of every number issued with this month's prefix, which
         ' SaveTrfIn keeps in AppvDocuNo. The counter therefore restarts at 0001 each month, and an
         ' empty month yields 0 + 1.
         sql = "SELECT ISNULL(MAX(RIGHT(AppvDocuNo, 4)), 0) AS MaxRunNo"
         sql &= " FROM ICStockHD"
-        sql &= " WHERE AppvDocuNo LIKE 'BOXI-" & (Today.Year - 2000).ToString & Format(Today, "MM") & "____'"
+        sql &= " WHERE AppvDocuNo LIKE '" & NoPrefix & "____'"
         dt = GetDataTable(sql, Conn)
         MaxRunNo = Val(dt.Rows(0).Item("MaxRunNo")) + 1
 
@@ -42,7 +43,7 @@ Public Class FrmICRecvGoods_By_One
 
         ' The format is "BOXI-" + two-digit year + two-digit month + run, so run 37 in month 03 of
         ' year 20YY gives "BOXI-YY030037".
-        GetICStockHDNo = "BOXI-" & (Today.Year - 2000).ToString & Format(Today, "MM") & RunNo
+        GetICStockHDNo = NoPrefix & RunNo
     End Function
 
     Private Sub SearchTrfOutDoc(ByVal FindDocuID As String, ByVal Brchid As Int64, ByVal fg As C1.Win.C1FlexGrid.C1FlexGrid)
