@@ -23,7 +23,7 @@ Public Class Ui
 
     Public Sub New()
         Dim handle As IntPtr = Anchor.Handle
-        Watcher = New Threading.Timer(AddressOf Post, Nothing, 30, 30)
+        Watcher = New Threading.Timer(AddressOf Post, Nothing, 30, Threading.Timeout.Infinite)
     End Sub
 
     Private Shared ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
@@ -169,6 +169,12 @@ Public Class Ui
             target.BeginInvoke(New MethodInvoker(AddressOf Look))
         Catch ex As Exception
             ' A window closed meanwhile, or the harness is being disposed.
+        End Try
+        ' The next look is timed only now: overlapping callbacks compiled the same code on several
+        ' threads at once, which crashed Mono now and then on a cold start.
+        Try
+            Watcher.Change(30, Threading.Timeout.Infinite)
+        Catch ex As ObjectDisposedException
         End Try
     End Sub
 
