@@ -1,5 +1,5 @@
-' One test class at a time: classes run side by side loaded the program's types on several
-' threads at once, which crashed Mono now and then on a cold start.
+' One test class at a time, so no two classes load the program's types on separate threads:
+' Mono's class loader crashed now and then when several threads did so on a cold start.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>Tests that share PublicVar's connection and the forms run one at a time.</summary>

@@ -170,8 +170,8 @@ Public Class Ui
         Catch ex As Exception
             ' A window closed meanwhile, or the harness is being disposed.
         End Try
-        ' The next look is timed only now: overlapping callbacks compiled the same code on several
-        ' threads at once, which crashed Mono now and then on a cold start.
+        ' The next look is timed only now, so callbacks never overlap on a slow first run and two
+        ' threads never compile this code at once (see Collections.vb).
         Try
             Watcher.Change(30, Threading.Timeout.Infinite)
         Catch ex As ObjectDisposedException
