@@ -25,20 +25,6 @@ Public Class StockTests
         Return Enumerable.Range(1, fg.Rows.Count - 1).Select(Function(r) If(fg.Rows(r).IsNode, "*", "") & RowText(fg, r)).ToList()
     End Function
 
-    ''' <summary>Types a path into the open-file dialog when it shows and presses its Open button.</summary>
-    Private Shared Sub ChooseFile(ByVal dlg As FileDialog, ByVal path As String)
-        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               Dim f = CType(GetType(FileDialog).GetField("form", flags).GetValue(dlg), Form)
-                               If f Is Nothing OrElse Not f.Visible Then Return
-                               t.Stop()
-                               CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = path
-                               CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
-                           End Sub
-        t.Start()
-    End Sub
-
     <Fact>
     Public Sub OverviewShowsTheBranchStockByGroupAndByGradeAndSeason()
         Ui.Run(Sub()
@@ -206,7 +192,7 @@ Public Class StockTests
                 Dim docNo As String = "CT-" & (Date.Today.Year - 2000) & Format(Date.Today, "MM") & "0001"
                 Assert.Equal({docNo, "ยังไม่ปรับยอด", "No"}, {frm.LblDocNo.Text, frm.LblDocStatus.Text, frm.LblStatusTxtFile.Text})
 
-                ChooseFile(frm.OpenFileDialog1, file)
+                Ui.PickFile(file)
                 frm.CmdUploadFile.PerformClick()
                 Assert.Equal(4, CInt(db.Scalar("SELECT COUNT(*) FROM AMStockCountTxt WHERE DocuID=3")))
                 Assert.Equal("Yes", frm.LblStatusTxtFile.Text)
