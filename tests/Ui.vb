@@ -133,15 +133,23 @@ Public Class Ui
         Raise(c, "OnDoubleClick", EventArgs.Empty)
     End Sub
 
-    ''' <summary>Types path into the next open-file dialog and presses Open, as a user does.</summary>
+    ''' <summary>
+    ''' In the next open-file dialog, opens path's folder, then types path and presses Open, as a user
+    ''' does. The dialog starts in the folder of its last use (kept in ~/.mono/mwf_config), or on the
+    ''' Desktop when that folder is gone, and Mono refuses any path while the folder shown is missing.
+    ''' </summary>
     Public Shared Sub PickFile(ByVal path As String)
         Dim t As New Timer With {.Interval = 30}
         AddHandler t.Tick, Sub()
                                Dim dlg As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "DialogForm")
                                If dlg Is Nothing Then Return
                                t.Stop()
-                               dlg.Controls.OfType(Of ComboBox)().ElementAt(1).Text = path
-                               dlg.BeginInvoke(New MethodInvoker(Sub() dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()))
+                               Dim name As ComboBox = dlg.Controls.OfType(Of ComboBox)().ElementAt(1)
+                               Dim open As Button = dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open")
+                               name.Text = IO.Path.GetDirectoryName(path)
+                               open.PerformClick()
+                               name.Text = path
+                               dlg.BeginInvoke(New MethodInvoker(Sub() open.PerformClick()))
                            End Sub
         t.Start()
     End Sub
