@@ -137,6 +137,9 @@ Public Class Ui
     ''' In the next open-file dialog, opens path's folder, then types path and presses Open, as a user
     ''' does. The dialog starts in the folder of its last use (kept in ~/.mono/mwf_config), or on the
     ''' Desktop when that folder is gone, and Mono refuses any path while the folder shown is missing.
+    ''' Each folder shown starts a thread that draws its pictures' thumbnails, and Mono deadlocks when
+    ''' the folder changes or the dialog closes while that thread waits on the dialog, so each step
+    ''' waits for the thumbnails first, as a user's pace does.
     ''' </summary>
     Public Shared Sub PickFile(ByVal path As String)
         Dim t As New Timer With {.Interval = 30}
@@ -146,8 +149,10 @@ Public Class Ui
                                t.Stop()
                                Dim name As ComboBox = dlg.Controls.OfType(Of ComboBox)().ElementAt(1)
                                Dim open As Button = dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open")
+                               Wait(1000)
                                name.Text = IO.Path.GetDirectoryName(path)
                                open.PerformClick()
+                               Wait(1000)
                                name.Text = path
                                dlg.BeginInvoke(New MethodInvoker(Sub() open.PerformClick()))
                            End Sub
