@@ -318,6 +318,12 @@ Public Class FrmAdjustStock
         dap.Fill(ds, "IC")
         Dim ic_row As DataRow
         objCmd.Connection = Conn
+        ' The ledger entries, the differences and the flag are posted together or not at all; the
+        ' builder's command takes the transaction from the adapter's select.
+        Dim Tran As SqlClient.SqlTransaction = Conn.BeginTransaction()
+        Try
+        objCmd.Transaction = Tran
+        dap.SelectCommand.Transaction = Tran
         ' Earlier differences for this document are deleted first, so a repeated posting does not
         ' duplicate them.
         strSQL = "DELETE FROM AMStockCountDiff Where DocuID=" & dt_doc.Rows(0).Item("DocuID")
@@ -393,6 +399,11 @@ Public Class FrmAdjustStock
         strSQL = "UPDATE AMStockCountHD SET AdjFlag=1 Where DocuID=" & dt_doc.Rows(0)("DocuID")
         objCmd.CommandText = strSQL
         objCmd.ExecuteNonQuery()
+        Tran.Commit()
+        Catch
+        Tran.Rollback()
+        Throw
+        End Try
         dap.Dispose()
         ds.Dispose()
         cmd.Dispose()
@@ -451,8 +462,8 @@ Public Class FrmAdjustStock
         strSQL &= " WHERE EMBrch.CountStk = 1"
         strSQL &= " AND EMInve.Inactive='A'"
         strSQL &= " ORDER BY EMInve.InveNameEng"
-        dt_branch = GetDataTable(strSQL, Conn)
-        Me.CmbBrch.DataSource = dt_branch
+        dt_brch = GetDataTable(strSQL, Conn)
+        Me.CmbBrch.DataSource = dt_brch
         Me.CmbBrch.DisplayMember = "InveNameEng"
         Me.CmbBrch.ValueMember = "InveID"
         Me.CmbBrch.SelectedIndex = -1

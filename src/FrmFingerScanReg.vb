@@ -258,6 +258,9 @@ Public Class FrmFingerScanReg
     Private Sub CmdEnroll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdEnroll.Click
         If Trim(TextFingerName.Text) = "" Then
             MsgBox("Please enter ID")
+        ElseIf Not IsNumeric(Trim(TextFingerName.Text)) Then
+            ' SaveFinger keeps the template under the ID as a number.
+            MsgBox("ค่าที่ใส่ไม่ใช่รหัสพนักงาน", MsgBoxStyle.Critical)
         Else
             ZKFPEngX1.BeginEnroll()
             TextStatus.Text = "Begin Register"

@@ -31,7 +31,8 @@ Public Class FrmPOSPaidNew
         ' SelectedIndex is -1 until a channel is picked, and then no channel is recorded.
         If CmbPaymentType.SelectedIndex <> -1 Then PaymentID(0) = dt_payment.Rows(CmbPaymentType.SelectedIndex)("PaymentID")
         If isCash Then
-            CashRecv = CSng(TxtPayCash.Text)
+            ' Text that is empty or not a number counts as zero.
+            If Not Single.TryParse(TxtPayCash.Text, CashRecv) Then CashRecv = 0
             CashChange = CashRecv - (NetAmnt - RoundAmnt)
             LblChangeAmnt.Text = Format(CashChange, "#,##0.00")
         Else
@@ -156,6 +157,7 @@ Public Class FrmPOSPaidNew
         Dim RowIdx As Integer
         Dim TotalPaid As Single
         Dim totalAmnt As Single
+        Dim ChangeLeft As Single
 
         totalAmnt = CalGrid()
         If totalAmnt < NetAmnt - RoundAmnt Then
@@ -167,6 +169,7 @@ Public Class FrmPOSPaidNew
 
         TotalPaid = 0
         RowIdx = -1
+        ChangeLeft = CashChange
 
         ' Row 0 of the grid is the header, so grid row n maps to array index n-1. With no payment
         ' rows, every array is empty.
@@ -177,15 +180,17 @@ Public Class FrmPOSPaidNew
         ReDim PaymentisPoint(fgPayment.Rows.Count - 2)
 
         For RowIdx = 1 To fgPayment.Rows.Count - 1
-            ' The change is taken off the cash line so the returned amounts add up to the amount
-            ' due. Example: due 950, cash 1,000 gives change 50, so 950 is stored for that line.
-            If fgPayment(RowIdx, "isCash") And CashChange > 0 Then
-                If CashChange > CDbl(fgPayment(RowIdx, "PaidAmount")) Then
+            ' The change is taken off the first cash line, once, so the returned amounts add up to
+            ' the amount due. Example: due 950, cash 1,000 gives change 50, so 950 is stored for
+            ' that line.
+            If fgPayment(RowIdx, "isCash") And ChangeLeft > 0 Then
+                If ChangeLeft > CDbl(fgPayment(RowIdx, "PaidAmount")) Then
                     MsgBox("ยอดเงินสดไม่เพียงพอในการทอนเงิน", MsgBoxStyle.Critical)
                     Exit Sub
                 End If
 
-                PaymentAmnt(RowIdx - 1) = CDbl(fgPayment(RowIdx, "PaidAmount")) - CashChange
+                PaymentAmnt(RowIdx - 1) = CDbl(fgPayment(RowIdx, "PaidAmount")) - ChangeLeft
+                ChangeLeft = 0
             Else
                 PaymentAmnt(RowIdx - 1) = fgPayment(RowIdx, "PaidAmount")
             End If

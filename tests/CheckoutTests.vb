@@ -228,6 +228,29 @@ Public Class CheckoutTests
     End Sub
 
     <Fact>
+    Public Sub TwoCashChannelsGiveTheChangeOnce()
+        Ui.Run(Sub()
+            Using db As New Db, ui As New Ui
+                db.Exec("UPDATE POSOption SET SelfCashier=1 WHERE BrchID=2")
+                db.Exec("INSERT INTO AMPaymentChannel (PaymentID, PaymentCode, PaymentName, isCash, PointRedeemFlag, Active, PaymentSort) VALUES (3, 'USD', 'USD cash', 1, 0, 1, 7)")
+                Dim pos As FrmPOS = Ui.OpenSaleScreen(Ui.StartMain(db), "8850000000034")
+                ui.OnDialog(Of FrmPOSPaidNew)(Sub(f)
+                        AddPayment(f, 1)
+                        Ui.EditCell(f.fgPayment, 1, "PaidAmount", "600")
+                        AddPayment(f, 3)
+                        Ui.EditCell(f.fgPayment, 2, "PaidAmount", "500")
+                        f.CmdFinish.PerformClick()
+                    End Sub)
+                Ui.Key(pos, Keys.F2)
+                Assert.Equal({"Success"}, ui.Messages.ToArray())
+                ' Due 990: the 110 change comes off the first cash line only.
+                Dim pay As DataTable = Rows("SELECT PaidAmnt FROM SOInvPaymentChannel ORDER BY PaymentID")
+                Assert.Equal({490D, 500D}, {CDec(pay.Rows(0)(0)), CDec(pay.Rows(1)(0))})
+            End Using
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PaymentDialogRefusesWhatCannotBePaid()
         Ui.Run(Sub()
             Using db As New Db, ui As New Ui

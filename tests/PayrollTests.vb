@@ -371,6 +371,9 @@ Public Class PayrollTests
                     Dim frm As New FrmFingerScanReg
                     frm.Show()
                     frm.CmdInit.PerformClick()
+                    frm.TextFingerName.Text = "A1002"
+                    frm.CmdEnroll.PerformClick()
+                    Assert.Equal({"ค่าที่ใส่ไม่ใช่รหัสพนักงาน"}, ui.Messages.ToArray())
                     frm.TextFingerName.Text = "1002"
                     frm.CmdEnroll.PerformClick()
                     PutFinger("TPL-1002")

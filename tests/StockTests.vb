@@ -186,7 +186,10 @@ Public Class StockTests
                 Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "SHELF" & Guid.NewGuid().ToString("N").Substring(0, 6) & ".TXT")
                 IO.File.WriteAllLines(file, {"8850000000010,8", "8850000000027,12", "8850000000034,10", "not a line", "9999,1"})
                 Dim frm As New FrmAdjustStock With {.MdiParent = Ui.StartMain(db)}
+                Dim branch As Object = dt_branch.Rows(0)("BrchCode")
                 frm.Show()
+                ' The warehouse list leaves the current branch's row alone.
+                Assert.Equal(branch, dt_branch.Rows(0)("BrchCode"))
                 frm.CmbBrch.SelectedIndex = frm.CmbBrch.FindStringExact("POSTEST")
                 frm.ToolStripSave.PerformClick()
                 Dim docNo As String = "CT-" & (Date.Today.Year - 2000) & Format(Date.Today, "MM") & "0001"
@@ -197,8 +200,12 @@ Public Class StockTests
                 Assert.Equal(4, CInt(db.Scalar("SELECT COUNT(*) FROM AMStockCountTxt WHERE DocuID=3")))
                 Assert.Equal("Yes", frm.LblStatusTxtFile.Text)
                 Assert.Equal(4, Grid(frm.fgCountStk).Where(Function(r) Not r.StartsWith("*")).Count())
+                ' A posting that fails at its last step leaves nothing behind, so the next one counts once.
+                db.Exec("ALTER TABLE AMStockCountHD RENAME COLUMN AdjFlag TO AdjFlagOff")
+                Assert.ThrowsAny(Of Exception)(Sub() frm.CmdAdjStk.PerformClick())
+                db.Exec("ALTER TABLE AMStockCountHD RENAME COLUMN AdjFlagOff TO AdjFlag")
                 frm.CmdAdjStk.PerformClick()
-                Assert.Equal({"บันทึกเรียบร้อย", "Success", "ต้องการปรับยอด?", "Success"}, ui.Messages)
+                Assert.Equal({"บันทึกเรียบร้อย", "Success", "ต้องการปรับยอด?", "ต้องการปรับยอด?", "Success"}, ui.Messages)
                 Assert.Equal("ปรับยอดแล้ว", frm.LblDocStatus.Text)
                 Assert.Equal({"8", "12", "10", "0"}, Enumerable.Range(1, 4).Select(Function(g) CStr(CInt(db.Scalar("SELECT SUM(RemaQty) FROM ICStockDetail WHERE InveID=2 AND GoodID=" & g)))))
                 Assert.Equal(3, CInt(db.Scalar("SELECT COUNT(*) FROM AMStockCountDiff WHERE DocuID=3")))
